@@ -1,0 +1,10 @@
+Imports System.Xml.Serialization
+'''<comentarios/>
+<System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "4.6.1055.0"), _
+ System.SerializableAttribute(),  _
+ System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://www.sat.gob.mx/sitio_internet/cfd/catalogos/ComExt")>  _
+Public Enum c_ClavePedimento
+    
+    '''<comentarios/>
+    A1
+End Enum

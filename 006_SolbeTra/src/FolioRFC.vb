@@ -1,0 +1,69 @@
+Imports Microsoft.WindowsAzure.Storage
+Imports Microsoft.WindowsAzure.Storage.Table
+
+''' <summary>
+''' Serial-number counter per issuer and series, with PartitionKey = RFC and RowKey = Serie, kept in
+''' the "Folios" table.
+''' </summary>
+Public Class FolioRFC
+    Inherits TableEntity
+    Dim storageAccount As CloudStorageAccount
+    Public Property Folio As String
+    Public Mensaje As String
+    Private tableClient As CloudTableClient
+    Private Table As CloudTable
+    Public Sub New(RFC As String, Serie As String)
+        Me.PartitionKey = RFC
+        Me.RowKey = Serie
+        ' The storage connection is derived from the RFC passed in, not from a session account.
+        Dim keys As String = gf.keyString(RFC, "YOUR_SECRET_KEY", "zaldatra")
+        storageAccount = CloudStorageAccount.Parse(keys)
+        tableClient = storageAccount.CreateCloudTableClient()
+        Table = tableClient.GetTableReference("Folios")
+        Table.CreateIfNotExists()
+    End Sub
+    ''' <summary>
+    ''' Required by the generic Retrieve, which creates the entity through this constructor.
+    ''' </summary>
+    Public Sub New()
+    End Sub
+    Public Sub insertar()
+        Dim Operation As TableOperation = TableOperation.Insert(Me)
+        Table.Execute(Operation)
+    End Sub
+    Public Sub update()
+        ' Unconditional replace: the last writer's Folio wins.
+        ETag = "*"
+        Dim Operation As TableOperation = TableOperation.Replace(Me)
+        Table.Execute(Operation)
+    End Sub
+    Public Sub insertOrUpdate()
+        Dim tableClient As CloudTableClient = storageAccount.CreateCloudTableClient()
+        Table = tableClient.GetTableReference("Folios")
+        Dim retrieveOperation As TableOperation = TableOperation.Retrieve(Of FolioRFC)(PartitionKey, RowKey)
+        Dim retrievedResult As TableResult = Table.Execute(retrieveOperation)
+        If (Not IsNothing(retrievedResult.Result)) Then
+            update()
+        Else
+            insertar()
+        End If
+    End Sub
+    ''' <summary>
+    ''' Only reads the counter and never increments it. If no row is found, Folio keeps whatever
+    ''' this instance already held. A Nothing Folio converts to 0, and a non-numeric one makes CLng
+    ''' throw.
+    ''' </summary>
+    Public Function obtenerFolio() As Long
+        Dim tableClient As CloudTableClient = storageAccount.CreateCloudTableClient()
+        Table = tableClient.GetTableReference("Folios")
+        Dim retrieveOperation As TableOperation = TableOperation.Retrieve(Of FolioRFC)(PartitionKey, RowKey)
+        Dim retrievedResult As TableResult = Table.Execute(retrieveOperation)
+        If (Not IsNothing(retrievedResult.Result)) Then
+            Me.Folio = DirectCast(retrievedResult.Result, FolioRFC).Folio
+            Mensaje = "Ok"
+        Else
+            Mensaje = "Error al recuperar el folio"
+        End If
+        Return CLng(Me.Folio)
+    End Function
+End Class
