@@ -496,7 +496,7 @@ Partial Public Class CFDI33
     Public Function BuscaVentas(ByVal RFC As String, ByVal Sucursal As String, ByVal FInicial As Date,
                                 ByVal FFinal As Date) As String
         Dim sqlite As New SQLiteWeb.SQLiteWeb
-        Dim server As New ServerService.serverService
+        Dim server As New net.solberix.poscloud1.serverService
         Dim sqlresult As SQLiteWeb.SQLiteResult
         Dim Venta As New operaciones
         Dim Bitacora As System.Xml.Serialization.XmlSerializer = New XmlSerializer(GetType(operaciones))
@@ -543,7 +543,7 @@ Partial Public Class CFDI33
     Public Function MarcaVentas(ByVal RFC As String, ByVal Sucursal As String, ByVal FInicial As Date,
                                 ByVal FFinal As Date, ByVal UUID As String) As String
         Dim sqlite As New SQLiteWeb.SQLiteWeb
-        Dim server As New ServerService.serverService
+        Dim server As New net.solberix.poscloud1.serverService
         Dim sqlresult As SQLiteWeb.SQLiteResult
         Dim FIni = FInicial.ToString("yyyyMMdd")
         Dim FFin = FFinal.ToString("yyyyMMdd")

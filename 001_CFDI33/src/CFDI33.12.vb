@@ -364,6 +364,7 @@ Partial Public Class CFDI33
         LineAllow(0).monetaryAmountOrPercentage.rate = New detallistaAllowanceChargeMonetaryAmountOrPercentageRate
         LineAllow(0).monetaryAmountOrPercentage.rate.base = detallistaAllowanceChargeMonetaryAmountOrPercentageRateBase.INVOICE_VALUE
         LineAllow(0).monetaryAmountOrPercentage.rate.percentage = MAPpercentage
+        Detallistas.lineItem(LineItemCount).allowanceCharge = LineAllow
         Dim ItemTax(0) As detallistaLineItemTradeItemTaxInformation
         ItemTax(0) = New detallistaLineItemTradeItemTaxInformation
         Select Case taxTypeDescription
@@ -397,6 +398,7 @@ Partial Public Class CFDI33
             Case 1
                 ItemTax(0).taxCategory = detallistaLineItemTradeItemTaxInformationTaxCategory.RETENIDO
         End Select
+        Detallistas.lineItem(LineItemCount).tradeItemTaxInformation = ItemTax
         ' Line totals are stored as given. Nothing here derives them from prices and quantities,
         ' so the caller must supply consistent gross and net amounts.
         Detallistas.lineItem(LineItemCount).totalLineAmount = New detallistaLineItemTotalLineAmount

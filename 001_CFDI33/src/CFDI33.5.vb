@@ -528,10 +528,9 @@ Partial Public Class CFDI33
         xslt.Transform(xmlReader, writer)
         xmlReader.Close()
         writer.Close()
-        ' The XmlTextWriter escapes the text the stylesheet emits, so ampersands in the file
-        ' come back as "&amp;". They are turned back into "&" here so the chain holds the
-        ' literal characters.
-        StringCadenaOriginal = (IO.File.ReadAllText(_StringCadenaOriginal, Encoding.UTF8)).Replace("&amp;", "&")
+        ' The XmlTextWriter escapes the text the stylesheet emits ("&amp;", "&lt;", "&gt;").
+        ' They are turned back here so the chain holds the literal characters.
+        StringCadenaOriginal = (IO.File.ReadAllText(_StringCadenaOriginal, Encoding.UTF8)).Replace("&lt;", "<").Replace("&gt;", ">").Replace("&amp;", "&")
         Return StringCadenaOriginal
     End Function
 

@@ -35,7 +35,7 @@ Partial Public Class CFDI33
     Private digestMethod As String
     Public llavePublica As New Certificado
     Private Const numeroMaximoDemo As Integer = 50
-    Public formato As New Reportes.Reportes
+    Public formato As New ReportesCLOUDV20
     'Precisión decimales
     Public Presicion As Integer = 6
     Public PresicionTotales As Integer = 2
@@ -115,7 +115,7 @@ Partial Public Class CFDI33
         'Directorio de trabajo
         DirectorioDeTrabajo = sDirectorioDeTrabajo
         'Directorio de xslt
-        xsltDirectory = MyDirectory & "xslv3\"
+        xsltDirectory = Path.Combine(MyDirectory, "xslv3") & Path.DirectorySeparatorChar
         'Directorio de wkhtmltopdf
         wkhtmltopdfDirectory = MyDirectory & "wkhtmltopdf\"
         'Carpeta donde esta localizado todos los archivos de libreria y xslt

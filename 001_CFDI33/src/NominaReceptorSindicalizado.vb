@@ -1,4 +1,5 @@
 Imports System.Xml.Serialization
+Namespace Nomina12
 
 '''<comentarios/>
 <System.Xml.Serialization.XmlTypeAttribute(AnonymousType:=True, [Namespace]:="http://www.sat.gob.mx/nomina12")> _
@@ -12,3 +13,4 @@ Public Enum NominaReceptorSindicalizado
 '''<comentarios/>
     [No]
 End Enum
+End Namespace

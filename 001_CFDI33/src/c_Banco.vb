@@ -1,4 +1,5 @@
 Imports System.Xml.Serialization
+Namespace Nomina12
 '''<comentarios/>
 <System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "4.6.1055.0"), _
  System.SerializableAttribute(),  _
@@ -373,3 +374,4 @@ Public Enum c_Banco
     <System.Xml.Serialization.XmlEnumAttribute("670")>  _
     Item670
 End Enum
+End Namespace

@@ -1,4 +1,5 @@
 Imports System.Xml.Serialization
+Namespace Nomina12
 '''<comentarios/>
 <System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "4.6.1055.0"), _
  System.SerializableAttribute(),  _
@@ -291,3 +292,4 @@ Public Enum c_Estado
     UN
     
 End Enum
+End Namespace

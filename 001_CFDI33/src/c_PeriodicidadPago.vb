@@ -1,4 +1,5 @@
 Imports System.Xml.Serialization
+Namespace Nomina12
 '''<comentarios/>
 <System.CodeDom.Compiler.GeneratedCodeAttribute("xsd", "4.6.1055.0"), _
  System.SerializableAttribute(),  _
@@ -45,3 +46,4 @@ Public Enum c_PeriodicidadPago
     <System.Xml.Serialization.XmlEnumAttribute("99")>  _
     Item99
 End Enum
+End Namespace

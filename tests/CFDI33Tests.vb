@@ -1,0 +1,85 @@
+Imports System.IO
+Imports Xunit
+
+''' <summary>
+''' The invoice jobs of part 001, driven through CFDI33.CFDI33 the way 006's CFDISAT33V20 drives it.
+''' </summary>
+Public Class CFDI33Tests
+
+    Private Const Clave As String = "12345678a"
+    Private ReadOnly trabajo As String = Carpeta()
+    Private ReadOnly cer As String = trabajo & "csd.cer"
+    Private ReadOnly key As String = trabajo & "csd.key"
+    Private ReadOnly par As Org.BouncyCastle.Crypto.AsymmetricCipherKeyPair = CreaCsd(cer, key, Clave)
+
+    Private Function Programa() As String
+        Return AppDomain.CurrentDomain.BaseDirectory
+    End Function
+
+    Private Function Factura(Optional descripcion As String = "ASPIRINA 100MG") As CFDI33.CFDI33
+        Dim fe As New CFDI33.CFDI33(cer, key, Clave, trabajo, Programa())
+        fe.datosComprobante("MXN", 0, "Contado", New Date(2024, 3, 5, 10, 20, 30), "15", "01", "PUE", "", "1", "A", "ingreso", "")
+        fe.datosEmisor("AAA010101AAA", "EMPRESA DE PRUEBA")
+        fe.AgregarRegimenFiscal("601")
+        fe.datosReceptor("XAXX010101000", "PUBLICO EN GENERAL", "G03")
+        fe.datosExpedidoEn("45079")
+        Dim c = fe.ConceptoNuevo("51142002", 2, descripcion, 0, "7501", "H87", "PIEZA", 50, "IVA", "Tasa", 0.160000D, 0)
+        fe.TrasladoImpuesto(c, 100, 16, "IVA", "Tasa", 0.160000D)
+        fe.calculaImportes()
+        Return fe
+    End Function
+
+    <Fact>
+    Public Sub FacturaConImpuestosYComplementoSeGuardaYSeRestaura()
+        Dim fe = Factura()
+        fe.trasladosLocales("ISH", 3, 3)
+        fe.InsertaComplementosinNS(fe.impuestoLocalXML())
+        Assert.Equal("Ok.", fe.salvaComprobante())
+        Dim archivo = trabajo & "CFDI-AAA010101AAA-A-15.xml"
+        Assert.Contains("implocal:ImpuestosLocales", File.ReadAllText(archivo))
+
+        Dim otra As New CFDI33.CFDI33(cer, key, Clave, trabajo, Programa())
+        Assert.Equal("Ok.", otra.restauraComprobante(archivo))
+        Assert.Equal(Llaves.NoCertificado, otra.Comprobante.NoCertificado)
+        Assert.Equal(100D, otra.Comprobante.SubTotal)
+        Assert.Equal(16D, otra.Comprobante.Impuestos.TotalImpuestosTrasladados)
+        Assert.Equal("ASPIRINA 100MG", otra.Comprobante.Conceptos(0).Descripcion)
+        Assert.Equal(CFDI33.c_UsoCFDI.G03, otra.Comprobante.Receptor.UsoCFDI)
+        Assert.Equal("ImpuestosLocales", otra.Comprobante.Complemento(0).Any(0).LocalName)
+    End Sub
+
+    <Fact>
+    Public Sub ElSelloSeVerificaConElCertificado()
+        Dim fe = Factura()
+        Dim sello = fe.generaSello()
+        Assert.DoesNotContain("Error", sello)
+        Assert.StartsWith("||3.3|A|15|2024-03-05T10:20:30|01|" & Llaves.NoCertificado & "|", fe.StringCadenaOriginal)
+        Assert.EndsWith("||", fe.StringCadenaOriginal)
+        Assert.True(Verifica(par, "SHA256WithRSA", fe.StringCadenaOriginal, sello))
+        Assert.True(fe.verificaFirma())
+    End Sub
+
+    <Fact>
+    Public Sub LaCadenaOriginalConservaLosCaracteresDelXml()
+        Dim fe = Factura("TORNILLO <3/8> & TUERCA")
+        Dim cadena = fe.cadenaOriginal()
+        Assert.Contains("|TORNILLO <3/8> & TUERCA|", cadena)
+    End Sub
+
+    <Fact>
+    Public Sub LaClaveDeLaLlaveSeComprueba()
+        Dim fe As New CFDI33.CFDI33(cer, key, Clave, trabajo, Programa())
+        Assert.Equal("Ok.", fe.pruebaPassword(key, Clave))
+        Assert.Equal("Password incorrecto", fe.pruebaPassword(key, "otra"))
+    End Sub
+
+    <Theory>
+    <InlineData("AAA010101AAA", "Ok.")>
+    <InlineData("PELJ800101AB1", "Ok.")>
+    <InlineData("AAA011301AAA", "RFC es invalido")>
+    <InlineData("AA010101AAA", "RFC es invalido")>
+    Public Sub ValidaRFC(rfc As String, esperado As String)
+        Assert.Equal(esperado, New CFDI33.CFDI33().validaRFC(rfc))
+    End Sub
+
+End Class
