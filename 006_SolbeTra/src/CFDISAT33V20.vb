@@ -790,7 +790,7 @@ Public Class CFDISAT33V20
     ''' Recordset, which COM clients can consume directly.
     ''' </summary>
     Public Function buscaCodigoSat(ToSearch As String) As ADOR.Recordset
-        Dim catSat As New productossat()
+        Dim catSat As New CFDI33.productossat()
         Return catSat.SearchProductAsRecordSet(ToSearch)
     End Function
     ''' <summary>

@@ -1,7 +1,7 @@
 Imports Microsoft.Win32
 Imports System.Drawing.Printing
 Imports System.Data.SqlClient
-Imports SolbeTra.net.azurewebsites.cydaro
+Imports CFDI33.net.solberix.poscloud
 Imports System.Runtime.InteropServices
 Imports System.IO
 Imports System.Xml
@@ -253,7 +253,7 @@ Public Class GalviRenToolsV20
 
         End Try
         Try
-            oExecInstance.POS = New Global.SolbeTra.net.azurewebsites.cydaro.pos
+            oExecInstance.POS = New Global.CFDI33.net.solberix.poscloud.pos
         Catch ex As Exception
 
         End Try
@@ -263,13 +263,13 @@ Public Class GalviRenToolsV20
 
         End Try
         Try
-            oExecInstance.SQLBuilder = New SQLiteBuilder
+            oExecInstance.SQLBuilder = New CFDI33.SQLiteBuilder
             ''Normal DllOnDemand y DllFromDatabase
         Catch ex As Exception
 
         End Try
         Try
-            oExecInstance.sq = New SQLiteBuilder
+            oExecInstance.sq = New CFDI33.SQLiteBuilder
             ''Normal DllOnDemand y DllFromDatabase
         Catch ex As Exception
 
@@ -363,7 +363,7 @@ Public Class GalviRenToolsV20
 
         End Try
         Try
-            oExecInstance.POS = New Global.SolbeTra.net.azurewebsites.cydaro.pos
+            oExecInstance.POS = New Global.CFDI33.net.solberix.poscloud.pos
         Catch ex As Exception
 
         End Try
@@ -373,13 +373,13 @@ Public Class GalviRenToolsV20
 
         End Try
         Try
-            oExecInstance.SQLBuilder = New SQLiteBuilder
+            oExecInstance.SQLBuilder = New CFDI33.SQLiteBuilder
             ''Normal DllOnDemand y DllFromDatabase
         Catch ex As Exception
 
         End Try
         Try
-            oExecInstance.sq = New SQLiteBuilder
+            oExecInstance.sq = New CFDI33.SQLiteBuilder
             ''Normal DllOnDemand y DllFromDatabase
         Catch ex As Exception
 

@@ -26,8 +26,8 @@ Imports System.Web.Services.Protocols
 ''' emulation settings.
 ''' </summary>
 Public Class GlobalFunctions
-    Public Function ReportCloud() As ReportesCLOUDV20
-        Return New ReportesCLOUDV20
+    Public Function ReportCloud() As CFDI33.ReportesCLOUDV20
+        Return New CFDI33.ReportesCLOUDV20
     End Function
 
 

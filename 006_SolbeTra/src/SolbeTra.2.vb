@@ -26,12 +26,12 @@ Partial Public Class SolbeTra
 
 
     Public Function ColoniasDeCodigoPOSTAL(codigopostal As String) As String
-        Dim webneo As New net.azurewebsites.cydaro.pos
+        Dim webneo As New Global.CFDI33.net.solberix.poscloud.pos
         Return webneo.ColoniasDeCodigoPOSTAL(codigopostal)
     End Function
 
     Public Function latitudLongitud(codigopostal As String, SubLocality As String) As String
-        Dim webneo As New net.azurewebsites.cydaro.pos
+        Dim webneo As New Global.CFDI33.net.solberix.poscloud.pos
         Return webneo.latitudLongitud(codigopostal, SubLocality)
     End Function
 
@@ -46,7 +46,7 @@ Partial Public Class SolbeTra
             If AccessGranted = False Then
                 Return "No se iniciado su cuenta en la nube use el Metodo StartGalviRen"
             End If
-            Dim myweb As New com.solberix.wsCorreo
+            Dim myweb As New Global.CFDI33.com.solberix.wsCorreo
             If Not String.IsNullOrEmpty(Attach1) And Not String.IsNullOrEmpty(Attach2) Then
                 Return myweb.EnviaCorreoCuenta(m_rfc, fromAddressName, toAddress, toAddressName, Subject, body, "YOUR_MAIL_SERVICE_PASSWORD", IsHTML, System.IO.Path.GetFileName(Attach1), Convert.ToBase64String(System.IO.File.ReadAllBytes(Attach1)), Path.GetFileName(Attach2), Convert.ToBase64String(System.IO.File.ReadAllBytes(Attach2)))
             End If
@@ -153,7 +153,7 @@ Partial Public Class SolbeTra
         End If
 
         Try
-            Dim myweb As New net.azurewebsites.cydaro.pos
+            Dim myweb As New Global.CFDI33.net.solberix.poscloud.pos
             Dim data As Byte() = myweb.obtenerBytesFenriBex("upgrades", UpgradeGuid & ".upg")
 
             Dim myserv As New upgrades(m_rfc, UpgradeGuid, "")
@@ -197,11 +197,11 @@ Partial Public Class SolbeTra
         If key <> "YOUR_GLOBO_KEY" Then
             Return "Error en key"
         End If
-        Dim cydaro As New net.azurewebsites.cydaro.pos
+        Dim cydaro As New Global.CFDI33.net.solberix.poscloud.pos
         Return cydaro.nuevoUsuarioCydaRoGlobo(rfc, correo, usuario, nombre, password, telefono, iddispositivo, fechaAlta, sistema)
     End Function
     Public Function uuidPorSerieFolio(rfc As String, serie As String, nFolio As String) As String
-        Dim webcydaro As New net.azurewebsites.cydaro.pos
+        Dim webcydaro As New Global.CFDI33.net.solberix.poscloud.pos
         Return webcydaro.uuidPorSerieFolio(rfc, serie, nFolio.ToString)
     End Function
 
@@ -209,7 +209,7 @@ Partial Public Class SolbeTra
         Dim fol As New folios(rfc, serie)
         fol.obtenerFolio()
         Dim myFolio As Integer = Val2(fol.folio) + 1
-        Dim mywebPOS As New net.azurewebsites.cydaro.pos
+        Dim mywebPOS As New Global.CFDI33.net.solberix.poscloud.pos
         Dim respuesta As String
         While True
             respuesta = mywebPOS.uuidPorSerieFolio(rfc, serie, myFolio.ToString)

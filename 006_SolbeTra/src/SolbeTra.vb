@@ -5,16 +5,16 @@ Imports System.Math
 Imports ADOR.Recordset
 Imports ADOR
 
-Imports SolbeTra.net.azurewebsites.cydaro
+Imports CFDI33.net.solberix.poscloud
 Imports System.Security.Cryptography
 Imports System.Text
-Imports SolbeTra.net.solberix.mydata
+Imports CFDI33.SQLiteWeb
 Imports System.Runtime.InteropServices
 
 
 <ComClass(SolbeTra.ClassId, SolbeTra.InterfaceId, SolbeTra.EventsId)> _
     Partial Public Class SolbeTra
-    Public sb As New SQLiteBuilder
+    Public sb As New CFDI33.SQLiteBuilder
     Public cuentaCydaRo As String = ""
     Public MensajeError As String
     Dim m_almacen As Integer
