@@ -60,6 +60,17 @@ Public Class CFDI33Tests
     End Sub
 
     <Fact>
+    Public Sub ElComplementoDeConceptoEntraEnLaCadenaYSeRestaura()
+        Dim fe = Factura()
+        fe.creaAcreditacionIEPS10(fe.Comprobante.Conceptos(0), 695)
+        Assert.DoesNotContain("Error", fe.generaSello())
+        Assert.Contains("|1.0|695|", fe.StringCadenaOriginal)
+        Dim otra As New CFDI33.CFDI33(cer, key, Clave, trabajo, Programa())
+        Assert.Equal("Ok.", otra.restauraComprobante(fe.xmlMain))
+        Assert.Equal("acreditamientoIEPS", otra.Comprobante.Conceptos(0).ComplementoConcepto.Any(0).LocalName)
+    End Sub
+
+    <Fact>
     Public Sub LaCadenaOriginalConservaLosCaracteresDelXml()
         Dim fe = Factura("TORNILLO <3/8> & TUERCA")
         Dim cadena = fe.cadenaOriginal()

@@ -288,14 +288,14 @@ Partial Public Class CFDI33
         End If
         Dim serializer As New System.Xml.Serialization.XmlSerializer(AcreditamientoIEPS10.GetType())
 
-        ns.Add("acreditamiento", "http://www.sat.gob.mx/acreditamiento")
+        ns.Add("aieps", "http://www.sat.gob.mx/acreditamiento")
         serializer.Serialize(writer, AcreditamientoIEPS10, ns)
 
-        ' This strips the xmlns declaration for the acreditamiento prefix, so the element keeps
-        ' the "acreditamiento:" prefix but has no declaration of its own. The search text must
+        ' This strips the xmlns declaration for the aieps prefix, so the element keeps the
+        ' "aieps:" prefix, which salvaComprobante declares on the root. The search text must
         ' match the serializer's output exactly. If quoting or spacing differs, the declaration
         ' stays in.
-        xmlComplementoPago = writer.ToString().Replace("xmlns:acreditamiento=""http://www.sat.gob.mx/acreditamiento""", "")
+        xmlComplementoPago = writer.ToString().Replace("xmlns:aieps=""http://www.sat.gob.mx/acreditamiento""", "")
 
         Dim sr As StringReader = New StringReader(xmlComplementoPago)
         Dim reader As XmlTextReader = New XmlTextReader(sr)
