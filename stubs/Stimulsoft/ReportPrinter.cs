@@ -1,4 +1,5 @@
 // Part of the Stimulsoft Reports stand-in: prints the report content through a PrintDocument.
+using System;
 using System.Collections.Generic;
 using System.Drawing;
 using System.Drawing.Printing;
@@ -28,14 +29,18 @@ namespace Stimulsoft.Report {
                     document.BeginPrint += (s, e) => { next = 0; pending = null; };
                     document.PrintPage += (s, e) => {
                         Graphics g = e.Graphics;
-                        RectangleF area = e.MarginBounds;
+                        // Drawn in points: Mono places and sizes text wrongly in the default
+                        // Display unit, while measuring and drawing agree in points everywhere.
+                        g.PageUnit = GraphicsUnit.Point;
+                        Rectangle margins = e.MarginBounds; // hundredths of an inch
+                        RectangleF area = new RectangleF(margins.X * 0.72f, margins.Y * 0.72f, margins.Width * 0.72f, margins.Height * 0.72f);
                         float y = area.Top;
                         while (next < lines.Count) {
                             ReportLine line = lines[next];
                             Font font = line.Kind == ReportLineKind.Title ? title
                                 : line.Kind == ReportLineKind.Heading ? heading
                                 : line.Kind == ReportLineKind.Subheading ? subheading : body;
-                            float height = font.GetHeight(g);
+                            float height = Math.Max(font.GetHeight(g), g.MeasureString("Ag", font).Height);
                             if (pending == null) {
                                 pending = LineWrapper.Wrap(line.Text, area.Width, t => g.MeasureString(t, font).Width);
                                 if (line.Kind != ReportLineKind.Text && y > area.Top)
