@@ -5,15 +5,14 @@ using System.IO;
 using System.Runtime.InteropServices;
 using System.Security;
 using System.Security.Cryptography;
-using System.Text;
 using Org.BouncyCastle.Crypto;
 using Org.BouncyCastle.Crypto.Parameters;
 using Org.BouncyCastle.Security;
 
 namespace CryptoCFD {
     /// <summary>
-    /// Opens the private key of a SAT .key file: a PKCS#8 EncryptedPrivateKeyInfo (DER, or PEM
-    /// armoured) protected by a password. Both members return null when the password is wrong or
+    /// Opens the private key of a SAT .key file: a DER PKCS#8 EncryptedPrivateKeyInfo protected
+    /// by a password. Both members return null when the password is wrong or
     /// the data is not such a key.
     /// </summary>
     public class opensslkey {
@@ -23,7 +22,7 @@ namespace CryptoCFD {
         /// </summary>
         public static RSACryptoServiceProvider GetRSAFromFile(string filename, SecureString secpswd) {
             byte[] data = File.ReadAllBytes(filename);
-            return DecodeEncryptedPrivateKeyInfo(FromPem(data), secpswd);
+            return DecodeEncryptedPrivateKeyInfo(data, secpswd);
         }
 
         /// <summary>
@@ -62,37 +61,6 @@ namespace CryptoCFD {
             } finally {
                 if (ptr != IntPtr.Zero)
                     Marshal.ZeroFreeGlobalAllocUnicode(ptr);
-            }
-        }
-
-        /// <summary>Returns the DER inside a "-----BEGIN ...-----" armour, or the data as it is.</summary>
-        private static byte[] FromPem(byte[] data) {
-            string text;
-            try {
-                text = Encoding.ASCII.GetString(data);
-            } catch (Exception) {
-                return data;
-            }
-            int begin = text.IndexOf("-----BEGIN", StringComparison.Ordinal);
-            if (begin < 0)
-                return data;
-            int bodyStart = text.IndexOf('\n', begin);
-            int end = text.IndexOf("-----END", StringComparison.Ordinal);
-            if (bodyStart < 0 || end < bodyStart)
-                return data;
-            string body = text.Substring(bodyStart + 1, end - bodyStart - 1);
-            StringBuilder base64 = new StringBuilder();
-            foreach (string line in body.Split('\n')) {
-                string trimmed = line.Trim();
-                // Skips RFC 1421 header lines such as "Proc-Type: ..." if present.
-                if (trimmed.Length == 0 || trimmed.IndexOf(':') >= 0)
-                    continue;
-                base64.Append(trimmed);
-            }
-            try {
-                return Convert.FromBase64String(base64.ToString());
-            } catch (FormatException) {
-                return data;
             }
         }
     }

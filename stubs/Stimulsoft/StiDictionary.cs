@@ -2,18 +2,15 @@
 // collections); only the members the project calls.
 using System;
 using System.Collections.Generic;
-using System.Data;
 
 namespace Stimulsoft.Report.Dictionary {
     /// <summary>
-    /// The variables, data sources and relations of a report. Synchronize fills the data source and
-    /// relation lists from the data registered with StiReport.RegData.
+    /// The variables, data sources and relations of a report. The stand-in's output always lists
+    /// every table registered with StiReport.RegData, so the data sources and relations hold
+    /// nothing of their own.
     /// </summary>
     public class StiDictionary {
-        private readonly StiReport report;
-
-        internal StiDictionary(StiReport report) {
-            this.report = report;
+        internal StiDictionary() {
             DataSources = new StiDataSourcesCollection();
             Relations = new StiDataRelationsCollection();
             Variables = new StiVariablesCollection();
@@ -23,49 +20,20 @@ namespace Stimulsoft.Report.Dictionary {
         public StiDataRelationsCollection Relations { get; }
         public StiVariablesCollection Variables { get; }
 
-        /// <summary>
-        /// Adds a data source for every registered table and a relation for every relation of a
-        /// registered DataSet that the dictionary does not hold yet.
-        /// </summary>
+        /// <summary>Nothing to synchronize: the output reads the registered data directly.</summary>
         public void Synchronize() {
-            foreach (KeyValuePair<string, object> entry in report.DataStore) {
-                if (entry.Value is DataTable table) {
-                    DataSources.Include(table);
-                } else if (entry.Value is DataSet set) {
-                    foreach (DataTable t in set.Tables)
-                        DataSources.Include(t);
-                    foreach (DataRelation relation in set.Relations)
-                        Relations.Include(relation);
-                }
-            }
         }
     }
 
     /// <summary>The data sources of a dictionary.</summary>
     public class StiDataSourcesCollection {
-        private readonly List<DataTable> items = new List<DataTable>();
-
-        internal void Include(DataTable table) {
-            if (!items.Contains(table))
-                items.Add(table);
-        }
-
         public void Clear() {
-            items.Clear();
         }
     }
 
     /// <summary>The data relations of a dictionary.</summary>
     public class StiDataRelationsCollection {
-        private readonly List<DataRelation> items = new List<DataRelation>();
-
-        internal void Include(DataRelation relation) {
-            if (!items.Contains(relation))
-                items.Add(relation);
-        }
-
         public void Clear() {
-            items.Clear();
         }
     }
 

@@ -17,7 +17,7 @@ namespace Stimulsoft.Report {
         private string templateName = "";
 
         public StiReport() {
-            Dictionary = new StiDictionary(this);
+            Dictionary = new StiDictionary();
             ConvertNulls = true;
         }
 
@@ -46,16 +46,11 @@ namespace Stimulsoft.Report {
             }
         }
 
-        /// <summary>
-        /// Reads the template file. The variables and the registered data are kept, and the report
-        /// counts as neither compiled nor rendered.
-        /// </summary>
+        /// <summary>Reads the template file. The variables and the registered data are kept.</summary>
         public void Load(string path) {
             string text = File.ReadAllText(path, Encoding.UTF8);
             template = text;
             templateName = Path.GetFileName(path);
-            IsCompiled = false;
-            IsRendered = false;
         }
 
         /// <summary>Takes the template text, as Load does for a file.</summary>
@@ -64,8 +59,6 @@ namespace Stimulsoft.Report {
                 throw new ArgumentNullException(nameof(reportText));
             template = reportText;
             templateName = "(report loaded from a string)";
-            IsCompiled = false;
-            IsRendered = false;
         }
 
         /// <summary>The template text as last loaded; empty if none was.</summary>
@@ -90,27 +83,21 @@ namespace Stimulsoft.Report {
 
         /// <summary>Nothing to compile: the template is not interpreted.</summary>
         public void Compile() {
-            IsCompiled = true;
         }
 
-        /// <summary>Marks the report as rendered; the content is read when it is output.</summary>
+        /// <summary>Nothing to render ahead: the content is read when it is output.</summary>
         public void Render() {
-            if (!IsCompiled)
-                Compile();
-            IsRendered = true;
         }
 
-        /// <summary>Writes the report as a PDF file, rendering it first if needed.</summary>
+        /// <summary>Writes the report as a PDF file.</summary>
         public void ExportDocument(StiExportFormat exportFormat, string file) {
             if (exportFormat != StiExportFormat.Pdf)
                 throw new NotSupportedException("Only PDF export is supported.");
-            EnsureRendered();
             ReportPdf.Write(ReportContent.Build(this), file);
         }
 
         /// <summary>Shows the report's content in a window and waits until it is closed.</summary>
         public void Show() {
-            EnsureRendered();
             ReportWindow.ShowContent("Report - " + DisplayName, ReportContent.Build(this));
         }
 
@@ -124,22 +111,12 @@ namespace Stimulsoft.Report {
         /// when showPrintDialog is true (cancelling it prints nothing).
         /// </summary>
         public void Print(bool showPrintDialog, PrinterSettings printerSettings) {
-            EnsureRendered();
             ReportPrinter.Print(DisplayName, ReportContent.Build(this), showPrintDialog, printerSettings);
         }
 
         internal IList<KeyValuePair<string, object>> DataStore => dataStore.AsReadOnly();
 
         internal string DisplayName => templateName.Length > 0 ? templateName : "(no report loaded)";
-
-        internal bool IsCompiled { get; private set; }
-
-        internal bool IsRendered { get; private set; }
-
-        private void EnsureRendered() {
-            if (!IsRendered)
-                Render();
-        }
 
         private void Register(string name, object data) {
             if (name == null)
@@ -149,12 +126,10 @@ namespace Stimulsoft.Report {
             for (int i = 0; i < dataStore.Count; i++) {
                 if (string.Equals(dataStore[i].Key, name, StringComparison.OrdinalIgnoreCase)) {
                     dataStore[i] = new KeyValuePair<string, object>(name, data);
-                    IsRendered = false;
                     return;
                 }
             }
             dataStore.Add(new KeyValuePair<string, object>(name, data));
-            IsRendered = false;
         }
     }
 }
