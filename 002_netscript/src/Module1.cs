@@ -57,15 +57,15 @@ namespace netscript
                                                "", // Declaracion
                                                "", // Objeto
                                                DateAndTime.Now,
-                                               XMLCloudDLL: XMLCloudDLL,
-                                               Key: "",
-                                               PLSQL: "", //Seleccion
-                                               RutaPrg: ln_directorio,
-                                               DirectoryReference: Referencias,
-                                               useRelativeReferences: true,
-                                               Namespace: Namespace,
-                                               Args: null,
-                                               Argumento: comando_linea[1]
+                                               XMLCloudDLL,
+                                               "",
+                                               "", //Seleccion
+                                               ln_directorio,
+                                               Referencias,
+                                               true,
+                                               Namespace,
+                                               null,
+                                               comando_linea[1]
                                                ));
             }
         }

@@ -358,7 +358,7 @@ Public Class Facturas33 : Inherits TableEntity
             Using reader = New StringReader(token)
                 ret = New TableContinuationToken()
 
-                Using xmlReader = XmlReader.Create(reader)
+                Using xmlReader = System.Xml.XmlReader.Create(reader)
                     ret.ReadXml(xmlReader)
                 End Using
             End Using

@@ -154,7 +154,7 @@ Public Class Facturasporfecha
 
         Dim tableClient = storageAccount.CreateCloudTableClient
         Table = tableClient.GetTableReference("facturasporfecha")
-        Dim query = New TableQuery(Of Facturasporfecha).Where(filtro)
+        Dim query = New TableQuery(Of Facturasporfecha)().Where(filtro)
         Dim x As Integer = 0
 
         Dim xmlfact As String = ""
@@ -216,7 +216,7 @@ Public Class Facturasporfecha
 
         Dim tableClient = storageAccount.CreateCloudTableClient
         Table = tableClient.GetTableReference("facturasporfecha")
-        Dim query = New TableQuery(Of Facturasporfecha).Where(filtro)
+        Dim query = New TableQuery(Of Facturasporfecha)().Where(filtro)
         Dim x As Integer = 0
 
         Dim xmlfact As String = ""
@@ -270,7 +270,7 @@ Public Class Facturasporfecha
 
         Dim tableClient = storageAccount.CreateCloudTableClient
         Table = tableClient.GetTableReference("CancelacionesNew")
-        Dim query = New TableQuery(Of Facturasporfecha).Where(filtro)
+        Dim query = New TableQuery(Of Facturasporfecha)().Where(filtro)
         Dim x As Integer = 0
 
         Dim xmlfact As String = ""
@@ -349,7 +349,7 @@ Public Class Facturasporfecha
 
         Dim tableClient = storageAccount.CreateCloudTableClient
         Table = tableClient.GetTableReference("facturasporfecha")
-        Dim query = New TableQuery(Of Facturasporfecha).Where(filtro)
+        Dim query = New TableQuery(Of Facturasporfecha)().Where(filtro)
         Dim x As Integer = 0
 
         Dim xmlfact As String = ""

@@ -1,3 +1,4 @@
+Imports CFDI33
 Imports System.Text
 Imports System.Collections.ObjectModel
 Imports Microsoft.VisualBasic

@@ -24,7 +24,7 @@ Public Class Receptores
         ' within one RFC partition. Every construction makes a new RowKey, so the same UUID
         ' built twice gives two rows.
         RowKey = Date.UtcNow.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & UUID
-        Dim connectionString As String = gf.keyString(RFC)
+        Dim connectionString As String = gf.keyString(RFC, "YOUR_KEY", "zaldatra")
         storageAccount = Microsoft.WindowsAzure.Storage.CloudStorageAccount.Parse(connectionString)
         tableClient = storageAccount.CreateCloudTableClient()
         Table = tableClient.GetTableReference("ReceptoresNew")

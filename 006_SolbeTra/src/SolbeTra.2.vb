@@ -454,6 +454,20 @@ Partial Public Class SolbeTra
         End Try
     End Function
 
+    ''' <summary>Saves the session parameters to AppPath/configuracion/galviren.xml, the file deleteParametersFile removes.</summary>
+    Public Function salvaParametros(ByVal AppPath As String) As String
+        Try
+            Dim path As String = System.IO.Path.Combine(AppPath, "configuracion", "galviren.xml")
+            System.IO.Directory.CreateDirectory(System.IO.Path.GetDirectoryName(path))
+            Dim x As New XElement("galviren", New XElement("cuenta", getAccount), New XElement("usuario", m_usuario), New XElement("rfc", m_rfc),
+                                  New XElement("url", m_url), New XElement("machineId", m_machineId), New XElement("machineName", m_machineName))
+            x.Save(path)
+            Return "Ok."
+        Catch ex As Exception
+            Return "Error: " & ex.Message
+        End Try
+    End Function
+
     Public Function reporteConexion(ByVal code As String, iddispositivo As String, ByVal lastConexion As String) As String
         Try
             Dim myin As New licenciassolberix(getAccount, iddispositivo.Trim.ToUpper & "-" & code.Trim.ToUpper, "")

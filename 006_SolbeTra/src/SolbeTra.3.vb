@@ -497,7 +497,7 @@ Partial Public Class SolbeTra
 
     Function deleteParametersFile() As String
         Try
-            Dim path As String = AppPath & "\configuracion\galviren.xml"
+            Dim path As String = System.IO.Path.Combine(AppPath, "configuracion", "galviren.xml")
             If File.Exists(path) Then
                 File.Delete(path)
             End If

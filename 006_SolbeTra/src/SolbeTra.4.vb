@@ -16,7 +16,41 @@ Partial Public Class SolbeTra
         Private Table As CloudTable
         Private tableClient As CloudTableClient
         Public ContinuationTocken As TableContinuationToken
-
+        Public Mensaje As String
+        Public Property name As String
+        Public Sub New(Account As String, IdFenriBex As String, name As String)
+            Me.New()
+            Me.PartitionKey = Account
+            Me.RowKey = IdFenriBex
+            Me.name = name
+            Table = tableClient.GetTableReference("mycopylicences")
+            Table.CreateIfNotExists()
+        End Sub
+        Public Sub New()
+            storageAccount = CloudStorageAccount.Parse("DefaultEndpointsProtocol=https;AccountName=YOUR_ACCOUNT_NAME;AccountKey=YOUR_ACCOUNT_KEY")
+            tableClient = storageAccount.CreateCloudTableClient()
+            ContinuationTocken = Nothing
+        End Sub
+        Public Sub obtenerLicencia()
+            Dim retrievedResult As TableResult = Table.Execute(TableOperation.Retrieve(Of MyCopyLicences)(Me.PartitionKey, Me.RowKey))
+            If Not retrievedResult.Result Is Nothing Then
+                Me.name = CType(retrievedResult.Result, MyCopyLicences).name
+                Mensaje = "Ok."
+            Else
+                Mensaje = "No se encontro licencia"
+            End If
+        End Sub
+        Public Sub insertar()
+            Table.Execute(TableOperation.Insert(Me))
+        End Sub
+        Public Sub update()
+            Me.ETag = "*"
+            Table.Execute(TableOperation.Replace(Me))
+        End Sub
+        Public Sub delete()
+            Me.ETag = "*"
+            Table.Execute(TableOperation.Delete(Me))
+        End Sub
 
         Public Sub insertOrUpdate()
             Table = tableClient.GetTableReference("mycopylicences")

@@ -27,8 +27,6 @@ Partial Public Class SolbeTra
         Private Table As CloudTable
         Private tableClient As CloudTableClient
 
-        Public Property status As String
-
     End Class
     Private Class storageTool
 

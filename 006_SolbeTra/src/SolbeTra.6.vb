@@ -303,7 +303,6 @@ Partial Public Class SolbeTra
     Partial Private Class storageKeys
         Inherits TableEntity
 
-        Public Property storageKey As String
         Public Mensaje As String
         Public ContinuationTocken As TableContinuationToken
         Private Table As CloudTable
@@ -312,3 +311,7 @@ Partial Public Class SolbeTra
     End Class
 
 End Class
+
+''' <summary>The class interface that Implements _SolbeTra names; COM clients reach the members through the ComClass.</summary>
+Public Interface _SolbeTra
+End Interface

@@ -137,8 +137,8 @@ Imports System.Runtime.InteropServices
                 End If
 
 
-                Dim l As licencias
-                l = New licencias(cuentacorreo)
+                Dim l As mensajesxml.licencias
+                l = New mensajesxml.licencias(cuentacorreo)
                 l.obtenerLicencia()
                 If l.Mensaje <> "Ok." Then
                     MensajeError = l.Mensaje
@@ -173,9 +173,9 @@ Imports System.Runtime.InteropServices
                 Exit Sub
             End If
 
-            Dim p As pos
+            Dim p As CFDI33.net.solberix.poscloud.pos
             Dim rs As String
-            p = New pos
+            p = New CFDI33.net.solberix.poscloud.pos
             rs = p.validaUsuarioCydaRo(m_usuario, m_password)
             If rs.Substring(0, 3) = "Ok." Then
                 m_rfc = rs.Substring(3)
@@ -190,8 +190,8 @@ Imports System.Runtime.InteropServices
 
             'valida licencia
 
-            Dim l1 As licencias
-            l1 = New licencias(rfc.ToUpper)
+            Dim l1 As mensajesxml.licencias
+            l1 = New mensajesxml.licencias(rfc.ToUpper)
             l1.obtenerLicencia()
             If l1.Mensaje <> "Ok." Then
                 MensajeError = l1.Mensaje
@@ -488,8 +488,8 @@ Imports System.Runtime.InteropServices
         Dim s As String = ""
         Try
 
-            Dim p As pos
-            p = New pos
+            Dim p As CFDI33.net.solberix.poscloud.pos
+            p = New CFDI33.net.solberix.poscloud.pos
             s = p.obtenerDispositivo(m_rfc, idDispositivo)
             Dim sdispositivos As String()
             sdispositivos = s.Split(":"c)
@@ -504,8 +504,8 @@ Imports System.Runtime.InteropServices
         Return m_almacen
     End Function
     Function validaUsuarioCydaRo(Usaurio As String, Password As String) As String
-        Dim p As pos
-        p = New pos
+        Dim p As CFDI33.net.solberix.poscloud.pos
+        p = New CFDI33.net.solberix.poscloud.pos
         Return p.validaUsuarioCydaRo(Usaurio, Password)
 
     End Function
@@ -528,8 +528,8 @@ Imports System.Runtime.InteropServices
 
     End Sub
     Function insertaDispositivo(rfc As String, Concentrador As String, Nombre As String, Tipo As String, almacen As String, Descuento As String, SQlString As String) As String
-        Dim p As pos
-        p = New pos
+        Dim p As CFDI33.net.solberix.poscloud.pos
+        p = New CFDI33.net.solberix.poscloud.pos
         Return p.insertaDispositivos(rfc, Concentrador, Nombre, Tipo, almacen, CInt(Descuento), SQlString)
     End Function
 
@@ -564,8 +564,8 @@ Imports System.Runtime.InteropServices
         End Try
     End Function
     Function obtenerDispostivo(rfc As String, dispositivo As String) As String
-        Dim p As pos
-        p = New pos
+        Dim p As CFDI33.net.solberix.poscloud.pos
+        p = New CFDI33.net.solberix.poscloud.pos
         Return p.obtenerDispositivo(rfc, dispositivo)
     End Function
     Function salvaformato(fileName) As String

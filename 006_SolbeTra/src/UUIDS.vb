@@ -319,7 +319,7 @@ Public Class UUIDS
         Dim serializedToken As String = Nothing
         If token IsNot Nothing Then
             Using serializer As New StringWriter()
-                Using xmlWriter = XmlWriter.Create(serializer)
+                Using xmlWriter = System.Xml.XmlWriter.Create(serializer)
                     token.WriteXml(xmlWriter)
                 End Using
                 serializedToken = serializer.ToString()
@@ -332,7 +332,7 @@ Public Class UUIDS
         If Not String.IsNullOrWhiteSpace(token) Then
             Using serializer As New StringReader(token)
                 deserializedToken = New TableContinuationToken()
-                Using xmlReader = XmlReader.Create(serializer)
+                Using xmlReader = System.Xml.XmlReader.Create(serializer)
                     deserializedToken.ReadXml(xmlReader)
                 End Using
             End Using

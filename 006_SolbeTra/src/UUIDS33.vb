@@ -262,7 +262,7 @@ Public Class UUIDS33 : Inherits TableEntity
         Dim serializedToken As String = Nothing
         If token IsNot Nothing Then
             Using ms As New StringWriter
-                Using xmlWriter = XmlWriter.Create(ms)
+                Using xmlWriter = System.Xml.XmlWriter.Create(ms)
                     token.WriteXml(xmlWriter)
                 End Using
                 serializedToken = ms.ToString()
@@ -276,7 +276,7 @@ Public Class UUIDS33 : Inherits TableEntity
         If Not String.IsNullOrWhiteSpace(token) Then
             Using ms As New StringReader(token)
                 deserializedToken = New TableContinuationToken()
-                Using xmlReader = XmlReader.Create(ms)
+                Using xmlReader = System.Xml.XmlReader.Create(ms)
                     deserializedToken.ReadXml(xmlReader)
                 End Using
             End Using

@@ -112,7 +112,7 @@ Public Class VentasDescarga : Inherits TableEntity
         Dim serializedToken As String = Nothing
         If token IsNot Nothing Then
             Using ms As New StringWriter
-                Using xmlWriter = XmlWriter.Create(ms)
+                Using xmlWriter = System.Xml.XmlWriter.Create(ms)
                     token.WriteXml(xmlWriter)
                 End Using
                 serializedToken = ms.ToString()
@@ -126,7 +126,7 @@ Public Class VentasDescarga : Inherits TableEntity
         If Not String.IsNullOrWhiteSpace(token) Then
             Using ms As New StringReader(token)
                 deserializedToken = New TableContinuationToken()
-                Using xmlReader = XmlReader.Create(ms)
+                Using xmlReader = System.Xml.XmlReader.Create(ms)
                     deserializedToken.ReadXml(xmlReader)
                 End Using
             End Using

@@ -177,12 +177,12 @@ Public Class resultados
         Dim RetrieveOperation As TableOperation = TableOperation.Retrieve(Of resultados)(PartitionKey, RowKey)
         Dim Resultado As TableResult = Table.Execute(RetrieveOperation)
         If Resultado.Result IsNot Nothing Then
-            texto = DirectCast(Resultado.Result, SolbeTra.resultados).texto
-            texto2 = DirectCast(Resultado.Result, SolbeTra.resultados).texto2
-            texto3 = DirectCast(Resultado.Result, SolbeTra.resultados).texto3
-            pagado = DirectCast(Resultado.Result, SolbeTra.resultados).pagado
-            cuenta = DirectCast(Resultado.Result, SolbeTra.resultados).cuenta
-            valides = DirectCast(Resultado.Result, SolbeTra.resultados).valides
+            texto = DirectCast(Resultado.Result, resultados).texto
+            texto2 = DirectCast(Resultado.Result, resultados).texto2
+            texto3 = DirectCast(Resultado.Result, resultados).texto3
+            pagado = DirectCast(Resultado.Result, resultados).pagado
+            cuenta = DirectCast(Resultado.Result, resultados).cuenta
+            valides = DirectCast(Resultado.Result, resultados).valides
             Mensaje = "Ok."
         Else
             Mensaje = "No se encontro cliente: " + PartitionKey + "--" + RowKey
@@ -257,8 +257,8 @@ Public Class busquedasUsuario
         Dim RetrieveOperation As TableOperation = TableOperation.Retrieve(Of busquedasUsuario)(PartitionKey, RowKey)
         Dim Resultado As TableResult = Table.Execute(RetrieveOperation)
         If Resultado.Result IsNot Nothing Then
-            busqueda = DirectCast(Resultado.Result, SolbeTra.busquedasUsuario).busqueda
-            encontrado = DirectCast(Resultado.Result, SolbeTra.busquedasUsuario).encontrado
+            busqueda = DirectCast(Resultado.Result, busquedasUsuario).busqueda
+            encontrado = DirectCast(Resultado.Result, busquedasUsuario).encontrado
             Mensaje = "Ok."
         Else
             Mensaje = "No se encontro busquedasUsuario: " + PartitionKey + "--" + RowKey

@@ -54,7 +54,7 @@ Public Class downloadPedidos
     End Sub
     Public Function obtenerPedidos(ByVal filtro As String) As List(Of downloadPedidos)
         Dim tableClient As CloudTableClient = storageAccount.CreateCloudTableClient()
-        Dim query As TableQuery(Of downloadPedidos) = New TableQuery(Of downloadPedidos).Where(filtro)
+        Dim query As TableQuery(Of downloadPedidos) = New TableQuery(Of downloadPedidos)().Where(filtro)
         Table = tableClient.GetTableReference("downloadpedidos")
         Dim page As Integer = 0
         Dim conts As String = ""

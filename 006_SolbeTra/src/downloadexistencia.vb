@@ -45,7 +45,7 @@ Public Class downloadexistencia
         End If
         Dim tableClient As CloudTableClient = storageAccount.CreateCloudTableClient()
         Dim filtro As String = "PartitionKey eq '" & galviren.getAccount & "' and RowKey gt '" & Replace(sTimeStamp, "'", "''") & "'"
-        Dim query As TableQuery(Of downloadexistencia) = New TableQuery(Of downloadexistencia).Where(filtro)
+        Dim query As TableQuery(Of downloadexistencia) = New TableQuery(Of downloadexistencia)().Where(filtro)
         Table = tableClient.GetTableReference("downloadexistencia")
         Dim page As Integer = 0
         Dim conts As String = ""

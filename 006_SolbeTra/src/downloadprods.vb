@@ -47,7 +47,7 @@ Public Class downloadprods
         End If
         Dim tableClient As CloudTableClient = storageAccount.CreateCloudTableClient()
         Dim filtro As String = "PartitionKey eq '" & galviren.getAccount & "' and RowKey gt '" & Replace(sTimeStamp, "'", "''") & "'"
-        Dim query As TableQuery(Of downloadprods) = New TableQuery(Of downloadprods).Where(filtro)
+        Dim query As TableQuery(Of downloadprods) = New TableQuery(Of downloadprods)().Where(filtro)
         Table = tableClient.GetTableReference("downloadprods")
         Dim page As Integer = 0
         Dim conts As String = ""

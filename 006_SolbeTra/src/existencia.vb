@@ -92,7 +92,7 @@ Public Class existencia
             End If
 
         End If
-        Dim query As TableQuery(Of existencia) = New TableQuery(Of existencia).Where(filtro2)
+        Dim query As TableQuery(Of existencia) = New TableQuery(Of existencia)().Where(filtro2)
         Table = tableClient.GetTableReference("existencia")
         Dim page As Integer = 0
         Dim conts As String = ""

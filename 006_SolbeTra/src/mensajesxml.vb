@@ -12,7 +12,7 @@ Public Class mensajesxml
     Dim tableClient As CloudTableClient
     Dim guid As String
     Public xmlData As String
-    Private Class licencias
+    Friend Class licencias
         Inherits TableEntity
         Dim storageAccount As CloudStorageAccount
         Public Property fechaInicioDeLicencia As String

@@ -107,7 +107,7 @@ Public Class tabla
         Dim tokenString As String = Nothing
         If token IsNot Nothing Then
             Using stringWriter = New StringWriter()
-                Using xmlWriter = XmlWriter.Create(stringWriter)
+                Using xmlWriter = System.Xml.XmlWriter.Create(stringWriter)
                     token.WriteXml(xmlWriter)
                 End Using
                 tokenString = stringWriter.ToString()
@@ -121,7 +121,7 @@ Public Class tabla
         If Not String.IsNullOrWhiteSpace(token) Then
             Using stringReader = New StringReader(token)
                 tableContinuationToken = New TableContinuationToken()
-                Using xmlReader = XmlReader.Create(stringReader)
+                Using xmlReader = System.Xml.XmlReader.Create(stringReader)
                     tableContinuationToken.ReadXml(xmlReader)
                 End Using
             End Using

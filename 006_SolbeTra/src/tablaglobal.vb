@@ -105,7 +105,7 @@ Public Class tablaGlobal
         Dim tokenString As String = Nothing
         If token IsNot Nothing Then
             Using stringWriter = New StringWriter()
-                Using xmlWriter = XmlWriter.Create(stringWriter)
+                Using xmlWriter = System.Xml.XmlWriter.Create(stringWriter)
                     token.WriteXml(xmlWriter)
                 End Using
                 tokenString = stringWriter.ToString()
@@ -118,7 +118,7 @@ Public Class tablaGlobal
         If Not String.IsNullOrWhiteSpace(token) Then
             Using stringReader = New StringReader(token)
                 tableContinuationToken = New TableContinuationToken()
-                Using xmlReader = XmlReader.Create(stringReader)
+                Using xmlReader = System.Xml.XmlReader.Create(stringReader)
                     tableContinuationToken.ReadXml(xmlReader)
                 End Using
             End Using

@@ -1,4 +1,5 @@
 Imports System
+Imports Microsoft.AspNet.SignalR.Client
 
 
 #Region "SIGNALR"

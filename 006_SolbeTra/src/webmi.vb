@@ -1,3 +1,4 @@
+Imports CFDI33
 Imports Cassandra
 Imports System.Data.SqlClient
 Imports Newtonsoft.Json
@@ -37,7 +38,7 @@ Public Class webmi
                 Dim serversSplit As String() = server.Split(",")
                 For Each serverItem As String In serversSplit
                     Dim serverLine As String() = serverItem.Split(":")
-                    Dim ips() As Net.IPAddress
+                    Dim ips() As System.Net.IPAddress
                     Try
                         ips = System.Net.Dns.GetHostAddresses(serverLine(0).Trim())
                     Catch ex As Exception
@@ -75,7 +76,7 @@ Public Class webmi
             Dim serversSplit As String() = server.Split(",")
             For Each serverItem As String In serversSplit
                 Dim serverLine As String() = serverItem.Split(":")
-                Dim ips() As Net.IPAddress
+                Dim ips() As System.Net.IPAddress
                 Try
                     ips = System.Net.Dns.GetHostAddresses(serverLine(0).Trim())
                 Catch ex As Exception
@@ -103,18 +104,18 @@ Public Class webmi
         End Try
     End Function
 
-    Public Shared Function CreateIPEndPoint(ByVal endPoint As String) As Net.IPEndPoint
+    Public Shared Function CreateIPEndPoint(ByVal endPoint As String) As System.Net.IPEndPoint
         Dim ep() As String = endPoint.Split(":")
         If ep.Length < 2 Then
             Throw New FormatException("Invalid endpoint format")
         End If
-        Dim ip As Net.IPAddress
+        Dim ip As System.Net.IPAddress
         If ep.Length > 2 Then
-            If Not Net.IPAddress.TryParse(String.Join(":", ep, 0, ep.Length - 1), ip) Then
+            If Not System.Net.IPAddress.TryParse(String.Join(":", ep, 0, ep.Length - 1), ip) Then
                 Throw New FormatException("Invalid ip-adress")
             End If
         Else
-            If Not Net.IPAddress.TryParse(ep(0), ip) Then
+            If Not System.Net.IPAddress.TryParse(ep(0), ip) Then
                 Throw New FormatException("Invalid ip-adress")
             End If
         End If
@@ -122,7 +123,7 @@ Public Class webmi
         If Not Integer.TryParse(ep(ep.Length - 1), NumberStyles.None, NumberFormatInfo.CurrentInfo, port) Then
             Throw New FormatException("Invalid port")
         End If
-        Return New Net.IPEndPoint(ip, port)
+        Return New System.Net.IPEndPoint(ip, port)
     End Function
 
     Public Sub closeConnection()

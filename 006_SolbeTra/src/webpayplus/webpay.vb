@@ -96,7 +96,7 @@ Namespace webpayplus
             sQuery.AppendLine("<datos_adicionales>")
             ' Each fragment goes on its own line in the order added. An empty list leaves an empty
             ' datos_adicionales element.
-            For Each data In addData
+            For Each data As String In addData
                 sQuery.AppendLine(data)
             Next
             sQuery.AppendLine("</datos_adicionales>")
