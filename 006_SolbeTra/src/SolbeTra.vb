@@ -518,7 +518,7 @@ Imports System.Runtime.InteropServices
 
 
         Dim RunWith As ProcessStartInfo = New ProcessStartInfo
-        RunWith.FileName = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location) & "\meeditor.exe"
+        RunWith.FileName = System.IO.Path.Combine(System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location), "meeditor.exe")
         RunWith.Arguments = s
         RunWith.UseShellExecute = False
         RunWith.RedirectStandardOutput = False
