@@ -59,10 +59,15 @@ Public Class MyInteropTests
     End Sub
 
     <Fact>
-    Public Sub SinCuentaNoIniciaSesion()
+    Public Sub SinCuentaNoIniciaSesionYBorraLosParametros()
         Dim c As New MyInterop.FenriBexComm
+        c.AppPath = Carpeta()
+        Dim xml As String = Path.Combine(c.AppPath, "configuracion", "galviren.xml")
+        Directory.CreateDirectory(Path.GetDirectoryName(xml))
+        File.WriteAllText(xml, "<galviren/>")
         Assert.Equal("Error: No se han capturado los datos de cuenta de cydaro", c.startGalviRen())
         Assert.False(c.IsGalviRenActive)
+        Assert.False(File.Exists(xml))
     End Sub
 
     <Fact>
@@ -73,6 +78,22 @@ Public Class MyInteropTests
         Dim f As meeditor.frmEditor = Application.OpenForms.OfType(Of meeditor.frmEditor)().Single()
         Assert.Equal("ventas", f.Controls("txtClave").Text)
         Assert.Equal(c.AppPath, f.AppPath)
+        f.Close()
+    End Sub
+
+    <Fact>
+    Public Sub ServiciosGuardaElProcesoDelEditor()
+        Dim f As New meeditor.frmEditor(" ventas ", "u1", "caja1", Carpeta(), "Data Source=(localdb)\solberix;Integrated Security=SSPI;", New SolbeTra.SolbeTra, Nothing)
+        f.Controls("txtDescripcion").Text = "Cierre"
+        Dim s As New meeditor.frmServicios(f)
+        s.Show()
+        CType(s.Controls.Find("cmdAceptar", True)(0), Button).PerformClick()
+        Dim r As DataRow = s.sqlite.SQLTable("SELECT * FROM services").Rows(0)
+        Assert.Equal("VENTAS", r("processname"))
+        Assert.Equal("CIERRE", r("name"))
+        ' A local instance is moved to the shared one with a SQL login.
+        Assert.StartsWith("data source=(localdb)\.\SolbeRixShare;integrated security=false;", r("conection"))
+        s.Close()
         f.Close()
     End Sub
 

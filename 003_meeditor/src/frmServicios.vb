@@ -68,6 +68,7 @@ Public Class frmServicios
         sqlite.SQLExec("CREATE DATABASE solberixservice;")
         sqlite.SQLExec("CREATE TABLE solberixservice.dbo.connections (nombre NVARCHAR(50), conection NVARCHAR(250), processname NVARCHAR(50));")
         sqlite.SQLExec("CREATE UNIQUE INDEX connections_nombre ON solberixservice.dbo.connections (processname);")
+        sqlite.SQLExec("CREATE TABLE IF NOT EXISTS services (processname TEXT PRIMARY KEY, name TEXT, conection TEXT, apppath TEXT, period TEXT);")
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
@@ -83,7 +84,8 @@ Public Class frmServicios
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles Button2.Click
         Dim p As New frmPeriodo(Me)
-        p.ShowDialog()
+        ' frmPeriodo closes itself in its constructor when no row is selected.
+        If Not p.IsDisposed Then p.ShowDialog()
         actualizaGrid()
     End Sub
 End Class

@@ -495,6 +495,7 @@ Partial Public Class FenriBexComm
 
             ' Each start replaces the previous SolbeTra instance.
             galviren = New SolbeTra.SolbeTra
+            galviren.AppPath = AppPath
             galviren.deleteParametersFile()
 
             If String.IsNullOrEmpty(Me.m_cydaroaccount) Then
