@@ -17,7 +17,7 @@ Public Class asociaciones
     Public Sub New(RFC As String)
         MyBase.PartitionKey = RFC
         MyBase.RowKey = System.Guid.NewGuid.ToString
-        Dim key As String = keyString(RFC, "<key-seed>", "ventas0")
+        Dim key As String = keyString(RFC, "3284388892433223434", "ventas0")
         storageAccount = CloudStorageAccount.Parse(key)
         tableClient = storageAccount.CreateCloudTableClient()
         Table = tableClient.GetTableReference("asociaciones")

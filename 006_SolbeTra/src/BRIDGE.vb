@@ -19,7 +19,7 @@ Public Class bridge
         Me.galviren = galviren
         MyBase.PartitionKey = RFC
         MyBase.RowKey = MessageKey
-        Dim key As String = keyString(RFC.Trim.ToUpper, "<key-seed>", "zaldatra")
+        Dim key As String = keyString(RFC.Trim.ToUpper, "3284388892433223434", "zaldatra")
         storageAccount = CloudStorageAccount.Parse(key)
         tableClient = storageAccount.CreateCloudTableClient()
         Table = tableClient.GetTableReference("bridge")

@@ -24,7 +24,7 @@ Public Class Cancelaciones32
     ''' </summary>
     Public Sub New(ByVal rfc As String)
         ContinuationTocken = Nothing
-        Dim sql = gf.keyString(rfc.Trim.ToUpper, "KEY_PLACEHOLDER", "SALT_PLACEHOLDER")
+        Dim sql = gf.keyString(rfc.Trim.ToUpper, "3284388892433223434", "zaldatra")
         storageAccount = CloudStorageAccount.Parse(sql)
         tableClient = storageAccount.CreateCloudTableClient()
     End Sub
@@ -63,7 +63,7 @@ Public Class Cancelaciones33
 
     Public Sub New(ByVal rfc As String)
         ContinuationTocken = Nothing
-        Dim sql = gf.keyString(rfc.Trim.ToUpper, "KEY_PLACEHOLDER", "SALT_PLACEHOLDER")
+        Dim sql = gf.keyString(rfc.Trim.ToUpper, "3284388892433223434", "zaldatra")
         storageAccount = CloudStorageAccount.Parse(sql)
         tableClient = storageAccount.CreateCloudTableClient()
     End Sub

@@ -44,7 +44,7 @@ Public Class Facturas
         Me.PartitionKey = RFC
         Me.RowKey = UUID
         Dim Cnx As String
-        Cnx = gf.keyString(RFC, "KEY_PLACEHOLDER", "zaldatra")
+        Cnx = gf.keyString(RFC, "3284388892433223434", "zaldatra")
         storageAccount = CloudStorageAccount.Parse(Cnx)
         tableClient = storageAccount.CreateCloudTableClient()
         Table = tableClient.GetTableReference("FacturasNew")
@@ -59,7 +59,7 @@ Public Class Facturas
         Me.PartitionKey = RFC
         Me.RowKey = MyTimeStamp + UUID
         Dim Cnx As String
-        Cnx = gf.keyString(RFC, "KEY_PLACEHOLDER", "zaldatra")
+        Cnx = gf.keyString(RFC, "3284388892433223434", "zaldatra")
         storageAccount = CloudStorageAccount.Parse(Cnx)
         tableClient = storageAccount.CreateCloudTableClient()
         Table = tableClient.GetTableReference("FacturasNew")
@@ -377,7 +377,7 @@ Public Class Facturas
         Dim deserializedToken As TableContinuationToken = Nothing
 
         If Not String.IsNullOrWhiteSpace(token) Then
-            Using sr As New StringReader(token)
+            Using sr As New StringReader(System.Text.Encoding.UTF8.GetString(Convert.FromBase64String(token)))
                 deserializedToken = New TableContinuationToken()
                 Using reader = XmlReader.Create(sr)
                     deserializedToken.ReadXml(reader)

@@ -43,7 +43,7 @@ Public Class Facturas33 : Inherits TableEntity
         ' Initialize the storage connection 
         Me.PartitionKey = RFC
         Me.RowKey = UUID
-        Dim ConnectionString = gf.keyString(RFC, "YOUR_KEY", "zaldatra")
+        Dim ConnectionString = gf.keyString(RFC, "3284388892433223434", "zaldatra")
         storageAccount = CloudStorageAccount.Parse(ConnectionString)
         'table initialization
         tableClient = storageAccount.CreateCloudTableClient()
@@ -59,7 +59,7 @@ Public Class Facturas33 : Inherits TableEntity
         ' Rows in a partition sort by this string character by character, so timestamps sort in
         ' time order only if they all have the same width.
         Me.RowKey = MyTimeStamp + UUID
-        Dim ConnectionString = gf.keyString(RFC, "YOUR_KEY", "zaldatra")
+        Dim ConnectionString = gf.keyString(RFC, "3284388892433223434", "zaldatra")
         storageAccount = CloudStorageAccount.Parse(ConnectionString)
         'table initialization
         tableClient = storageAccount.CreateCloudTableClient()
@@ -355,7 +355,7 @@ Public Class Facturas33 : Inherits TableEntity
         ' A blank or whitespace string gives Nothing, which means the first page. Malformed XML
         ' throws XmlException.
         If Not String.IsNullOrWhiteSpace(token) Then
-            Using reader = New StringReader(token)
+            Using reader = New StringReader(System.Text.Encoding.UTF8.GetString(Convert.FromBase64String(token)))
                 ret = New TableContinuationToken()
 
                 Using xmlReader = System.Xml.XmlReader.Create(reader)

@@ -37,7 +37,7 @@ Public Class FacturasNew
         Me.RowKeyBase = Me.RowKey
         mUuid = UUID
         mRfc = RFC
-        Dim cadena As String = keyString(RFC, "YOUR_SECRET_KEY", "zaldatra")
+        Dim cadena As String = keyString(RFC, "3284388892433223434", "zaldatra")
         storageAccount = CloudStorageAccount.Parse(cadena)
         tableClient = storageAccount.CreateCloudTableClient()
         Table = tableClient.GetTableReference("FacturasNew")
@@ -46,7 +46,7 @@ Public Class FacturasNew
     Public Sub New(ByVal RFC As String, ByVal UUID As String, ByVal MyTimeStamp As String)
         Me.PartitionKey = RFC
         Me.RowKey = MyTimeStamp & UUID
-        Dim cadena As String = keyString(RFC, "YOUR_SECRET_KEY", "zaldatra")
+        Dim cadena As String = keyString(RFC, "3284388892433223434", "zaldatra")
         storageAccount = CloudStorageAccount.Parse(cadena)
         tableClient = storageAccount.CreateCloudTableClient()
         Table = tableClient.GetTableReference("FacturasNew")
@@ -386,7 +386,7 @@ Public Class FacturasNew
     Public Shared Function DeserializeToken(ByVal token As String) As TableContinuationToken
         Dim deserializedToken As TableContinuationToken = Nothing
         If Not String.IsNullOrWhiteSpace(token) Then
-            Using ms As New StringReader(token)
+            Using ms As New StringReader(System.Text.Encoding.UTF8.GetString(Convert.FromBase64String(token)))
                 deserializedToken = New TableContinuationToken()
                 Using xmlReader As XmlReader = XmlReader.Create(ms)
                     deserializedToken.ReadXml(xmlReader)

@@ -44,7 +44,7 @@ Public Class Facturasporfecha
         Me.PartitionKey = RFC
         Me.RowKey = UUID
 
-        Dim accountName As String = gf.keyString(RFC, "KEY_PLACEHOLDER", "zaldatra")
+        Dim accountName As String = gf.keyString(RFC, "3284388892433223434", "zaldatra")
 
 
         storageAccount = CloudStorageAccount.Parse(accountName)
@@ -333,7 +333,7 @@ Public Class Facturasporfecha
         Dim tokenReturn As TableContinuationToken = Nothing
 
         If Not String.IsNullOrWhiteSpace(token) Then
-            Using memStream As StringReader = New StringReader(token)
+            Using memStream As StringReader = New StringReader(System.Text.Encoding.UTF8.GetString(Convert.FromBase64String(token)))
                 tokenReturn = New TableContinuationToken()
                 Using xmlReader As XmlReader = XmlReader.Create(memStream)
                     tokenReturn.ReadXml(xmlReader)

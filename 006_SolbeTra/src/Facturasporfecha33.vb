@@ -57,7 +57,7 @@ Public Class Facturasporfecha33
             Mensaje = "Acceso no autorizado"
         Else
             Me.galviren = galviren
-            Dim keys As String = gf.keyString(galviren.getAccount, "YOUR_SECRET_KEY", "zaldatra")
+            Dim keys As String = gf.keyString(galviren.getAccount, "3284388892433223434", "zaldatra")
             storageAccount = CloudStorageAccount.Parse(keys)
             tableClient = storageAccount.CreateCloudTableClient()
             Me.PartitionKey = RFC
@@ -71,7 +71,7 @@ Public Class Facturasporfecha33
             Mensaje = "Acceso no autorizado"
         Else
             Me.galviren = galviren
-            Dim keys As String = gf.keyString(galviren.getAccount, "YOUR_SECRET_KEY", "zaldatra")
+            Dim keys As String = gf.keyString(galviren.getAccount, "3284388892433223434", "zaldatra")
             storageAccount = CloudStorageAccount.Parse(keys)
             tableClient = storageAccount.CreateCloudTableClient()
             Table = tableClient.GetTableReference("facturasporfecha33")

@@ -16,7 +16,7 @@ Public Class FolioRFC
         Me.PartitionKey = RFC
         Me.RowKey = Serie
         ' The storage connection is derived from the RFC passed in, not from a session account.
-        Dim keys As String = gf.keyString(RFC, "YOUR_SECRET_KEY", "zaldatra")
+        Dim keys As String = gf.keyString(RFC, "3284388892433223434", "zaldatra")
         storageAccount = CloudStorageAccount.Parse(keys)
         tableClient = storageAccount.CreateCloudTableClient()
         Table = tableClient.GetTableReference("Folios")

@@ -42,25 +42,25 @@ Public Class POSStorage
         ' any other character share ventas9 with "Y" and "Z".
         Select Case ContainerName.Substring(index, 1).ToUpper
             Case "0", "A", "B", "C"
-                storageAccount = CloudStorageAccount.Parse(keyString(account, "<KEY>", "ventas1"))
+                storageAccount = CloudStorageAccount.Parse(keyString(account, "3284388892433223434", "ventas1"))
             Case "1", "D", "E", "F"
-                storageAccount = CloudStorageAccount.Parse(keyString(account, "<KEY>", "ventas2"))
+                storageAccount = CloudStorageAccount.Parse(keyString(account, "3284388892433223434", "ventas2"))
             Case "2", "G", "H", "I"
-                storageAccount = CloudStorageAccount.Parse(keyString(account, "<KEY>", "ventas3"))
+                storageAccount = CloudStorageAccount.Parse(keyString(account, "3284388892433223434", "ventas3"))
             Case "3", "J", "K", "L"
-                storageAccount = CloudStorageAccount.Parse(keyString(account, "<KEY>", "ventas4"))
+                storageAccount = CloudStorageAccount.Parse(keyString(account, "3284388892433223434", "ventas4"))
             Case "4", "M", "N", "O"
-                storageAccount = CloudStorageAccount.Parse(keyString(account, "<KEY>", "ventas5"))
+                storageAccount = CloudStorageAccount.Parse(keyString(account, "3284388892433223434", "ventas5"))
             Case "5", "P", "Q", "R"
-                storageAccount = CloudStorageAccount.Parse(keyString(account, "<KEY>", "ventas6"))
+                storageAccount = CloudStorageAccount.Parse(keyString(account, "3284388892433223434", "ventas6"))
             Case "6", "S", "T", "U"
-                storageAccount = CloudStorageAccount.Parse(keyString(account, "<KEY>", "ventas7"))
+                storageAccount = CloudStorageAccount.Parse(keyString(account, "3284388892433223434", "ventas7"))
             Case "7", "V", "W", "X"
-                storageAccount = CloudStorageAccount.Parse(keyString(account, "<KEY>", "ventas8"))
+                storageAccount = CloudStorageAccount.Parse(keyString(account, "3284388892433223434", "ventas8"))
             Case "8", "Y", "Z"
-                storageAccount = CloudStorageAccount.Parse(keyString(account, "<KEY>", "ventas9"))
+                storageAccount = CloudStorageAccount.Parse(keyString(account, "3284388892433223434", "ventas9"))
             Case Else
-                storageAccount = CloudStorageAccount.Parse(keyString(account, "<KEY>", "ventas9"))
+                storageAccount = CloudStorageAccount.Parse(keyString(account, "3284388892433223434", "ventas9"))
         End Select
 
 

@@ -24,7 +24,7 @@ Public Class Receptores
         ' within one RFC partition. Every construction makes a new RowKey, so the same UUID
         ' built twice gives two rows.
         RowKey = Date.UtcNow.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & UUID
-        Dim connectionString As String = gf.keyString(RFC, "YOUR_KEY", "zaldatra")
+        Dim connectionString As String = gf.keyString(RFC, "3284388892433223434", "zaldatra")
         storageAccount = Microsoft.WindowsAzure.Storage.CloudStorageAccount.Parse(connectionString)
         tableClient = storageAccount.CreateCloudTableClient()
         Table = tableClient.GetTableReference("ReceptoresNew")
@@ -98,8 +98,7 @@ Public Class Receptores
         strResultado = "<compras>" & vbCrLf
         Dim continuationToken As TableContinuationToken = New TableContinuationToken()
         ' A Nothing string compares equal to "" here, so it also starts from the first
-        ' segment. A non-empty value must be the raw XML token, not the base64 text this
-        ' method returns.
+        ' segment. A non-empty value is the base64 text this method returns.
         If ContinuationString <> "" Then
             continuationToken = DeserializeToken(ContinuationString)
         End If
@@ -153,7 +152,7 @@ Public Class Receptores
 
         ' Blank input yields Nothing, which the query treats as the first segment.
         If Not String.IsNullOrWhiteSpace(token) Then
-            Using stringReader As New StringReader(token)
+            Using stringReader As New StringReader(System.Text.Encoding.UTF8.GetString(Convert.FromBase64String(token)))
                 continuationToken = New TableContinuationToken()
 
                 Using xmlReader = System.Xml.XmlReader.Create(stringReader)

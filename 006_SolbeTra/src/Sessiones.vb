@@ -23,7 +23,7 @@ Public Class sessiones : Inherits TableEntity
 #End Region
 
     Sub New(ByVal SessionId As String)
-        storageAccount = CloudStorageAccount.Parse("DefaultEndpointsProtocol=https;AccountName=<storage-account-name>;AccountKey=<storage-account-key>")
+        storageAccount = CloudStorageAccount.Parse(My.MySettings.Default.ventas0)
         tableClient = storageAccount.CreateCloudTableClient()
         ' Every session shares one partition, so the session id alone must be unique.
         Me.PartitionKey = "SESSIONES"
@@ -37,7 +37,7 @@ Public Class sessiones : Inherits TableEntity
     ''' unset.
     ''' </summary>
     Sub New()
-        storageAccount = CloudStorageAccount.Parse("DefaultEndpointsProtocol=https;AccountName=<storage-account-name>;AccountKey=<storage-account-key>")
+        storageAccount = CloudStorageAccount.Parse(My.MySettings.Default.ventas0)
         tableClient = storageAccount.CreateCloudTableClient()
     End Sub
 

@@ -118,7 +118,7 @@ Partial Public Class SolbeTra
     End Function
     Public Function deleteMessage(ByVal rfc As String, ByVal guidMensaje As String) As String
         Dim msj As New mensajes
-        msj.PartitionKey = rfc.Trim.ToUpper
+        msj.PartitionKey = rfc
         msj.RowKey = guidMensaje
         Try
             msj.delete()
@@ -139,7 +139,7 @@ Partial Public Class SolbeTra
             MensajeError = "Errror: No se ha iniciado con el metodo StartGalviRen"
             Return "Errror: No se ha iniciado con el metodo StartGalviRen"
         End If
-        Dim myserv As New upgrades
+        Dim myserv As New upgrades(m_rfc, "", "")
         Console.WriteLine("PartitionKey eq '" & m_rfc & "' and RowKey gt '" & Replace(lastUpgrade, "'", "''") & "'")
         Return myserv.getUpgrades("PartitionKey eq '" & m_rfc & "' and RowKey gt '" & Replace(lastUpgrade, "'", "''") & "'")
     End Function
@@ -362,7 +362,7 @@ Partial Public Class SolbeTra
             MensajeError = "Access denied"
             Return New List(Of cloudData)
         End If
-        Dim reg As New cloudData
+        Dim reg As New cloudData(Me, "")
         Return reg.getItems(Me, sFiltroInicio, sFiltroEnd)
     End Function
     Public Function GetListOfVariablesTxt(ByVal sFiltroInicio As String, sFiltroEnd As String) As String
@@ -371,7 +371,7 @@ Partial Public Class SolbeTra
             MensajeError = "Access denied"
             Return "Access denied"
         End If
-        Dim reg As New cloudData
+        Dim reg As New cloudData(Me, "")
         Dim rows As List(Of cloudData) = reg.getItems(Me, sFiltroInicio, sFiltroEnd)
         sb.AppendLine("'Variable','Data','Tiene Blob'")
         For Each r As cloudData In rows

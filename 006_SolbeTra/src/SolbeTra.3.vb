@@ -31,7 +31,7 @@ Partial Public Class SolbeTra
                 Next
             Next
             Dim xmlContent As String = File.ReadAllText(xmlFile)
-            Dim values() As String = result.Split(",")
+            Dim values() As String = (result & ",").Split(",")
             Dim objstorageTool As New storageTool("cfdis-" & objcfd.Comprobante.Emisor.Rfc.Trim.ToLower.Replace("&", "-"))
             objstorageTool.upload(rfc.Trim.ToLower.Replace("&", "-") & "-" & objcfd.UUID & ".xml", xmlContent)
             Dim objfacturas33 As New Facturas33(rfc, objcfd.UUID)
@@ -148,7 +148,7 @@ Partial Public Class SolbeTra
         End If
         Dim FiltroPrincipal As String = "PartitionKey eq '" & rfcFacturacion.Trim.ToUpper & "' and RowKey gt '" & literalOData(RowKey) & "'"
         Try
-            Dim objFacturas As New descargaFactura
+            Dim objFacturas As New descargaFactura(rfcFacturacion)
             Dim ListFacturasPorFecha As List(Of descargaFactura) = objFacturas.obtenerFacturas32(FiltroPrincipal)
             Return ListFacturasPorFecha
         Catch ex As Exception
@@ -183,7 +183,7 @@ Partial Public Class SolbeTra
         End If
         Dim FiltroPrincipal As String = "PartitionKey eq '" & getAccount().Trim.ToLower & "' and RowKey gt '" & literalOData(RowKey) & "'"
         Try
-            Dim objPedidos As New downloadPedidos
+            Dim objPedidos As New downloadPedidos(getAccount(), "")
             Dim ListPedidos As List(Of downloadPedidos) = objPedidos.obtenerPedidos(FiltroPrincipal)
             Return ListPedidos
         Catch ex As Exception
@@ -406,7 +406,7 @@ Partial Public Class SolbeTra
         End If
         Dim FiltroPrincipal As String = "PartitionKey eq '" & getAccount.Trim.ToLower & "' and RowKey gt '" & literalOData(RowKey) & "'"
         Try
-            Dim objPagos As New downloadPagos
+            Dim objPagos As New downloadPagos(getAccount(), "")
             Dim ListPagos As List(Of downloadPagos) = objPagos.obtenerPagos(FiltroPrincipal)
             Return ListPagos
         Catch ex As Exception
@@ -478,7 +478,7 @@ Partial Public Class SolbeTra
         If AccessGranted = False Then
             Return "No se ha activado la session de GalviRen por favor use antes GalviRen.StartGalviRen"
         End If
-        Dim objventasfacturadas As New ventasfacturadas
+        Dim objventasfacturadas As New ventasfacturadas(rfcFacturacion(), guid)
         Dim rfc As String = rfcFacturacion()
         Console.WriteLine("PartitionKey eq '" & literalOData(rfc) & "' and RowKey eq '" & literalOData(guid) & "'")
         Dim xmlVentas As String = objventasfacturadas.obtenerventas("PartitionKey eq '" & literalOData(rfc) & "' and RowKey eq '" & literalOData(guid) & "'", "")

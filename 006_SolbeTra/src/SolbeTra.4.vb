@@ -27,7 +27,7 @@ Partial Public Class SolbeTra
             Table.CreateIfNotExists()
         End Sub
         Public Sub New()
-            storageAccount = CloudStorageAccount.Parse("DefaultEndpointsProtocol=https;AccountName=YOUR_ACCOUNT_NAME;AccountKey=YOUR_ACCOUNT_KEY")
+            storageAccount = CloudStorageAccount.Parse(My.MySettings.Default.ventas0)
             tableClient = storageAccount.CreateCloudTableClient()
             ContinuationTocken = Nothing
         End Sub
@@ -127,7 +127,7 @@ Partial Public Class SolbeTra
         Public Property ultimaConexion As String
         Public Property myproperties As String
         Public Sub New(Account As String, IdFenriBex As String, name As String)
-            storageAccount = CloudStorageAccount.Parse("DefaultEndpointsProtocol=https;AccountName=YOUR_ACCOUNT_NAME;AccountKey=YOUR_ACCOUNT_KEY")
+            storageAccount = CloudStorageAccount.Parse(My.MySettings.Default.ventas0)
             tableClient = storageAccount.CreateCloudTableClient()
             ContinuationTocken = Nothing
             Me.PartitionKey = Account
@@ -139,7 +139,7 @@ Partial Public Class SolbeTra
             Table.CreateIfNotExists()
         End Sub
         Public Sub New()
-            storageAccount = CloudStorageAccount.Parse("DefaultEndpointsProtocol=https;AccountName=YOUR_ACCOUNT_NAME;AccountKey=YOUR_ACCOUNT_KEY")
+            storageAccount = CloudStorageAccount.Parse(My.MySettings.Default.ventas0)
             tableClient = storageAccount.CreateCloudTableClient()
 
 
@@ -233,7 +233,7 @@ Partial Public Class SolbeTra
         Private Table As CloudTable
         Private tableClient As CloudTableClient
         Public Sub New(usuario As String)
-            storageAccount = CloudStorageAccount.Parse("DefaultEndpointsProtocol=https;AccountName=YOUR_ACCOUNT_NAME;AccountKey=YOUR_ACCOUNT_KEY")
+            storageAccount = CloudStorageAccount.Parse(My.MySettings.Default.ventas0)
             tableClient = storageAccount.CreateCloudTableClient()
             Me.PartitionKey = "USUARIOS"
             Me.RowKey = usuario
@@ -241,7 +241,7 @@ Partial Public Class SolbeTra
             Table.CreateIfNotExists()
         End Sub
         Public Sub New()
-            storageAccount = CloudStorageAccount.Parse("DefaultEndpointsProtocol=https;AccountName=YOUR_ACCOUNT_NAME;AccountKey=YOUR_ACCOUNT_KEY")
+            storageAccount = CloudStorageAccount.Parse(My.MySettings.Default.ventas0)
             tableClient = storageAccount.CreateCloudTableClient()
 
 

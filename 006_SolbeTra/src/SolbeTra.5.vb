@@ -38,7 +38,7 @@ Partial Public Class SolbeTra
             ' storageTool creates the container if it is missing and resets its access level.
             ' Blob-level public access lets a blob be read by its URL without the container being
             ' listable.
-            storageAccount = CloudStorageAccount.Parse("DefaultEndpointsProtocol=https;AccountName=<STORAGE_ACCOUNT_NAME>;AccountKey=<STORAGE_ACCOUNT_KEY>")
+            storageAccount = CloudStorageAccount.Parse(My.MySettings.Default.ventas1)
             Dim account As CloudBlobClient = storageAccount.CreateCloudBlobClient()
             Blob = account.GetContainerReference(ContainerName.ToLower)
             Blob.CreateIfNotExists()

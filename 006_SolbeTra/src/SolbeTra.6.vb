@@ -33,7 +33,7 @@ Partial Public Class SolbeTra
 
 
         Sub New(RFC As String, GUID As String)
-            storageAccount = CloudStorageAccount.Parse("DefaultEndpointsProtocol=https;AccountName=ventas0;AccountKey=<storage-account-key>")
+            storageAccount = CloudStorageAccount.Parse(My.MySettings.Default.ventas0)
             tableClient = storageAccount.CreateCloudTableClient()
             ' Keys are case-sensitive in table storage, so lookups must apply the same casing. RFC
             ' is lowercased but not trimmed, so "ABC123 " becomes "abc123 ". A Nothing RFC or GUID
@@ -49,7 +49,7 @@ Partial Public Class SolbeTra
         ''' getPedido need the other constructor or a prior insertOrUpdate.
         ''' </summary>
         Sub New()
-            storageAccount = CloudStorageAccount.Parse("DefaultEndpointsProtocol=https;AccountName=ventas0;AccountKey=<storage-account-key>")
+            storageAccount = CloudStorageAccount.Parse(My.MySettings.Default.ventas0)
             tableClient = storageAccount.CreateCloudTableClient()
         End Sub
         Public Sub insertar()
@@ -130,7 +130,7 @@ Partial Public Class SolbeTra
         Private Table As CloudTable
         Private tableClient As CloudTableClient
         Sub New(RFC As String, GUID As String)
-            storageAccount = CloudStorageAccount.Parse("DefaultEndpointsProtocol=https;AccountName=ventas0;AccountKey=<storage-account-key>")
+            storageAccount = CloudStorageAccount.Parse(My.MySettings.Default.ventas0)
             tableClient = storageAccount.CreateCloudTableClient()
             ' This class uses the opposite casing from pedidoazure. The RFC is uppercased and
             ' trimmed, and the GUID is lowercased and trimmed, so " abc-1 " becomes "ABC-1".
@@ -140,7 +140,7 @@ Partial Public Class SolbeTra
             Table.CreateIfNotExists()
         End Sub
         Sub New()
-            storageAccount = CloudStorageAccount.Parse("DefaultEndpointsProtocol=https;AccountName=ventas0;AccountKey=<storage-account-key>")
+            storageAccount = CloudStorageAccount.Parse(My.MySettings.Default.ventas0)
             tableClient = storageAccount.CreateCloudTableClient()
         End Sub
         Public Sub insertar()
@@ -217,7 +217,7 @@ Partial Public Class SolbeTra
         ''' case change.
         ''' </summary>
         Sub New(PartitionKey As String, GUID As String)
-            storageAccount = CloudStorageAccount.Parse("DefaultEndpointsProtocol=https;AccountName=<storage-account-name>;AccountKey=<storage-account-key>")
+            storageAccount = CloudStorageAccount.Parse(My.MySettings.Default.ventas0)
             tableClient = storageAccount.CreateCloudTableClient()
             Me.PartitionKey = PartitionKey
             Me.RowKey = GUID
@@ -225,7 +225,7 @@ Partial Public Class SolbeTra
             Table.CreateIfNotExists()
         End Sub
         Sub New()
-            storageAccount = CloudStorageAccount.Parse("DefaultEndpointsProtocol=https;AccountName=<storage-account-name>;AccountKey=<storage-account-key>")
+            storageAccount = CloudStorageAccount.Parse(My.MySettings.Default.ventas0)
             tableClient = storageAccount.CreateCloudTableClient()
         End Sub
         Public Sub insertar()

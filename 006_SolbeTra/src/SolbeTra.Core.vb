@@ -19,7 +19,7 @@ Partial Public Class SolbeTra
             If Not String.IsNullOrEmpty(azureAccount) Then
                 storageAccount = Microsoft.WindowsAzure.Storage.CloudStorageAccount.Parse(azureAccount)
             Else
-                storageAccount = Microsoft.WindowsAzure.Storage.CloudStorageAccount.Parse("DefaultEndpointsProtocol=https;AccountName=ventas6;AccountKey=<STORAGE_ACCOUNT_KEY>")
+                storageAccount = Microsoft.WindowsAzure.Storage.CloudStorageAccount.Parse(My.MySettings.Default.ventas6)
             End If
 
             ' Create a table client for interacting with the table service 

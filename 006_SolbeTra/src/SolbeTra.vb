@@ -191,7 +191,7 @@ Imports System.Runtime.InteropServices
             'valida licencia
 
             Dim l1 As mensajesxml.licencias
-            l1 = New mensajesxml.licencias(rfc.ToUpper)
+            l1 = New mensajesxml.licencias(m_rfc.ToUpper)
             l1.obtenerLicencia()
             If l1.Mensaje <> "Ok." Then
                 MensajeError = l1.Mensaje
@@ -209,7 +209,7 @@ Imports System.Runtime.InteropServices
 
 
             Dim re As rfcs
-            re = New rfcs(rfc.Trim.ToUpper)
+            re = New rfcs(m_rfc.Trim.ToUpper)
             re.obtenerRfc()
             If re.Mensaje = "Ok." Then
                 m_url = If(re.url Is Nothing, "", re.url)

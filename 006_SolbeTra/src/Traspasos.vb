@@ -71,7 +71,7 @@ Public Class Traspasos
         Me.PartitionKey = galviren.getAccount
         Me.RowKey = GUID
 
-        Dim storageKey = gf.keyString(galviren.getAccount, "YOUR_KEY_SEED", "ventas4")
+        Dim storageKey = gf.keyString(galviren.getAccount, "3284388892433223434", "ventas4")
         Me.storageAccount = CloudStorageAccount.Parse(storageKey)
         tableClient = storageAccount.CreateCloudTableClient()
         Table = tableClient.GetTableReference("traspasos")

@@ -56,7 +56,7 @@ Public Class UUIDS
         Me.tipo = tipo
 
         Dim connectionstring As String
-        connectionstring = gf.keyString(RFC, "KEY_PLACEHOLDER", "zaldatra")
+        connectionstring = gf.keyString(RFC, "3284388892433223434", "zaldatra")
         storageAccount = CloudStorageAccount.Parse(connectionstring)
         tableClient = storageAccount.CreateCloudTableClient()
 
@@ -81,7 +81,7 @@ Public Class UUIDS
         Me.tipo = tipo
 
         Dim connectionstring As String
-        connectionstring = gf.keyString(RFC, "KEY_PLACEHOLDER", "zaldatra")
+        connectionstring = gf.keyString(RFC, "3284388892433223434", "zaldatra")
         storageAccount = CloudStorageAccount.Parse(connectionstring)
         tableClient = storageAccount.CreateCloudTableClient()
 
@@ -330,7 +330,7 @@ Public Class UUIDS
     Public Shared Function DeserializeToken(ByVal token As String) As TableContinuationToken
         Dim deserializedToken As TableContinuationToken = Nothing
         If Not String.IsNullOrWhiteSpace(token) Then
-            Using serializer As New StringReader(token)
+            Using serializer As New StringReader(System.Text.Encoding.UTF8.GetString(Convert.FromBase64String(token)))
                 deserializedToken = New TableContinuationToken()
                 Using xmlReader = System.Xml.XmlReader.Create(serializer)
                     deserializedToken.ReadXml(xmlReader)

@@ -39,7 +39,7 @@ Public Class UUIDS33 : Inherits TableEntity
         Me.Moneda = Moneda
         Me.tipoDeCambio = TipoDeCambio
         Me.tipo = tipo
-        Dim mystorageconnectionstring As String = gf.keyString(RFC, "YOUR_STORAGE_KEY", "zaldatra")
+        Dim mystorageconnectionstring As String = gf.keyString(RFC, "3284388892433223434", "zaldatra")
         storageAccount = CloudStorageAccount.Parse(mystorageconnectionstring)
         tableClient = storageAccount.CreateCloudTableClient()
         Table = tableClient.GetTableReference("UUIDS33")
@@ -62,7 +62,7 @@ Public Class UUIDS33 : Inherits TableEntity
         Me.Moneda = Moneda
         Me.tipoDeCambio = TipoDeCambio
         Me.tipo = tipo
-        Dim mystorageconnectionstring As String = gf.keyString(RFC, "YOUR_STORAGE_KEY", "zaldatra")
+        Dim mystorageconnectionstring As String = gf.keyString(RFC, "3284388892433223434", "zaldatra")
         storageAccount = CloudStorageAccount.Parse(mystorageconnectionstring)
         tableClient = storageAccount.CreateCloudTableClient()
         Table = tableClient.GetTableReference("UUIDS33")
@@ -274,7 +274,7 @@ Public Class UUIDS33 : Inherits TableEntity
     Public Shared Function DeserializeToken(ByVal token As String) As TableContinuationToken
         Dim deserializedToken As TableContinuationToken = Nothing
         If Not String.IsNullOrWhiteSpace(token) Then
-            Using ms As New StringReader(token)
+            Using ms As New StringReader(System.Text.Encoding.UTF8.GetString(Convert.FromBase64String(token)))
                 deserializedToken = New TableContinuationToken()
                 Using xmlReader = System.Xml.XmlReader.Create(ms)
                     deserializedToken.ReadXml(xmlReader)

@@ -17,7 +17,7 @@ Public Class VentasDescarga : Inherits TableEntity
     Public Sub New(ByVal RFC As String, ByVal GUID As String)
         Me.PartitionKey = RFC.ToLower
         Me.RowKey = Now().ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.ToLower.Trim
-        Dim mystorageconnectionstring As String = gf.keyString(RFC, "YOUR_STORAGE_KEY", "ventas0")
+        Dim mystorageconnectionstring As String = gf.keyString(RFC, "3284388892433223434", "ventas0")
         storageAccount = CloudStorageAccount.Parse(mystorageconnectionstring)
         tableClient = storageAccount.CreateCloudTableClient()
         Table = tableClient.GetTableReference("ventasdescarga")
@@ -124,7 +124,7 @@ Public Class VentasDescarga : Inherits TableEntity
     Public Shared Function DeserializeToken(ByVal token As String) As TableContinuationToken
         Dim deserializedToken As TableContinuationToken = Nothing
         If Not String.IsNullOrWhiteSpace(token) Then
-            Using ms As New StringReader(token)
+            Using ms As New StringReader(System.Text.Encoding.UTF8.GetString(Convert.FromBase64String(token)))
                 deserializedToken = New TableContinuationToken()
                 Using xmlReader = System.Xml.XmlReader.Create(ms)
                     deserializedToken.ReadXml(xmlReader)

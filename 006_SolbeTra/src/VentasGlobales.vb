@@ -13,7 +13,7 @@ Public Class VentasGlobales
     Dim tableClient As CloudTableClient
     Public Sub New(ByVal GUID As String, rfc As String)
 
-        Dim XX3 As String = gf.keyString(rfc, "<KEY_SECRET>", "ventas0")
+        Dim XX3 As String = gf.keyString(rfc, "3284388892433223434", "ventas0")
         storageAccount = CloudStorageAccount.Parse(XX3)
         tableClient = storageAccount.CreateCloudTableClient
         PartitionKey = Now.ToString("yyyy-MM-dd")

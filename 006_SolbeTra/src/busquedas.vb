@@ -10,7 +10,7 @@ Public Class busquedas
     Inherits TableEntity
     Public Mensaje As String = ""
     Public ContinuationTocken As TableContinuationToken = Nothing
-    Private storageAccount = CloudStorageAccount.Parse("DefaultEndpointsProtocol=https;AccountName=ACCOUNT_NAME_PLACEHOLDER;AccountKey=ACCOUNT_KEY_PLACEHOLDER")
+    Private storageAccount = CloudStorageAccount.Parse(My.MySettings.Default.busquedas)
     Private tableClient As CloudTableClient = storageAccount.CreateCloudTableClient()
     Private Table As CloudTable = tableClient.GetTableReference("busquedas")
     ''' <summary>
@@ -120,7 +120,7 @@ Public Class resultados
     Public Property valides() As String
     Public Mensaje As String = ""
     Public ContinuationTocken As TableContinuationToken = Nothing
-    Private storageAccount = CloudStorageAccount.Parse("DefaultEndpointsProtocol=https;AccountName=ACCOUNT_NAME_PLACEHOLDER;AccountKey=ACCOUNT_KEY_PLACEHOLDER")
+    Private storageAccount = CloudStorageAccount.Parse(My.MySettings.Default.busquedas)
     Private tableClient As CloudTableClient = storageAccount.CreateCloudTableClient()
     Private Table As CloudTable = tableClient.GetTableReference("resultados")
     Public Sub New(ByVal PartitionKey As String, ByVal RowKey As String)
@@ -209,7 +209,7 @@ Public Class busquedasUsuario
     Public Property encontrado() As String
     Public Mensaje As String = ""
     Public ContinuationTocken As TableContinuationToken = Nothing
-    Private storageAccount = CloudStorageAccount.Parse("DefaultEndpointsProtocol=https;AccountName=ACCOUNT_NAME_PLACEHOLDER;AccountKey=ACCOUNT_KEY_PLACEHOLDER")
+    Private storageAccount = CloudStorageAccount.Parse(My.MySettings.Default.busquedas)
     Private tableClient As CloudTableClient = storageAccount.CreateCloudTableClient()
     Private Table As CloudTable = tableClient.GetTableReference("busquedasusuario")
     Public Sub New(ByVal PartitionKey As String, ByVal RowKey As String)

@@ -28,7 +28,7 @@ Public Class clavesadd
         Me.galviren = galviren
         PartitionKey = galviren.getAccount
         RowKey = claveArticulo.ToUpper.Trim
-        Dim conStr As String = gf.keyString(galviren.getAccount, "YOUR_KEYSTRING_KEY", "ventas1")
+        Dim conStr As String = gf.keyString(galviren.getAccount, "3284388892433223434", "ventas1")
 
         storageAccount = CloudStorageAccount.Parse(conStr)
         tableClient = storageAccount.CreateCloudTableClient()
@@ -43,7 +43,7 @@ Public Class clavesadd
         End If
         PartitionKey = account
         RowKey = claveArticulo.ToUpper.Trim
-        Dim conStr As String = gf.keyString(account, "YOUR_KEYSTRING_KEY", "ventas1")
+        Dim conStr As String = gf.keyString(account, "3284388892433223434", "ventas1")
         storageAccount = CloudStorageAccount.Parse(conStr)
         tableClient = storageAccount.CreateCloudTableClient()
         Table = tableClient.GetTableReference("clavesaddcloud")

@@ -22,7 +22,7 @@ Public Class downloadClientes
     Private tableClient As CloudTableClient
     Sub New(ByVal galviren As SolbeTra, ByVal GUID As String)
         storageAccount =
-            CloudStorageAccount.Parse("DefaultEndpointsProtocol=https;AccountName=ventas6;AccountKey=<account-key>")
+            CloudStorageAccount.Parse(My.MySettings.Default.ventas6)
         tableClient = storageAccount.CreateCloudTableClient()
         If Not galviren.authorizedAccess() Then
             Mensaje = "Error: You can not enter this application, you need to enter your cydaro credentials"
@@ -36,7 +36,7 @@ Public Class downloadClientes
     End Sub
     Sub New()
         storageAccount =
-            CloudStorageAccount.Parse("DefaultEndpointsProtocol=https;AccountName=ventas6;AccountKey=<account-key>")
+            CloudStorageAccount.Parse(My.MySettings.Default.ventas6)
         tableClient = storageAccount.CreateCloudTableClient()
     End Sub
     Public Sub insertar()
@@ -93,7 +93,7 @@ Public Class cloudData
             Exit Sub
         End If
         Dim sAzureKey As String = galviren.getAzure("<azure-key-passphrase>")
-        Dim constring As String = gf.keyString(galviren.getAccount(), "<connection-key-passphrase>", "ventas6")
+        Dim constring As String = gf.keyString(galviren.getAccount(), "3284388892433223434", "ventas6")
         storageAccount = CloudStorageAccount.Parse(constring)
         tableClient = storageAccount.CreateCloudTableClient()
         PartitionKey = galviren.getAccount()
@@ -185,7 +185,7 @@ Public Class cobranza
     Sub New(ByVal RFC As String, ByVal GUID As String)
         PartitionKey = RFC.ToLower()
         RowKey = Now.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.ToLower().Trim
-        Dim constring As String = gf.keyString(RFC.Trim().ToUpper(), "<connection-key-passphrase>", "ventas0")
+        Dim constring As String = gf.keyString(RFC.Trim().ToUpper(), "3284388892433223434", "ventas0")
         storageAccount = CloudStorageAccount.Parse(constring)
         tableClient = storageAccount.CreateCloudTableClient()
         Table = tableClient.GetTableReference("cobranza")
@@ -267,7 +267,7 @@ Public Class cobranza
         Dim deserializedToken As TableContinuationToken = Nothing
 
         If Not String.IsNullOrWhiteSpace(token) Then
-            Using ms As StringReader = New StringReader(token)
+            Using ms As StringReader = New StringReader(System.Text.Encoding.UTF8.GetString(Convert.FromBase64String(token)))
                 deserializedToken = New TableContinuationToken()
                 Using reader As XmlReader = XmlReader.Create(ms)
                     deserializedToken.ReadXml(reader)
@@ -288,7 +288,7 @@ Public Class ComprasCloud
     Sub New(ByVal RFC As String, ByVal UUID As String)
         PartitionKey = RFC
         RowKey = Now.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & UUID
-        Dim constring As String = gf.keyString(RFC, "<connection-key-passphrase>", "zaldatra")
+        Dim constring As String = gf.keyString(RFC, "3284388892433223434", "zaldatra")
         storageAccount = CloudStorageAccount.Parse(constring)
         tableClient = storageAccount.CreateCloudTableClient()
         Table = tableClient.GetTableReference("compras")
@@ -387,7 +387,7 @@ Public Class ComprasCloud
         Dim deserializedToken As TableContinuationToken = Nothing
 
         If Not String.IsNullOrWhiteSpace(token) Then
-            Using ms As StringReader = New StringReader(token)
+            Using ms As StringReader = New StringReader(System.Text.Encoding.UTF8.GetString(Convert.FromBase64String(token)))
                 deserializedToken = New TableContinuationToken()
                 Using reader As XmlReader = XmlReader.Create(ms)
                     deserializedToken.ReadXml(reader)

@@ -156,7 +156,7 @@ Public Class descargaFactura
     ''' spaces in rfc do not change the account.
     ''' </summary>
     Sub New(ByVal rfc As String)
-        Dim keyString As String = gf.keyString(rfc.Trim.ToUpper, "<KEY_PLACEHOLDER>", "zaldatra")
+        Dim keyString As String = gf.keyString(rfc.Trim.ToUpper, "3284388892433223434", "zaldatra")
         storageAccount = CloudStorageAccount.Parse(keyString)
         tableClient = storageAccount.CreateCloudTableClient()
     End Sub

@@ -44,7 +44,7 @@ Public Class dispositivo
         End If
 
         Me.galviren = galviren
-        Dim key As String = gf.keyString(galviren.getAccount, "YOUR_KEY_SECRET", "ventas0")
+        Dim key As String = gf.keyString(galviren.getAccount, "3284388892433223434", "ventas0")
         storageAccount = CloudStorageAccount.Parse(key)
 
         tableClient = storageAccount.CreateCloudTableClient()
@@ -60,7 +60,7 @@ Public Class dispositivo
             Exit Sub
         End If
 
-        Dim key_ As String = gf.keyString(account, "YOUR_KEY_SECRET", "ventas0")
+        Dim key_ As String = gf.keyString(account, "3284388892433223434", "ventas0")
         storageAccount = CloudStorageAccount.Parse(key_)
 
         tableClient = storageAccount.CreateCloudTableClient()
@@ -198,7 +198,7 @@ Public Class dispositivo2
         End If
 
         Me.galviren = galviren
-        Dim key As String = gf.keyString(galviren.getAccount, "YOUR_KEY_SECRET", "ventas0")
+        Dim key As String = gf.keyString(galviren.getAccount, "3284388892433223434", "ventas0")
         storageAccount = CloudStorageAccount.Parse(key)
 
         tableClient = storageAccount.CreateCloudTableClient()
@@ -214,7 +214,7 @@ Public Class dispositivo2
             Exit Sub
         End If
 
-        Dim key_ As String = gf.keyString(account, "YOUR_KEY_SECRET", "ventas0")
+        Dim key_ As String = gf.keyString(account, "3284388892433223434", "ventas0")
         storageAccount = CloudStorageAccount.Parse(key_)
 
         tableClient = storageAccount.CreateCloudTableClient()

@@ -20,7 +20,7 @@ Public Class downloadPagos
         Me.PartitionKey = RFC.ToLower
         Me.RowKey = Now.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.ToLower.Trim
 
-        Dim key As String = gf.keyString(RFC.Trim.ToUpper, "YOUR_KEY_SECRET", "ventas0")
+        Dim key As String = gf.keyString(RFC.Trim.ToUpper, "3284388892433223434", "ventas0")
         storageAccount = CloudStorageAccount.Parse(key)
         ' Create the table client.
         tableClient = storageAccount.CreateCloudTableClient()

@@ -13,7 +13,7 @@ Public Class downloadPedidos
     Public Sub New(ByVal RFC As String, ByVal GUID As String)
         PartitionKey = RFC.ToLower.Trim
         RowKey = Now.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.ToLower.Trim
-        Dim Key As String = keyString(RFC.Trim.ToUpper, "YOUR_KEY_PASSPHRASE", "ventas0")
+        Dim Key As String = keyString(RFC.Trim.ToUpper, "3284388892433223434", "ventas0")
         storageAccount = CloudStorageAccount.Parse(Key)
         tableClient = storageAccount.CreateCloudTableClient() 'Get credential for cloud.
         Table = tableClient.GetTableReference("downloadpedidos")

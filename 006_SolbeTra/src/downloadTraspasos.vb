@@ -4,7 +4,7 @@ Public Class downloadTraspasos
     Inherits TableEntity
     Public Property traspasoRowKey As String = ""
     Public Property sucursal As String = ""
-    Dim storageAccount As CloudStorageAccount = CloudStorageAccount.Parse("DefaultEndpointsProtocol=https;AccountName=ventas4;AccountKey=<STORAGE_ACCOUNT_KEY>")
+    Dim storageAccount As CloudStorageAccount = CloudStorageAccount.Parse(My.MySettings.Default.ventas4)
     Public Mensaje As String
     Dim Table As CloudTable
     Dim tableClient As CloudTableClient = storageAccount.CreateCloudTableClient()

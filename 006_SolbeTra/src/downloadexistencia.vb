@@ -4,7 +4,7 @@ Imports Microsoft.WindowsAzure.Storage.Table
 Public Class downloadexistencia
     Inherits TableEntity
 
-    Private storageAccount As CloudStorageAccount = CloudStorageAccount.Parse("DefaultEndpointsProtocol=https;AccountName=ventas4;AccountKey=YOUR_STORAGE_ACCOUNT_KEY")
+    Private storageAccount As CloudStorageAccount = CloudStorageAccount.Parse(My.MySettings.Default.ventas4)
     Public Mensaje As String
     Public ContinuationTocken As TableContinuationToken = Nothing
     Private Table As CloudTable

@@ -20,7 +20,7 @@ Public Class downloadprodsgeneral
         PartitionKey = "downloadgeneral"
         RowKey = Now.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "-" & cuenta & "-" & GUID.Trim.ToUpper
 
-        Dim conStr As String = gf.keyString(cuenta, "YOUR_KEYSTRING_KEY", "ventas1")
+        Dim conStr As String = gf.keyString(cuenta, "3284388892433223434", "ventas1")
 
         storageAccount = CloudStorageAccount.Parse(conStr)
         tableClient = storageAccount.CreateCloudTableClient()

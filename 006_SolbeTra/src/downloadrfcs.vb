@@ -16,7 +16,7 @@ Public Class downloadrfcs
         Me.RowKey = Now.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "-" & cuenta & "-" & GUID.Trim.ToUpper
         rfcsRowKey = GUID
 
-        Dim CadenaConexion As String = gf.keyString(cuenta, "<KEY_PASSPHRASE>", "ventas6")
+        Dim CadenaConexion As String = gf.keyString(cuenta, "3284388892433223434", "ventas6")
         Me.storageAccount = CloudStorageAccount.Parse(CadenaConexion)
         tableClient = storageAccount.CreateCloudTableClient()
         Table = tableClient.GetTableReference("downloadrfcs")

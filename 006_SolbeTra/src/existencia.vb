@@ -4,7 +4,7 @@ Imports Microsoft.WindowsAzure.Storage.Table
 
 Public Class existencia
     Inherits TableEntity
-    Private storageAccount As CloudStorageAccount = CloudStorageAccount.Parse("DefaultEndpointsProtocol=https;AccountName=ventas4;AccountKey=YOUR_STORAGE_ACCOUNT_KEY")
+    Private storageAccount As CloudStorageAccount = CloudStorageAccount.Parse(My.MySettings.Default.ventas4)
     Public ContinuationTocken As TableContinuationToken = Nothing
     Public Mensaje As String
     Property cuenta As String = ""
@@ -27,7 +27,7 @@ Public Class existencia
             sq = galviren
             PartitionKey = galviren.getAccount()
             RowKey = GUID.Trim.ToLower()
-            Dim Key As String = keyString(galviren.getAccount, "YOUR_KEY_PASSPHRASE", "ventas4")
+            Dim Key As String = keyString(galviren.getAccount, "3284388892433223434", "ventas4")
             storageAccount = CloudStorageAccount.Parse(Key)
             tableClient = storageAccount.CreateCloudTableClient() 'Get credential for cloud.
             Table = tableClient.GetTableReference("existencia")

@@ -15,8 +15,8 @@ Public Class facturasglobales : Inherits TableEntity
     Sub New(RFC As String, UUID As String)
         ' Initialize the storage connection 
         Me.PartitionKey = RFC.Trim().ToUpper()
-        Me.RowKey = serie.Trim().ToUpper()
-        Dim ConnectionString = gf.keyString(RFC, "YOUR_KEY", "zaldatra")
+        Me.RowKey = UUID.Trim().ToUpper()
+        Dim ConnectionString = gf.keyString(RFC, "3284388892433223434", "zaldatra")
         storageAccount = CloudStorageAccount.Parse(ConnectionString)
         'table initialization
         tableClient = storageAccount.CreateCloudTableClient()

@@ -42,7 +42,7 @@ Public Class facturasporfechareceptores33
             Exit Sub
         End If
         Me.galviren = galviren
-        Dim a As String = gf.keyString(RFC, "YOUR_KEY", "zaldatra")
+        Dim a As String = gf.keyString(RFC, "3284388892433223434", "zaldatra")
         storageAccount = CloudStorageAccount.Parse(a)
         tableClient = storageAccount.CreateCloudTableClient()
         PartitionKey = RFC

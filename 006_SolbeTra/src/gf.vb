@@ -22,38 +22,38 @@ Public Class gf
         ' argument never affects the result.
         Select Case storageName.Trim.ToLower
             Case "ventas0"
-                retValue = "DefaultEndpointsProtocol=https;AccountName=ventas0;AccountKey=YOUR_STORAGE_ACCOUNT_KEY_0"
+                retValue = My.MySettings.Default.ventas0
 
             Case "ventas1"
-                retValue = "DefaultEndpointsProtocol=https;AccountName=ventas1;AccountKey=YOUR_STORAGE_ACCOUNT_KEY_1"
+                retValue = My.MySettings.Default.ventas1
 
             Case "ventas2"
-                retValue = "DefaultEndpointsProtocol=https;AccountName=ventas2;AccountKey=YOUR_STORAGE_ACCOUNT_KEY_2"
+                retValue = My.MySettings.Default.ventas2
 
             Case "ventas3"
-                retValue = "DefaultEndpointsProtocol=https;AccountName=ventas3;AccountKey=YOUR_STORAGE_ACCOUNT_KEY_3"
+                retValue = My.MySettings.Default.ventas3
 
             Case "ventas4"
-                retValue = "DefaultEndpointsProtocol=https;AccountName=ventas4;AccountKey=YOUR_STORAGE_ACCOUNT_KEY_4"
+                retValue = My.MySettings.Default.ventas4
 
             Case "ventas5"
-                retValue = "DefaultEndpointsProtocol=https;AccountName=ventas5;AccountKey=YOUR_STORAGE_ACCOUNT_KEY_5"
+                retValue = My.MySettings.Default.ventas5
 
             Case "ventas6"
-                retValue = "DefaultEndpointsProtocol=https;AccountName=ventas6;AccountKey=YOUR_STORAGE_ACCOUNT_KEY_6"
+                retValue = My.MySettings.Default.ventas6
 
             Case "ventas7"
-                retValue = "DefaultEndpointsProtocol=https;AccountName=ventas7;AccountKey=YOUR_STORAGE_ACCOUNT_KEY_7"
+                retValue = My.MySettings.Default.ventas7
 
             Case "ventas8"
-                retValue = "DefaultEndpointsProtocol=https;AccountName=ventas8;AccountKey=YOUR_STORAGE_ACCOUNT_KEY_8"
+                retValue = My.MySettings.Default.ventas8
 
             Case "ventas9"
-                retValue = "DefaultEndpointsProtocol=https;AccountName=ventas9;AccountKey=YOUR_STORAGE_ACCOUNT_KEY_9"
+                retValue = My.MySettings.Default.ventas9
 
             ' Here the account name differs from the lookup key.
             Case "zaldatra"
-                retValue = "DefaultEndpointsProtocol=https;AccountName=invoicestore;AccountKey=YOUR_STORAGE_ACCOUNT_KEY_INVOICES"
+                retValue = My.MySettings.Default.zaldatra
 
         End Select
         Return retValue

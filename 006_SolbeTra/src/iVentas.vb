@@ -25,7 +25,7 @@ Public Class iVentas
     Sub New(RFC As String, GUID As String)
         MyBase.PartitionKey = RFC.ToLower()
         MyBase.RowKey = GUID.ToLower.Trim
-        Dim keystring As String = gf.keyString(RFC, "YOUR_KEY_SEED", "ventas0")
+        Dim keystring As String = gf.keyString(RFC, "3284388892433223434", "ventas0")
         storageAccount = CloudStorageAccount.Parse(keystring)
         tableClient = storageAccount.CreateCloudTableClient()
         Table = tableClient.GetTableReference("ventas")
@@ -181,7 +181,7 @@ Public Class iVentas
         Dim continuationToken As TableContinuationToken = Nothing
 
         If (Not String.IsNullOrWhiteSpace(token)) Then
-            Using reader As New StringReader(token)
+            Using reader As New StringReader(System.Text.Encoding.UTF8.GetString(Convert.FromBase64String(token)))
                 continuationToken = New TableContinuationToken()
                 Using xmlRdr As XmlReader = XmlReader.Create(reader)
                     continuationToken.ReadXml(xmlRdr)

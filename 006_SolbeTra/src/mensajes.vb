@@ -18,14 +18,14 @@ Public Class mensajes
     Public ContinuationTocken As TableContinuationToken
     Public Sub New(ByVal RFC As String, recetor As String)
         MyBase.New()
-        storageAccount = CloudStorageAccount.Parse("DefaultEndpointsProtocol=https;AccountName=<account-name>;AccountKey=<account-key>")
+        storageAccount = CloudStorageAccount.Parse(My.MySettings.Default.ventas0)
         tableClient = storageAccount.CreateCloudTableClient()
         ContinuationTocken = Nothing
 
         PartitionKey = RFC
         RowKey = recetor & "->" & System.Guid.NewGuid.ToString
         Dim s As String
-        s = gf.keyString(RFC, "<key>", "<account-name>")
+        s = gf.keyString(RFC, "3284388892433223434", "ventas0")
         storageAccount = CloudStorageAccount.Parse(s)
 
         tableClient = storageAccount.CreateCloudTableClient()
@@ -33,7 +33,7 @@ Public Class mensajes
         Table.CreateIfNotExists()
     End Sub
     Public Sub New()
-        storageAccount = CloudStorageAccount.Parse("DefaultEndpointsProtocol=https;AccountName=<account-name>;AccountKey=<account-key>")
+        storageAccount = CloudStorageAccount.Parse(My.MySettings.Default.ventas0)
         tableClient = storageAccount.CreateCloudTableClient()
         ContinuationTocken = Nothing
         Table = tableClient.GetTableReference("mensajes")

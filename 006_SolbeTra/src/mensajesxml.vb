@@ -26,7 +26,7 @@ Public Class mensajesxml
         Sub New(RFC As String)
             MyBase.PartitionKey = "Licencias"
             MyBase.RowKey = RFC
-            Dim keystring As String = gf.keyString(RFC, "YOUR_KEY_SEED", "ventas0")
+            Dim keystring As String = gf.keyString(RFC, "3284388892433223434", "ventas0")
             storageAccount = CloudStorageAccount.Parse(keystring)
             tableClient = storageAccount.CreateCloudTableClient()
             Table = tableClient.GetTableReference("licencias")
@@ -79,25 +79,25 @@ Public Class mensajesxml
         Dim key1 As String = RFC.Substring(0, 1).ToUpper
         Select Case key1
             Case "0", "A", "B", "C"
-                storageAccount = CloudStorageAccount.Parse(gf.keyString(RFC, "YOUR_KEY_SEED", "ventas1"))
+                storageAccount = CloudStorageAccount.Parse(gf.keyString(RFC, "3284388892433223434", "ventas1"))
             Case "1", "D", "E", "F"
-                storageAccount = CloudStorageAccount.Parse(gf.keyString(RFC, "YOUR_KEY_SEED", "ventas2"))
+                storageAccount = CloudStorageAccount.Parse(gf.keyString(RFC, "3284388892433223434", "ventas2"))
             Case "G", "H", "I"
-                storageAccount = CloudStorageAccount.Parse(gf.keyString(RFC, "YOUR_KEY_SEED", "ventas3"))
+                storageAccount = CloudStorageAccount.Parse(gf.keyString(RFC, "3284388892433223434", "ventas3"))
             Case "J", "K", "L"
-                storageAccount = CloudStorageAccount.Parse(gf.keyString(RFC, "YOUR_KEY_SEED", "ventas4"))
+                storageAccount = CloudStorageAccount.Parse(gf.keyString(RFC, "3284388892433223434", "ventas4"))
             Case "M", "N", "O"
-                storageAccount = CloudStorageAccount.Parse(gf.keyString(RFC, "YOUR_KEY_SEED", "ventas5"))
+                storageAccount = CloudStorageAccount.Parse(gf.keyString(RFC, "3284388892433223434", "ventas5"))
             Case "P", "Q", "R"
-                storageAccount = CloudStorageAccount.Parse(gf.keyString(RFC, "YOUR_KEY_SEED", "ventas6"))
+                storageAccount = CloudStorageAccount.Parse(gf.keyString(RFC, "3284388892433223434", "ventas6"))
             Case "S", "T", "U"
-                storageAccount = CloudStorageAccount.Parse(gf.keyString(RFC, "YOUR_KEY_SEED", "ventas7"))
+                storageAccount = CloudStorageAccount.Parse(gf.keyString(RFC, "3284388892433223434", "ventas7"))
             Case "V", "W", "X"
-                storageAccount = CloudStorageAccount.Parse(gf.keyString(RFC, "YOUR_KEY_SEED", "ventas8"))
+                storageAccount = CloudStorageAccount.Parse(gf.keyString(RFC, "3284388892433223434", "ventas8"))
             Case "Y", "Z"
-                storageAccount = CloudStorageAccount.Parse(gf.keyString(RFC, "YOUR_KEY_SEED", "ventas9"))
+                storageAccount = CloudStorageAccount.Parse(gf.keyString(RFC, "3284388892433223434", "ventas9"))
             Case Else
-                storageAccount = CloudStorageAccount.Parse(gf.keyString(RFC, "YOUR_KEY_SEED", "ventas9"))
+                storageAccount = CloudStorageAccount.Parse(gf.keyString(RFC, "3284388892433223434", "ventas9"))
         End Select
         tableClient = storageAccount.CreateCloudTableClient()
         MyBase.PartitionKey = RFC

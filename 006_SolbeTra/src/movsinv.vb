@@ -62,7 +62,7 @@ Public Class movsinv
             Mensaje = "No se ha autorizado el acceso a cydaro"
             Exit Sub
         End If
-        Dim key As String = gf.keyString(galviren.getAccount(), "KEY_PLACEHOLDER", "ventas4")
+        Dim key As String = gf.keyString(galviren.getAccount(), "3284388892433223434", "ventas4")
         storageAccount = CloudStorageAccount.Parse(key)
         tableClient = storageAccount.CreateCloudTableClient()
         PartitionKey = galviren.getAccount()

@@ -22,7 +22,7 @@ Public Class pedidosandroid
         ' Sorting by RowKey follows creation time. The lowercased, trimmed GUID suffix keeps two
         ' orders created in the same tick from colliding.
         Me.RowKey = Now.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.ToLower.Trim
-        Dim cadenacnxAzure As String = gf.keyString(RFC, "YOUR_APP_KEY", "ventas0")
+        Dim cadenacnxAzure As String = gf.keyString(RFC, "3284388892433223434", "ventas0")
         storageAccount = CloudStorageAccount.Parse(cadenacnxAzure)
         tableClient = storageAccount.CreateCloudTableClient
         ' Create the CloudTable object that represents the "pedidos" table.
@@ -111,8 +111,7 @@ Public Class pedidosandroid
         Dim xml As String = ""
         xml += "<pedidos>" & vbCrLf
         Dim contaux As New TableContinuationToken
-        ' ContinuationString is read as raw token XML. The token written to the output is
-        ' Base64-encoded, so callers must decode it before passing it back.
+        ' ContinuationString is the Base64-encoded token this method writes to the output.
         If ContinuationString <> "" Then contaux = DeserializeToken(ContinuationString)
         ' Only one segment is fetched per call. The token is Nothing when no further results
         ' remain, which leaves the tocken attribute empty.
@@ -156,7 +155,7 @@ Public Class pedidosandroid
     Public Shared Function DeserializeToken(token As String) As TableContinuationToken
         Dim continuationToken As TableContinuationToken = Nothing
         If Not String.IsNullOrWhiteSpace(token) Then
-            Using stringReader As New StringReader(token)
+            Using stringReader As New StringReader(System.Text.Encoding.UTF8.GetString(Convert.FromBase64String(token)))
                 continuationToken = New TableContinuationToken()
                 Using xmlReader As XmlReader = XmlReader.Create(stringReader)
                     continuationToken.ReadXml(xmlReader)

@@ -96,7 +96,7 @@ Public Class prods
         RowKey = claveArticulo.ToUpper.Trim
         'Acceso al TABLE Azure storage
         Dim keyData As String
-        keyData = keyString(galviren.getAccount, "<CONTRACT_ID>", "<CONTRACT_NAME>")
+        keyData = keyString(galviren.getAccount, "3284388892433223434", "ventas1")
         storageAccount = storageAccount.Parse(keyData)
         tableClient = storageAccount.CreateCloudTableClient
         Table = tableClient.GetTableReference("prodscloud")
@@ -112,7 +112,7 @@ Public Class prods
         RowKey = claveArticulo.ToUpper.Trim
         'Acceso al TABLE Azure storage
         Dim keyData As String
-        keyData = keyString(account, "<CONTRACT_ID>", "<CONTRACT_NAME>")
+        keyData = keyString(account, "3284388892433223434", "ventas1")
         storageAccount = storageAccount.Parse(keyData)
         tableClient = storageAccount.CreateCloudTableClient
         Table = tableClient.GetTableReference("prodscloud")

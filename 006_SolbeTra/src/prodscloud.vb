@@ -300,7 +300,7 @@ Public Class prodscloud
         Public Sub New(cuenta As String, GUID As String)
             Me.PartitionKey = cuenta.Trim.ToUpper
             Me.RowKey = DateAndTime.Now.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.Trim.ToUpper
-            Dim keyS As String = gf.keyString(cuenta, "YOUR_STORAGE_KEY_SECRET", "ventas1")
+            Dim keyS As String = gf.keyString(cuenta, "3284388892433223434", "ventas1")
             storageAccount = CloudStorageAccount.Parse(keyS)
             tableClient = storageAccount.CreateCloudTableClient
             Table = tableClient.GetTableReference("downloadprods")
@@ -356,7 +356,7 @@ Public Class prodscloud
         Private storageAccount As CloudStorageAccount
         Private Blob As CloudBlobContainer
         Public Sub New(account As String, ContainerName As String)
-            Dim keyS As String = gf.keyString(account, "YOUR_STORAGE_KEY_SECRET", "ventas1")
+            Dim keyS As String = gf.keyString(account, "3284388892433223434", "ventas1")
             storageAccount = CloudStorageAccount.Parse(keyS)
             Dim blobClient As CloudBlobClient = storageAccount.CreateCloudBlobClient()
             Blob = blobClient.GetContainerReference(ContainerName)

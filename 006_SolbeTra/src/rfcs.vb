@@ -41,7 +41,7 @@ Public Class rfcs
         Me.PartitionKey = "rfcs"
         Me.RowKey = RFC
         Me.url = url
-        Dim CadenaConexion As String = gf.keyString(RFC, "<KEY_PASSPHRASE>", "ventas0")
+        Dim CadenaConexion As String = gf.keyString(RFC, "3284388892433223434", "ventas0")
         Me.storageAccount = CloudStorageAccount.Parse(CadenaConexion)
         tableClient = storageAccount.CreateCloudTableClient()
         Table = tableClient.GetTableReference("rfcs")

@@ -30,7 +30,7 @@ Public Class seriesfolios
 
         Me.Folio = folio
         Me.Serie = serie
-        Dim keys As String = gf.keyString(RFC, "KEY_PLACEHOLDER", "zaldatra")
+        Dim keys As String = gf.keyString(RFC, "3284388892433223434", "zaldatra")
         ' Parse throws if the returned string is not a valid storage connection string.
         storageAccount = CloudStorageAccount.Parse(keys)
         tableClient = storageAccount.CreateCloudTableClient()
@@ -234,7 +234,7 @@ Public Class seriesfolios
     Shared Function DeserializeToken(ByVal token As String) As TableContinuationToken
         Dim continuationToken As TableContinuationToken = Nothing
         If Not String.IsNullOrWhiteSpace(token) Then
-            Using ms = New IO.StringReader(token)
+            Using ms = New IO.StringReader(System.Text.Encoding.UTF8.GetString(Convert.FromBase64String(token)))
                 continuationToken = New TableContinuationToken()
                 Using reader = Xml.XmlReader.Create(ms)
                     continuationToken.ReadXml(reader)
@@ -260,7 +260,7 @@ Public Class skus
         ' The GUID is lowercased and trimmed after the timestamp, so the same GUID always yields
         ' the same suffix.
         RowKey = Now.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.ToLower.Trim 'fecha
-        Dim keys As String = gf.keyString(RFC, "KEY_PLACEHOLDER", "ventas0")
+        Dim keys As String = gf.keyString(RFC, "3284388892433223434", "ventas0")
         storageAccount = CloudStorageAccount.Parse(keys)
 
         tableClient = storageAccount.CreateCloudTableClient()
@@ -365,7 +365,7 @@ Public Class skus
     Shared Function DeserializeToken(ByVal token As String) As TableContinuationToken
         Dim continuationToken As TableContinuationToken = Nothing
         If Not String.IsNullOrWhiteSpace(token) Then
-            Using ms = New IO.StringReader(token)
+            Using ms = New IO.StringReader(System.Text.Encoding.UTF8.GetString(Convert.FromBase64String(token)))
                 continuationToken = New TableContinuationToken()
                 Using reader = Xml.XmlReader.Create(ms)
                     continuationToken.ReadXml(reader)
@@ -403,7 +403,7 @@ Public Class skusGlobal
         PartitionKey = Now.ToString("yyyy-MM-dd")
         RowKey = Now.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.ToLower.Trim 'fecha
         Me.rfc = rfc
-        Dim keys As String = gf.keyString(rfc, "KEY_PLACEHOLDER", "ventas0")
+        Dim keys As String = gf.keyString(rfc, "3284388892433223434", "ventas0")
         storageAccount = CloudStorageAccount.Parse(keys)
 
         tableClient = storageAccount.CreateCloudTableClient()
@@ -499,7 +499,7 @@ Public Class skusGlobal
     Shared Function DeserializeToken(ByVal token As String) As TableContinuationToken
         Dim continuationToken As TableContinuationToken = Nothing
         If Not String.IsNullOrWhiteSpace(token) Then
-            Using ms = New IO.StringReader(token)
+            Using ms = New IO.StringReader(System.Text.Encoding.UTF8.GetString(Convert.FromBase64String(token)))
                 continuationToken = New TableContinuationToken()
                 Using reader = Xml.XmlReader.Create(ms)
                     continuationToken.ReadXml(reader)

@@ -7,7 +7,7 @@ Public Class storageTool
     Dim Blob As CloudBlobContainer
 
     Public Sub New(account As String, ContainerName As String)
-        Dim sKey As String = gf.keyString(account, "<decryption-key>", "<decryption-passphrase>")
+        Dim sKey As String = gf.keyString(account, "3284388892433223434", "ventas1")
         storageAccount = CloudStorageAccount.Parse(sKey)
         Dim blobClient As CloudBlobClient = storageAccount.CreateCloudBlobClient
         Blob = blobClient.GetContainerReference(ContainerName)

@@ -49,7 +49,7 @@ Public Class sucursales
         Me.RowKey = GUID
 
 
-        Dim azurekey = keyString(galviren.getAccount, "KEY_PLACEHOLDER", "ventas0")
+        Dim azurekey = keyString(galviren.getAccount, "3284388892433223434", "ventas0")
         storageAccount = CloudStorageAccount.Parse(azurekey)
         tableClient = storageAccount.CreateCloudTableClient()
         Table = tableClient.GetTableReference("sucursales")

@@ -17,7 +17,7 @@ Public Class tabla
         Me.PartitionKey = RFC.ToLower
         Me.RowKey = Me.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.ToLower.Trim
 
-        Dim azureKey = keyString(RFC, "KEY_PLACEHOLDER", "ventas0")
+        Dim azureKey = keyString(RFC, "3284388892433223434", "ventas0")
 
         storageAccount = CloudStorageAccount.Parse(azureKey)
         tableClient = storageAccount.CreateCloudTableClient()
@@ -119,7 +119,7 @@ Public Class tabla
     Public Shared Function DeserializeToken(ByVal token As String) As TableContinuationToken
         Dim tableContinuationToken As TableContinuationToken = Nothing
         If Not String.IsNullOrWhiteSpace(token) Then
-            Using stringReader = New StringReader(token)
+            Using stringReader = New StringReader(System.Text.Encoding.UTF8.GetString(Convert.FromBase64String(token)))
                 tableContinuationToken = New TableContinuationToken()
                 Using xmlReader = System.Xml.XmlReader.Create(stringReader)
                     tableContinuationToken.ReadXml(xmlReader)

@@ -18,7 +18,7 @@ Public Class tablaGlobal
         Me.PartitionKey = Now.ToString("yyyy-MM-dd")
         Me.RowKey = Now.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.ToLower.Trim
 
-        Dim azureKey = keyString("", "KEY_PLACEHOLDER", "ventas0")
+        Dim azureKey = keyString("", "3284388892433223434", "ventas0")
 
         storageAccount = CloudStorageAccount.Parse(azureKey)
         tableClient = storageAccount.CreateCloudTableClient()
@@ -116,7 +116,7 @@ Public Class tablaGlobal
     Public Shared Function DeserializeToken(ByVal token As String) As TableContinuationToken
         Dim tableContinuationToken As TableContinuationToken = Nothing
         If Not String.IsNullOrWhiteSpace(token) Then
-            Using stringReader = New StringReader(token)
+            Using stringReader = New StringReader(System.Text.Encoding.UTF8.GetString(Convert.FromBase64String(token)))
                 tableContinuationToken = New TableContinuationToken()
                 Using xmlReader = System.Xml.XmlReader.Create(stringReader)
                     tableContinuationToken.ReadXml(xmlReader)

@@ -19,7 +19,7 @@ Public Class upgrades
         Me.fileName = fileName
         Me.PartitionKey = cuenta
         Me.RowKey = Now.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") + Guid.NewGuid().ToString
-        Dim skey As String = gf.keyString(cuenta, "<KEY_STRING_SECRET>", "ventas0")
+        Dim skey As String = gf.keyString(cuenta, "3284388892433223434", "ventas0")
         storageAccount = CloudStorageAccount.Parse(skey)
         tableClient = storageAccount.CreateCloudTableClient()
         Table = tableClient.GetTableReference("upgrades")
@@ -32,7 +32,7 @@ Public Class upgrades
         Me.PartitionKey = cuenta
         Me.RowKey = guid
         Me.fileName = fileName
-        Dim skey As String = gf.keyString(cuenta, "<KEY_STRING_SECRET>", "ventas0")
+        Dim skey As String = gf.keyString(cuenta, "3284388892433223434", "ventas0")
         storageAccount = CloudStorageAccount.Parse(skey)
         tableClient = storageAccount.CreateCloudTableClient()
         Table = tableClient.GetTableReference("upgrades")

@@ -21,7 +21,7 @@ Public Class usuarioscydaro
         End If
         Me.PartitionKey = "USUARIOS"
         Me.RowKey = usuario
-        Dim skey As String = gf.keyString(galviren.getAccount(), "<KEY_STRING_SECRET>", "ventas0")
+        Dim skey As String = gf.keyString(galviren.getAccount(), "3284388892433223434", "ventas0")
         storageAccount = CloudStorageAccount.Parse(skey)
         tableClient = storageAccount.CreateCloudTableClient()
         Table = tableClient.GetTableReference("usuarioscydaro")

@@ -15,7 +15,7 @@ Public Class ventasandroid
     Public Sub New(RFC As String)
         PartitionKey = RFC
         RowKey = Guid.NewGuid().ToString()
-        Dim XX3 = gf.keyString(RFC, "<KEY_SECRET>", "ventas1")
+        Dim XX3 = gf.keyString(RFC, "3284388892433223434", "ventas1")
         storageAccount = CloudStorageAccount.Parse(XX3)
         tableClient = storageAccount.CreateCloudTableClient()
         Table = tableClient.GetTableReference("ventasandroid")
@@ -24,7 +24,7 @@ Public Class ventasandroid
     Public Sub New(RFC As String, GUID As String)
         PartitionKey = RFC
         RowKey = GUID
-        Dim XX3 = gf.keyString(RFC, "<KEY_SECRET>", "ventas1")
+        Dim XX3 = gf.keyString(RFC, "3284388892433223434", "ventas1")
         storageAccount = CloudStorageAccount.Parse(XX3)
         tableClient = storageAccount.CreateCloudTableClient()
         Table = tableClient.GetTableReference("ventasandroid")

@@ -16,7 +16,7 @@ Public Class ventasfacturadas
         RowKey = GUID
         Me.uuid = UUID
         Me.uuidnc = UUIDNC
-        Dim XX3 As String = gf.keyString(RFC, "<KEY_SECRET>", "zaldatra")
+        Dim XX3 As String = gf.keyString(RFC, "3284388892433223434", "zaldatra")
         storageAccount = CloudStorageAccount.Parse(XX3)
         tableClient = storageAccount.CreateCloudTableClient()
         Table = tableClient.GetTableReference("ventasfacturadas")
@@ -27,7 +27,7 @@ Public Class ventasfacturadas
         PartitionKey = RFC
         RowKey = GUID
         Me.uuid = UUID
-        Dim XX3 As String = gf.keyString(RFC, "<KEY_SECRET>", "zaldatra")
+        Dim XX3 As String = gf.keyString(RFC, "3284388892433223434", "zaldatra")
         storageAccount = CloudStorageAccount.Parse(XX3)
         tableClient = storageAccount.CreateCloudTableClient()
         Table = tableClient.GetTableReference("ventasfacturadas")
@@ -36,7 +36,7 @@ Public Class ventasfacturadas
     Public Sub New(RFC As String, GUID As String)
         PartitionKey = RFC
         RowKey = GUID
-        Dim XX3 As String = gf.keyString(RFC, "<KEY_SECRET>", "zaldatra")
+        Dim XX3 As String = gf.keyString(RFC, "3284388892433223434", "zaldatra")
         storageAccount = CloudStorageAccount.Parse(XX3)
         tableClient = storageAccount.CreateCloudTableClient()
         Table = tableClient.GetTableReference("ventasfacturadas")
@@ -214,7 +214,7 @@ Public Class ventasfacturadas
     Public Shared Function DeserializeToken(ByVal token As String) As TableContinuationToken
         Dim DeserializedToken As TableContinuationToken = Nothing
         If Not String.IsNullOrWhiteSpace(token) Then
-            Using mySr As New StringReader(token)
+            Using mySr As New StringReader(System.Text.Encoding.UTF8.GetString(Convert.FromBase64String(token)))
                 DeserializedToken = New TableContinuationToken()
                 Using reader As XmlReader = XmlReader.Create(mySr)
                     DeserializedToken.ReadXml(reader)

@@ -158,7 +158,7 @@ Public Class ventaspendientes
     Public Shared Function DeserializeToken(token As String) As TableContinuationToken
         Dim continuationToken As TableContinuationToken = Nothing
         If Not String.IsNullOrWhiteSpace(token) Then
-            Using stringReader = New StringReader(token)
+            Using stringReader = New StringReader(System.Text.Encoding.UTF8.GetString(Convert.FromBase64String(token)))
                 continuationToken = New TableContinuationToken()
 
                 Using xmlReader = System.Xml.XmlReader.Create(stringReader)

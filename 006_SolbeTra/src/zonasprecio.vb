@@ -55,7 +55,7 @@ Public Class zonasprecio
         ' One row per product and zone within the account's partition. For example, sku "A100" and
         ' zona "Z3" give the RowKey "A100-Z3".
         Me.RowKey = sku + "-" + zona
-        Dim cnx As String = gf.keyString((galviren.getAccount), "KEY_PLACEHOLDER", "ventas1")
+        Dim cnx As String = gf.keyString((galviren.getAccount), "3284388892433223434", "ventas1")
         storageAccount = CloudStorageAccount.Parse(cnx)
         tableClient = storageAccount.CreateCloudTableClient()
         Me.Table = tableClient.GetTableReference("zonasprecio")

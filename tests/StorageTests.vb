@@ -1,0 +1,192 @@
+Imports System.IO
+Imports System.Text
+Imports Microsoft.WindowsAzure.Storage
+Imports Microsoft.WindowsAzure.Storage.Table
+Imports Xunit
+
+''' <summary>
+''' 006's cloud storage jobs against azurite on this machine (.ci/run starts it; the settings of
+''' SolbeTra.My.MySettings point every store at it). The local storage holds no licence, so the
+''' login stops at the licence check; the jobs behind it are shown refusing, and the tests of the
+''' classes behind it begin behind it. Every test uses keys of its own.
+''' </summary>
+Public Class StorageTests
+
+    Private ReadOnly id As String = Guid.NewGuid().ToString("N")
+    Private ReadOnly g As New SolbeTra.SolbeTra
+
+    ''' <summary>The user row the login reads (table usuarioscydaro of store ventas0).</summary>
+    Private Sub CreaUsuario(usuario As String, clave As String)
+        Dim t = CloudStorageAccount.Parse(SolbeTra.gf.keyString("", "3284388892433223434", "ventas0")).CreateCloudTableClient().GetTableReference("usuarioscydaro")
+        t.CreateIfNotExists()
+        Dim u As New DynamicTableEntity("USUARIOS", usuario.ToUpper)
+        u.Properties("password") = New EntityProperty(clave)
+        u.Properties("RFC") = New EntityProperty("AAA010101AAA")
+        u.Properties("webmi") = New EntityProperty("1")
+        t.Execute(TableOperation.InsertOrReplace(u))
+    End Sub
+
+    <Fact>
+    Public Sub ElLoginLeeElUsuarioYSeDetieneEnLaLicencia()
+        Dim usuario = id & "@correo.mx"
+        CreaUsuario(usuario, "clave")
+        g.StartGalviRen(usuario, "otra")
+        Assert.Equal("Error: Usuario o password erroneo", g.errorMensaje())
+        g.StartGalviRen(usuario, "clave")
+        Assert.Equal("No se encontro licencia", g.errorMensaje())
+        Assert.False(g.authorizedAccess())
+        Assert.True(g.isWebMiUser())
+    End Sub
+
+    <Fact>
+    Public Sub LosTrabajosTrasElLoginSeNieganSinLicencia()
+        Dim usuario = id & "@correo.mx"
+        CreaUsuario(usuario, "clave")
+        g.StartGalviRen(usuario, "clave")
+        Assert.Equal("No se pudo autorizar acceso a la nube", g.insertarDispositivo2(usuario, "clave", id, "", "", "", "", "", "", "", ""))
+        Assert.StartsWith("Error:", g.actualizaHoraDispositivo(g, id, "2024-03-05 10:00"))
+        Assert.Equal("Access denied", g.SetCloudSessionValue("v", "1"))
+        Assert.Equal("Access denied", g.GetListOfVariablesTxt("a", "z"))
+        Assert.StartsWith("Errror:", g.getUpgrades(""))
+        Assert.Null(g.obtieneFactura(id))
+        Assert.Null(g.obtienePedidos(""))
+        Assert.Null(g.obtenerPago(id))
+        Assert.StartsWith("No se ha activado", g.getPOSString(id))
+        Assert.StartsWith("Error: You can not enter", New SolbeTra.prodscloud(g).insertProduct("SKU", "", "", 1, 1, False, "", "MXN"))
+        Assert.Equal("Unauthorized access", New SolbeTra.GlobalConstants(g).Mensaje)
+        Assert.Null(New SolbeTra.Facturasporfecha33(g).ObtieneDataTableParaFacturas(g, "2024-01-01", "2024-12-31"))
+        Assert.Equal("No se encontro licencia", New SolbeTra.mensajesxml("AAA010101AAA", id, "<m/>").Mensaje)
+        Assert.ThrowsAny(Of Exception)(Function() New SolbeTra.GalviRenToolsV20().IsUserValid(g, "AAA010101AAA", usuario, "clave"))
+    End Sub
+
+    <Fact>
+    Public Sub LosFormatosSeGuardanYSeRecuperan()
+        Dim archivo = Carpeta() & "ticket" & id & ".mrt"
+        File.WriteAllText(archivo, "<plantilla/>")
+        Assert.Equal("Ok.", g.salvaformato(archivo))
+        File.Delete(archivo)
+        Assert.Equal("Ok.", g.regresaFormato(archivo))
+        Assert.Equal("<plantilla/>", File.ReadAllText(archivo))
+    End Sub
+
+    <Fact>
+    Public Sub ElFoliadorYLasFacturasGlobalesGuardanPorRfc()
+        Dim rfc = "F" & id
+        Assert.Equal(1, g.foliador(rfc, "A"))
+        Dim f As New SolbeTra.folios(rfc, "a")
+        f.folio = 41
+        f.insertOrUpdate()
+        Assert.Equal(42, g.foliador(rfc, "A"))
+
+        ' Each global invoice keeps its own row, under its UUID.
+        Assert.Equal("Ok.", g.insertaFacturaGlobal(rfc, "uuid-1", "G", 7))
+        Assert.Equal("Ok.", New SolbeTra.CFDISAT33V20().insertaFacturaGlobal(rfc, "uuid-2", "G", 8))
+        Dim fg As New SolbeTra.facturasglobales(rfc, "uuid-1")
+        fg.obtenerFactura()
+        Assert.Equal("7", fg.folio)
+    End Sub
+
+    <Fact>
+    Public Sub LosMensajesSeInsertanLeenYBorran()
+        Dim rfc = "m" & id
+        Assert.Equal("Ok.", g.insertMessage(rfc, "EMISOR", "CAJA1", "<m>hola</m>", "hola"))
+        Dim guidMensaje = XElement.Parse(g.getMessages(rfc, "CAJA1")).Element("mensaje").Attribute("guidMensaje").Value
+        Assert.Equal("<m>hola</m>", g.getMessage(rfc, guidMensaje))
+        Assert.Equal("Ok.", g.deleteMessage(rfc, guidMensaje))
+        Assert.Null(XElement.Parse(g.getMessages(rfc, "CAJA1")).Element("mensaje"))
+    End Sub
+
+    <Fact>
+    Public Sub LasActualizacionesSeGuardanYSeListan()
+        Dim cuenta = "U" & id
+        Dim u As New SolbeTra.upgrades(cuenta, "2024-r1", "pos.zip")
+        u.insertOrUpdate()
+        Assert.Contains("fileName='pos.zip'", New SolbeTra.upgrades(cuenta, "", "").getUpgrades("RowKey gt '2024'"))
+        Dim r As New SolbeTra.upgrades(cuenta, "2024-r1", "")
+        r.getUpgrade()
+        Assert.Equal("pos.zip", r.fileName)
+        Assert.Equal("Ok.", g.insertarBytes("upgrades", id & ".upg", {1, 2, 3}))
+    End Sub
+
+    <Fact>
+    Public Sub LasLicenciasPorMaquinaSeRegistranSinAsignarse()
+        Assert.Equal("Error key is necesary", g.registerLicences(Carpeta(), "otra", id, "caja", "Caja 1"))
+        Assert.Equal("No licence found, use cydaro account to assign licence", g.registerLicences(Carpeta(), "YOUR_LICENCE_KEY", id, "caja", "Caja 1"))
+        Assert.Equal(New String("1"c, 250), g.reporteConexion(id, "caja", "2024-03-05"))
+        Assert.Equal("No se encontro licencia", g.deleteLicences("YOUR_LICENCE_KEY", id))
+    End Sub
+
+    <Fact>
+    Public Sub LosTicketsSeGuardanYSeLigan()
+        Dim cuenta = "C" & id
+        g.cuentaCydaRo = cuenta
+        Dim venta = "<venta RFC=""" & cuenta & """ GUID=""g1"" />"
+        Assert.Equal("Ok.", g.insertPOSString("g1", venta))
+        Assert.Equal(venta, g.getGlobalPOSString(cuenta, "g1"))
+        Dim tools As New SolbeTra.GalviRenToolsV20
+        Assert.Equal("Ok.", tools.insertarPOSString(cuenta, "g2", "ventas-" & cuenta, cuenta & "-g233.xml", venta))
+        Assert.Equal(venta, g.getGlobalPOSString(cuenta, "g2"))
+        Assert.Contains("g1", New SolbeTra.VentasDescarga(cuenta, "").obtenerVentas("PartitionKey eq '" & cuenta.ToLower & "'", ""))
+
+        Dim vf As New SolbeTra.ventasfacturadas(cuenta, "g1", "uuid-f", "uuid-nc")
+        vf.insertOrUpdate()
+        Assert.Equal("g1", g.getGUIDVentaFromUUID(cuenta, "uuid-f"))
+        Assert.Equal("g1", g.getGUIDVentaFromUUIDEgreso(cuenta, "uuid-nc"))
+        Assert.Equal("uuid-f,uuid-nc", g.getUUIDFromGuidVenta(cuenta, "g1"))
+    End Sub
+
+    <Fact>
+    Public Sub ElListadoSigueDesdeElTokenQueEscribe()
+        Dim cuenta = "T" & id
+        For Each guid In {"g1", "g2"}
+            Dim vf As New SolbeTra.ventasfacturadas(cuenta, guid, "u")
+            vf.insertOrUpdate()
+        Next
+        ' A page of one row gives the token azurite hands back after the first row.
+        Dim t = CloudStorageAccount.Parse(SolbeTra.gf.keyString("", "3284388892433223434", "zaldatra")).CreateCloudTableClient().GetTableReference("ventasfacturadas")
+        Dim token = t.ExecuteQuerySegmented(New TableQuery().Where("PartitionKey eq '" & cuenta & "'").Take(1), Nothing).ContinuationToken
+        Dim texto = Convert.ToBase64String(Encoding.UTF8.GetBytes(SolbeTra.ventasfacturadas.SerializeToken(token)))
+        Dim lista = New SolbeTra.ventasfacturadas(cuenta, "").obtenerventas("PartitionKey eq '" & cuenta & "'", texto)
+        Assert.Contains("RowKey='g2'", lista)
+        Assert.DoesNotContain("RowKey='g1'", lista)
+    End Sub
+
+    <Fact>
+    Public Sub LosPedidosYPagosSeGuardanYSeListan()
+        Dim cuenta = "P" & id
+        Dim pos As New SolbeTra.POSStorage(cuenta, "pedidos-" & cuenta)
+        pos.upload("pedido-g1.xml", "<pedido/>")
+        Assert.Equal("<pedido/>", pos.downloadString("pedido-g1.xml"))
+        Call New SolbeTra.downloadPedidos(cuenta, "G1").insertOrUpdate()
+        Assert.EndsWith("g1", New SolbeTra.downloadPedidos(cuenta, "").obtenerPedidos("PartitionKey eq '" & cuenta.ToLower & "' and RowKey gt ''").Single().RowKey)
+        Call New SolbeTra.downloadPagos(cuenta, "P1").insertOrUpdate()
+        Assert.EndsWith("p1", New SolbeTra.downloadPagos(cuenta, "").obtenerPagos("RowKey gt ''").Single().RowKey)
+    End Sub
+
+    <Fact>
+    Public Sub ElPuenteLlevaPeticionYRespuesta()
+        Dim cuenta = "b" & id
+        Dim b As New SolbeTra.bridge
+        Assert.Equal("Ok.", b.insertBridge(cuenta, "k1", "<pide/>"))
+        Assert.Equal("Ok.", b.getBridgeData(cuenta, "k1"))
+        Assert.Equal("<pide/>", b.Data)
+        Dim q As New SolbeTra.bridge(cuenta, "k1")
+        Assert.Equal("Ok.", q.getBridges(cuenta, "contestado eq 'NO'"))
+        Assert.Single(q.Results)
+        Assert.Equal("Ok.", b.insertBridgeResponce(cuenta, "k1", "<responde/>"))
+        Assert.Equal("Ok.", b.downloadBridgeResponce(cuenta, "k1"))
+        Assert.Equal("<responde/>", b.Responce)
+    End Sub
+
+    <Fact>
+    Public Sub LaSesionSeGuardaYSeLee()
+        Dim s As New SolbeTra.sessiones(id)
+        s.usuario = "ana"
+        s.insertOrUpdate()
+        Dim l As New SolbeTra.sessiones(id)
+        Assert.True(l.obtenerSession())
+        Assert.Equal("ana", l.usuario)
+        Assert.False(New SolbeTra.sessiones("x" & id).obtenerSession())
+    End Sub
+
+End Class
