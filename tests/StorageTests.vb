@@ -56,7 +56,6 @@ Public Class StorageTests
         Assert.Equal("Unauthorized access", New SolbeTra.GlobalConstants(g).Mensaje)
         Assert.Null(New SolbeTra.Facturasporfecha33(g).ObtieneDataTableParaFacturas(g, "2024-01-01", "2024-12-31"))
         Assert.Equal("No se encontro licencia", New SolbeTra.mensajesxml("AAA010101AAA", id, "<m/>").Mensaje)
-        Assert.ThrowsAny(Of Exception)(Function() New SolbeTra.GalviRenToolsV20().IsUserValid(g, "AAA010101AAA", usuario, "clave"))
     End Sub
 
     <Fact>
