@@ -188,4 +188,28 @@ Public Class StorageTests
         Assert.False(New SolbeTra.sessiones("x" & id).obtenerSession())
     End Sub
 
+    <Fact>
+    Public Sub ElCfdiGuardadoSeLeeConLaClave()
+        Dim trabajo = Carpeta()
+        CreaCsd(trabajo & "csd.cer", trabajo & "csd.key", "12345678a")
+        Dim fe As New CFDI33.CFDI33(trabajo & "csd.cer", trabajo & "csd.key", "12345678a", trabajo, AppDomain.CurrentDomain.BaseDirectory)
+        fe.datosComprobante("MXN", 0, "Contado", New Date(2024, 3, 5, 10, 20, 30), "15", "01", "PUE", "", "1", "A", "ingreso", "")
+        fe.datosEmisor("AAA010101AAA", "EMPRESA DE PRUEBA")
+        fe.AgregarRegimenFiscal("601")
+        fe.datosReceptor("XAXX010101000", "PUBLICO EN GENERAL", "G03")
+        fe.datosExpedidoEn("45079")
+        Dim c = fe.ConceptoNuevo("51142002", 2, "ASPIRINA", 0, "7501", "H87", "PIEZA", 50, "IVA", "Tasa", 0.16D, 0)
+        fe.TrasladoImpuesto(c, 100, 16, "IVA", "Tasa", 0.16D)
+        fe.calculaImportes()
+        Assert.Equal("Ok.", fe.salvaComprobante())
+        ' insertCfdiOnCloud cannot run here: validaCFDI loads the SAT schemas from the internet. Its
+        ' upload goes through insertarBytes' storage, which obtieneCFDI reads back.
+        Dim uuid = Guid.NewGuid().ToString()
+        Assert.Equal("Ok.", g.insertarBytes("cfdis-aaa010101aaa", "aaa010101aaa-" & uuid & ".xml", File.ReadAllBytes(trabajo & "CFDI-AAA010101AAA-A-15.xml")))
+        Assert.Null(g.obtieneCFDI("otra", "AAA010101AAA", uuid))
+        Dim leido = g.obtieneCFDI("YOUR_ACCESS_KEY", "AAA010101AAA", uuid)
+        Assert.True(leido IsNot Nothing, g.errorMensaje())
+        Assert.Equal(100D, leido.Comprobante.SubTotal)
+    End Sub
+
 End Class
