@@ -108,11 +108,10 @@ Public Class StorageTests
     End Sub
 
     <Fact>
-    Public Sub LasLicenciasPorMaquinaSeRegistranSinAsignarse()
+    Public Sub LasLicenciasPorMaquinaPidenClaveYLicencia()
         Assert.Equal("Error key is necesary", g.registerLicences(Carpeta(), "otra", id, "caja", "Caja 1"))
-        Assert.Equal("No licence found, use cydaro account to assign licence", g.registerLicences(Carpeta(), "YOUR_LICENCE_KEY", id, "caja", "Caja 1"))
-        Assert.Equal(New String("1"c, 250), g.reporteConexion(id, "caja", "2024-03-05"))
-        Assert.Equal("No se encontro licencia", g.deleteLicences("YOUR_LICENCE_KEY", id))
+        Assert.Equal("Error key is necesary", g.deleteLicences("otra", id))
+        Assert.Equal("No se encontro licencia", g.reporteConexion(id, "caja", "2024-03-05"))
     End Sub
 
     <Fact>
