@@ -8,7 +8,6 @@ Imports SolbeTra
 ''' data classes with SQLIA and runs the script.
 ''' </summary>
 Public Class frmEditor
-    Public formato As String = ""
     Public Uid As String = ""
     Public Estacion As String = ""
     Public AppPath As String = ""
@@ -23,7 +22,6 @@ Public Class frmEditor
     ''' </summary>
     Sub New(formato As String, Uid As String, Estacion As String, AppPath As String, ConnectionString As String, galviren As SolbeTra.SolbeTra, MyParent As Object)
         InitializeComponent()
-        Me.formato = formato
         Me.Uid = Uid
         Me.Estacion = Estacion
         Me.AppPath = AppPath

@@ -494,9 +494,7 @@ Partial Public Class FenriBexComm
         Try
 
             ' Each start replaces the previous SolbeTra instance.
-            galviren = New SolbeTra.SolbeTra
-            galviren.AppPath = AppPath
-            galviren.deleteParametersFile()
+            deleteParametersFile()
 
             If String.IsNullOrEmpty(Me.m_cydaroaccount) Then
                 Me.m_cydaroactive = False
