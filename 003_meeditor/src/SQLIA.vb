@@ -95,7 +95,7 @@ Public Class SQLIA
                 If r("field_type") = "nvarchar" Then
 
                     'nvarchar(MAX)
-                    If CInt(r("max_length") / 2) = 255 Then
+                    If r("max_length") = -1 Then
                         ft = r("field_type") & "(MAX)"
                     Else
                         ft = r("field_type") & "(" & CInt(r("max_length") / 2) & ")"
@@ -103,10 +103,10 @@ Public Class SQLIA
 
                 ElseIf r("field_type") = "char" Then
 
-                    If CInt(r("max_length") / 2) = 255 Then
+                    If r("max_length") = -1 Then
                         ft = r("field_type") & "(MAX)"
                     Else
-                        ft = r("field_type") & "(" & CInt(r("max_length") / 2) & ")"
+                        ft = r("field_type") & "(" & r("max_length") & ")"
                     End If
 
                 Else
@@ -138,7 +138,7 @@ Public Class SQLIA
                 If r("field_type") = "nchar" Then
 
                     'nvarchar(MAX)
-                    If CInt(r("max_length") / 2) = 255 Then
+                    If r("max_length") = -1 Then
                         ft = r("field_type") & "(MAX)"
                     Else
                         ft = r("field_type") & "(" & CInt(r("max_length") / 2) & ")"
@@ -263,7 +263,7 @@ Public Class SQLIA
 
         'COMPLETANDO LA CLASE
         s.AppendLine("       '''Public variables")
-        s.AppendLine("       Public sql As New GalviRen.SQLServerTools")
+        s.AppendLine("       Public sql As New SolbeTra.SQLServerToolsV20")
         s.AppendLine("")
         s.AppendLine("       '''Properties")
         s.AppendLine(readParameters)

@@ -126,13 +126,14 @@ Public Class createUpgrate
         Me.ConnectionString = ConnectionString
         Me.fileName = fileName
         ' For example, "C:\app" and "ventas.upg" give "C:\app\GalviRen\ventas.upg".
-        Me.fullFileName = AppPath + "\GalviRen\" + fileName
+        Me.fullFileName = IO.Path.Combine(AppPath, "GalviRen", fileName)
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(fullFileName))
         ' CREATE TABLE IF NOT EXISTS would keep an old act table. Deleting the file first stops
         ' rows from an earlier package ending up in this one.
-        If System.IO.File.Exists(AppPath + "\GalviRen\" + fileName) Then
-            IO.File.Delete(AppPath + "\GalviRen\" + fileName)
+        If System.IO.File.Exists(fullFileName) Then
+            IO.File.Delete(fullFileName)
         End If
-        SQLiteConnectionString = "Data Source=" & AppPath & "\GalviRen\" & fileName & ";Version=3;BinaryGUID=False;"
+        SQLiteConnectionString = "Data Source=" & fullFileName & ";Version=3;BinaryGUID=False;"
         sqlite.SetConnection(SQLiteConnectionString)
         creaTabla()
     End Sub

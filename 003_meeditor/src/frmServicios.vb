@@ -46,7 +46,7 @@ Public Class frmServicios
         ' redirected to the shared instance and moved from integrated to SQL login, e.g.
         ' "integrated security=sspi" becomes "integrated security=false".
         If f.ConnectionString.ToLower().IndexOf("(localdb)\solberix") >= 0 Then
-            conection = f.ConnectionString.ToLower().Replace("(localdb)\solberix", "(localdb)\.\SolbeRixShare") & "user id=admin;Password=<password>;"
+            conection = f.ConnectionString.ToLower().Replace("(localdb)\solberix", "(localdb)\.\SolbeRixShare") & ";user id=admin;Password=<password>;"
             conection = conection.Replace("sspi", "false")
         Else
             conection = f.ConnectionString
