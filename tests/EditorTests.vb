@@ -41,6 +41,20 @@ Public Class EditorTests
     End Sub
 
     <Fact>
+    Public Sub ElEditorAbreYGuardaElScriptDelFormato()
+        Dim f As New meeditor.frmEditor("ventas", "u1", "caja1", app, cn, New SolbeTra.SolbeTra, Nothing)
+        f.Show()
+        Dim editor As Control = f.Controls.Find("Editor", True)(0)
+        Assert.Equal("Public Class MainClass", editor.Text)
+        editor.Text = "Public Class MainClass : End Class"
+        Clic(f, "btnGuardar")
+        Dim r As DataRow = Tabla("SELECT * FROM formatosdelta WHERE formato = 'ventas'").Rows(0)
+        Assert.Equal("Public Class MainClass : End Class", r("codigo"))
+        Assert.Equal(Today, r("usufecha"))
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub FrmSQLGuardaYVuelveALeerLaInstruccion()
         Dim f As New meeditor.frmSQL(0, cn, "ventas")
         f.Show()

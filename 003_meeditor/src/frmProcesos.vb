@@ -26,7 +26,7 @@ Public Class frmProcesos
         dt = sql.SQLTable("SELECT * FROM formatosdetalle WHERE id = " & Me.id, Me.ConnectionString)
 
 
-        Me.buttonCancel = buttonCancel
+        Me.CancelButton = buttonCancel
 
         ActualizaGrid()
     End Sub
