@@ -9,7 +9,6 @@ namespace SqlServer
     class Session
     {
         readonly SqliteConnection db;
-        readonly Dictionary<string, object> variables = new Dictionary<string, object>();
 
         public Session(string file)
         {
@@ -23,6 +22,7 @@ namespace SqlServer
         public bool Run(string batch, Dictionary<string, object> parameters, Tokens w, bool inProc)
         {
             List<string> statements = Split(batch);
+            var variables = new Dictionary<string, object>(); // a batch's own, as in T-SQL
             for (int n = 0; n < statements.Count; n++)
             {
                 int more = n < statements.Count - 1 ? 1 : 0;
@@ -51,7 +51,8 @@ namespace SqlServer
                             }
                             if (r.FieldCount == 0)
                             {
-                                w.Done(more, inProc ? 0xFF : 0, r.RecordsAffected);
+                                bool counts = Regex.IsMatch(sql, @"^(INSERT|UPDATE|DELETE)\b", RegexOptions.IgnoreCase);
+                                w.Done(more, inProc ? 0xFF : 0, counts ? r.RecordsAffected : -1);
                                 continue;
                             }
                             var names = new string[r.FieldCount];
