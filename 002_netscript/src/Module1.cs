@@ -28,22 +28,22 @@ namespace netscript
             else
             {
                 string XMLCloudDLL = "";
-                // Each optional argument is positional: a namespace at index 3 needs a library at
-                // index 2 before it.
+                // Each optional argument is positional, in SolbeTra.netscript2's order: references,
+                // parameters, connection string and folder.
                 if (comando_linea.Count() > 2)
                     XMLCloudDLL = comando_linea[2];
                 else
                 {
-                    XMLCloudDLL = "GalviRen.dll";
+                    XMLCloudDLL = "SolbeTra.dll";
                 }
 
-                string Namespace = "";
+                string Parametros = "";
                 if (comando_linea.Count() > 3)
-                    Namespace = comando_linea[3];
+                    Parametros = comando_linea[3];
 
-                string Referencias = "";
+                string ConnectionString = "";
                 if (comando_linea.Count() > 4)
-                    Referencias = comando_linea[4];
+                    ConnectionString = comando_linea[4];
 
                 // Without a sixth argument the working folder is the launcher's own base
                 // directory, not the current directory.
@@ -51,7 +51,7 @@ namespace netscript
                 if (comando_linea.Count() > 5)
                     ln_directorio = comando_linea[5];
 
-                // The toolkit is given the script path as its argument and relative references.
+                // The toolkit is given the script path as its file source and compiles it in memory.
                 Console.WriteLine(CanalGalviRen
                                   .RunAssembly(
                                                "", // Declaracion
@@ -61,9 +61,9 @@ namespace netscript
                                                "",
                                                "", //Seleccion
                                                ln_directorio,
-                                               Referencias,
+                                               ConnectionString,
                                                true,
-                                               Namespace,
+                                               Parametros,
                                                null,
                                                comando_linea[1]
                                                ));

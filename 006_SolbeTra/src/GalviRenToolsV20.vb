@@ -509,7 +509,7 @@ Public Class GalviRenToolsV20
             CompParams.GenerateInMemory = True
         Else
             CompParams.GenerateInMemory = False
-            CompParams.OutputAssembly = AppPath & "\SourceScript\" & AssemblyName.ToLower & ".dll"
+            CompParams.OutputAssembly = AppPath & "\SourceScript\" & AssemblyName & ".dll"
         End If
         CompParams.ReferencedAssemblies.Add("System.dll")
         CompParams.ReferencedAssemblies.Add("System.Windows.Forms.dll")
@@ -642,7 +642,8 @@ Public Class GalviRenToolsV20
                 End If
             Next
         End If
-        CompParams.GenerateInMemory = True
+        CompParams.GenerateInMemory = CompileOnMemory
+        If Not CompileOnMemory Then CompParams.OutputAssembly = AssemblyName
         CompParams.TempFiles = New TempFileCollection(Environment.GetEnvironmentVariable("TEMP"), keepFiles)
         CompParams.IncludeDebugInformation = keepFiles
         CompParams.TempFiles.KeepFiles = keepFiles

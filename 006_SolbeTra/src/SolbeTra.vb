@@ -639,7 +639,7 @@ Imports System.Runtime.InteropServices
 
         Dim proc As New Process()
         With proc.StartInfo
-            .FileName = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location) & "\netscript.exe"
+            .FileName = System.IO.Path.Combine(System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location), "netscript.exe")
             .RedirectStandardOutput = True
             .RedirectStandardError = True
             .RedirectStandardInput = True
@@ -678,7 +678,7 @@ Imports System.Runtime.InteropServices
 
         Dim proc As New Process()
         With proc.StartInfo
-            .FileName = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location) & "\netscript.exe"
+            .FileName = System.IO.Path.Combine(System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location), "netscript.exe")
             .RedirectStandardOutput = True
             .RedirectStandardError = True
             .RedirectStandardInput = True

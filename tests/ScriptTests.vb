@@ -1,0 +1,134 @@
+Imports System.IO
+Imports Xunit
+
+''' <summary>
+''' Users' scripts compiled and run at run time: 006's GalviRenToolsV20 in VB and C#, 002 netscript
+''' as SolbeTra starts it, and 001's post-stamping script ZaldaTra.vb.
+''' </summary>
+Public Class ScriptTests
+
+    Private ReadOnly programa As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "/"
+
+    Private Shared Function Script(lenguaje As String, Optional cuerpo As String = "Uid & "":"" & MyParameters") As String
+        If lenguaje = "CSharp" Then
+            Return "public class MainClass { public string ReturnValue, Uid, MyParameters; public void Main() { ReturnValue = " & cuerpo.Replace("&", "+") & "; } }"
+        End If
+        Return "Public Class MainClass" & vbLf & "Public ReturnValue, Uid, MyParameters As String" & vbLf &
+               "Public Sub Main()" & vbLf & "ReturnValue = " & cuerpo & vbLf & "End Sub" & vbLf & "End Class"
+    End Function
+
+    Private Shared Function Herramienta(lenguaje As String) As SolbeTra.GalviRenToolsV20
+        Dim t As New SolbeTra.GalviRenToolsV20
+        t.setLenguage(lenguaje)
+        Assert.Equal(lenguaje, t.getLenguage())
+        Return t
+    End Function
+
+    <Theory, InlineData("VisualBasic"), InlineData("CSharp")>
+    Public Sub RunAssemblyEjecutaElScriptYDaSuValor(lenguaje As String)
+        Dim t = Herramienta(lenguaje)
+        Assert.Equal("Ok.", t.RunAssembly(Script(lenguaje), "s", Now, "", "u1", "caja1", Carpeta(), "", True, "p1"))
+        Assert.Equal("u1:p1", t.getReturnValue())
+        Assert.Contains("Nada", t.RunAssembly(Script(lenguaje, "Nada"), "s", Now, "", "u1", "caja1", Carpeta(), "", True, ""))
+    End Sub
+
+    <Theory, InlineData("VisualBasic"), InlineData("CSharp")>
+    Public Sub RunAssembly2EnMemoriaYEnDll(lenguaje As String)
+        Dim t = Herramienta(lenguaje)
+        Dim app As String = Carpeta()
+        Assert.Equal("Ok.", t.RunAssembly2(Script(lenguaje), "s", Now, "", "u1", "caja1", app, "", True, "p1"))
+        Assert.Equal("u1:p1", t.getReturnValue())
+        Assert.Equal("Ok.", t.RunAssembly2(Script(lenguaje), "Ventas", Now, "", "u2", "caja1", app, "", False, "p2"))
+        Assert.Equal("u2:p2", t.getReturnValue())
+    End Sub
+
+    <Theory, InlineData("VisualBasic"), InlineData("CSharp")>
+    Public Sub RunAssemblyFromDemandCompilaLaDllUnaVez(lenguaje As String)
+        Dim t = Herramienta(lenguaje)
+        Dim app As String = Carpeta()
+        Assert.Equal("Ok.", t.RunAssemblyFromDemand(Script(lenguaje), "Cierre", Now.AddMinutes(-1), "", "u1", "caja1", app, "", True, "p1"))
+        Assert.Equal("u1:p1", t.getReturnValue())
+        ' The DLL is newer than the script's date: it is run without the code.
+        Assert.Equal("Ok.", t.RunAssemblyFromDemand("", "Cierre", Now.AddMinutes(-1), "", "u2", "caja1", app, "", True, "p2"))
+        Assert.Equal("u2:p2", t.getReturnValue())
+    End Sub
+
+    <Theory, InlineData("VisualBasic"), InlineData("CSharp")>
+    Public Sub CompilanLasDllsDelScript(lenguaje As String)
+        Dim t = Herramienta(lenguaje)
+        Dim app As String = Carpeta()
+        Dim fuente As String = Path.Combine(app, "script.txt")
+        File.WriteAllText(fuente, Script(lenguaje))
+        Assert.Equal("Ok.", t.CompileScriptToDll("", "Uno", "", "u1", "caja1", app, "", False, fuente))
+        Assert.True(File.Exists(Path.GetDirectoryName(fuente) & "\uno.dll"))
+        Assert.Equal("Ok.", t.CompileScriptToDll2(Script(lenguaje), "Dos", "", "u1", "caja1", app, "", False))
+        Assert.True(File.Exists(app & "\SourceScript\Dos.dll"))
+        Assert.Equal("Ok.", t.CompileFromDemandScript("", "Dos", "", "u1", "caja1", app, "", Now.AddMinutes(-1)))
+        Assert.Equal("Ok.", t.OnlyCompileFromDemandScript(Script(lenguaje), "Tres", "", "u1", "caja1", app, "", Now.ToString("yyyy-MM-dd HH:mm:ss")))
+        Assert.True(File.Exists(app & "\SourceScript\Tres.dll"))
+        Assert.StartsWith("Error: Línea:", t.CompileScriptToDll2(Script(lenguaje, "Nada"), "Cuatro", "", "u1", "caja1", app, "", False))
+    End Sub
+
+    Private Function Netscript(ParamArray args() As String) As String
+        Dim p As New Process
+        p.StartInfo = New ProcessStartInfo("mono", String.Join(" ", {Path.Combine(programa, "netscript.exe")}.Concat(args.Select(Function(a) """" & a & """")))) With {
+            .UseShellExecute = False, .RedirectStandardOutput = True, .WorkingDirectory = programa}
+        p.Start()
+        Return p.StandardOutput.ReadToEnd()
+    End Function
+
+    Private Function ScriptDeNetscript(Optional tipoGf As String = "Object") As String
+        Dim archivo As String = Path.Combine(Carpeta(), "cierre.vb")
+        File.WriteAllText(archivo, "Public Class MainClass
+    Public GalviRen, SQLBuilder As Object
+    Public gf As " & tipoGf & "
+    Public Uid, AppPath, MyParameters, ConnectionString As String
+    Public Sub Main()
+        SQLBuilder.CreateInsert(""ventas"")
+        SQLBuilder.AddField(""total"", gf.Val2(MyParameters) * 2)
+        Console.WriteLine(SQLBuilder.CreateQuery() & ""|"" & Uid & ""|"" & GalviRen.AppPath & ""|"" & AppPath & ""|"" & ConnectionString)
+    End Sub
+End Class")
+        Return archivo
+    End Function
+
+    <Fact>
+    Public Sub NetscriptEjecutaUnScriptVB()
+        Assert.Equal("INSERT INTO  ventas  ( total) VALUES (0);||" & programa & "|" & programa & "|" & vbLf & "Ok." & vbLf, Netscript(ScriptDeNetscript("SolbeTra.GlobalFunctions")))
+    End Sub
+
+    <Fact>
+    Public Sub SolbeTraNetscript2PasaParametrosConexionYCarpeta()
+        Dim app As String = Carpeta()
+        Dim salida As String = New SolbeTra.SolbeTra().netscript2(ScriptDeNetscript(), "", "21.5", "Provider=SQLOLEDB.1;Data Source=srv;", app)
+        Assert.Contains("43", salida)
+        Assert.Contains("||" & app & "|" & app & "|Data Source=srv;", salida)
+    End Sub
+
+    <Fact>
+    Public Sub SolbeTraNetscriptDaLosErroresDeCompilacion()
+        Dim archivo As String = Path.Combine(Carpeta(), "malo.vb")
+        File.WriteAllText(archivo, Script("VisualBasic", "Nada"))
+        Assert.Contains("'Nada' is not declared", New SolbeTra.SolbeTra().netscript(archivo, "", ""))
+    End Sub
+
+    <Fact>
+    Public Sub CompilaCodigoCorreElZaldaTraDelPrograma()
+        ' xml2pdf names the PDF after the upper-cased XML path, so the invoice goes to an upper-case folder.
+        Dim trabajo As String = "ZT" & Guid.NewGuid().ToString("N").ToUpper() & "/"
+        Directory.CreateDirectory(trabajo)
+        CreaCsd(trabajo & "CSD.CER", trabajo & "CSD.KEY", "12345678a")
+        Dim fe As New CFDI33.CFDI33(trabajo & "CSD.CER", trabajo & "CSD.KEY", "12345678a", trabajo, programa, Comando:="SINTIMBRE")
+        fe.datosComprobante("MXN", 0, "Contado", New Date(2024, 3, 5), "15", "01", "PUE", "", "1", "A", "ingreso", "")
+        fe.datosEmisor("AAA010101AAA", "EMPRESA DE PRUEBA")
+        fe.AgregarRegimenFiscal("601")
+        fe.datosReceptor("XAXX010101000", "PUBLICO EN GENERAL", "G03")
+        fe.datosExpedidoEn("45079")
+        fe.TrasladoImpuesto(fe.ConceptoNuevo("51142002", 1, "ASPIRINA", 0, "7501", "H87", "PIEZA", 100, "IVA", "Tasa", 0.16D, 0), 100, 16, "IVA", "Tasa", 0.16D)
+        fe.calculaImportes()
+        Assert.Equal("Ok.", fe.generaFacturaElectronica())
+        Assert.True(File.Exists(trabajo & "CFDI-AAA010101AAA-A-15.PDF"))
+        Directory.Delete(trabajo, True)
+    End Sub
+
+End Class
