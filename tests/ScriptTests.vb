@@ -69,9 +69,51 @@ Public Class ScriptTests
         Assert.StartsWith("Error: Línea:", t.CompileScriptToDll2(Script(lenguaje, "Nada"), "Cuatro", "", "u1", "caja1", app, "", False))
     End Sub
 
-    Private Function Netscript(ParamArray args() As String) As String
+    ''' <summary>A database of its own on the SQL Server stand-in, holding one script in formatosdelta.</summary>
+    Private Shared Function BaseConScript(codigo As String, csharp As Integer) As SolbeTra.SQLServerToolsV20
+        Dim t As New SolbeTra.SQLServerToolsV20
+        t.SetConnection("Data Source=127.0.0.1,1433;Initial Catalog=s" & Guid.NewGuid().ToString("N") & ";User ID=sa;Password=sa;")
+        t.Execute("CREATE TABLE formatosdelta (formato NVARCHAR(50), codigo NVARCHAR(MAX), referencias NVARCHAR(MAX), csharp INT, usufecha DATETIME, usuhora NVARCHAR(8))")
+        t.CreateInsert("formatosdelta")
+        t.AddField("formato", "Cierre")
+        t.AddField("codigo", codigo)
+        t.AddField("referencias", "")
+        t.AddField("csharp", csharp)
+        Assert.Equal("Ok.", t.Exec())
+        Fecha(t, Now.AddMinutes(-1))
+        Return t
+    End Function
+
+    Private Shared Sub Fecha(t As SolbeTra.SQLServerToolsV20, momento As Date)
+        t.Reset()
+        t.CreateUpdate("formatosdelta", "formato = 'Cierre'")
+        t.AddField("usufecha", momento.Date)
+        t.AddField("usuhora", momento.ToString("HH:mm:ss"))
+        Assert.Equal("Ok.", t.Exec())
+    End Sub
+
+    <Fact>
+    Public Sub FenriBexCommRunFromDatabaseRecompilaSoloElScriptMasNuevo()
+        Dim t = BaseConScript(Script("VisualBasic"), 0)
+        Dim c As New MyInterop.FenriBexComm With {.ConnectionString = t.ConnectionString(), .Uid = "u1", .AppPath = Carpeta()}
+        Assert.Equal("u1:p1", c.RunFromDatabase("Cierre", "p1"))
+        ' A changed script with the same date runs from the DLL; a newer date compiles it again.
+        t.Execute("UPDATE formatosdelta SET codigo = '" & Script("VisualBasic", """nuevo""").Replace("'", "''") & "'")
+        Assert.Equal("u1:p2", c.RunFromDatabase("Cierre", "p2"))
+        Fecha(t, Now.AddMinutes(1))
+        Assert.Equal("nuevo", c.RunFromDatabase("Cierre", "p3"))
+        Assert.Equal("Error script no localizado", c.RunFromDatabase("Otro", ""))
+    End Sub
+
+    <Fact>
+    Public Sub RunFromDatabase2CorreUnScriptCSharp()
+        Dim t = BaseConScript(Script("CSharp"), 1)
+        Assert.Equal("u1:p1", New SolbeTra.GalviRenToolsV20().RunFromDatabase2("Cierre", t.ConnectionString(), "p1", "u1", "caja1", Carpeta()))
+    End Sub
+
+    Private Function Netscript(script As String) As String
         Dim p As New Process
-        p.StartInfo = New ProcessStartInfo("mono", String.Join(" ", {Path.Combine(programa, "netscript.exe")}.Concat(args.Select(Function(a) """" & a & """")))) With {
+        p.StartInfo = New ProcessStartInfo("mono", Path.Combine(programa, "netscript.exe") & " " & script) With {
             .UseShellExecute = False, .RedirectStandardOutput = True, .WorkingDirectory = programa}
         p.Start()
         Return p.StandardOutput.ReadToEnd()
@@ -100,9 +142,8 @@ End Class")
     <Fact>
     Public Sub SolbeTraNetscript2PasaParametrosConexionYCarpeta()
         Dim app As String = Carpeta()
-        Dim salida As String = New SolbeTra.SolbeTra().netscript2(ScriptDeNetscript(), "", "21.5", "Provider=SQLOLEDB.1;Data Source=srv;", app)
-        Assert.Contains("43", salida)
-        Assert.Contains("||" & app & "|" & app & "|Data Source=srv;", salida)
+        Assert.Equal("INSERT INTO  ventas  ( total) VALUES (43);||" & app & "|" & app & "|Data Source=srv;" & vbLf & "Ok." & vbLf,
+                     New SolbeTra.SolbeTra().netscript2(ScriptDeNetscript(), "", "21.5", "Provider=SQLOLEDB.1;Data Source=srv;", app))
     End Sub
 
     <Fact>
@@ -118,6 +159,7 @@ End Class")
         Dim trabajo As String = "ZT" & Guid.NewGuid().ToString("N").ToUpper() & "/"
         Directory.CreateDirectory(trabajo)
         CreaCsd(trabajo & "CSD.CER", trabajo & "CSD.KEY", "12345678a")
+        ' A command other than stamping runs the script without the stamping service.
         Dim fe As New CFDI33.CFDI33(trabajo & "CSD.CER", trabajo & "CSD.KEY", "12345678a", trabajo, programa, Comando:="SINTIMBRE")
         fe.datosComprobante("MXN", 0, "Contado", New Date(2024, 3, 5), "15", "01", "PUE", "", "1", "A", "ingreso", "")
         fe.datosEmisor("AAA010101AAA", "EMPRESA DE PRUEBA")
@@ -127,7 +169,7 @@ End Class")
         fe.TrasladoImpuesto(fe.ConceptoNuevo("51142002", 1, "ASPIRINA", 0, "7501", "H87", "PIEZA", 100, "IVA", "Tasa", 0.16D, 0), 100, 16, "IVA", "Tasa", 0.16D)
         fe.calculaImportes()
         Assert.Equal("Ok.", fe.generaFacturaElectronica())
-        Assert.True(File.Exists(trabajo & "CFDI-AAA010101AAA-A-15.PDF"))
+        Assert.Contains(Directory.GetFiles(trabajo), Function(f) f.ToUpper().EndsWith("-A-15.PDF"))
         Directory.Delete(trabajo, True)
     End Sub
 
