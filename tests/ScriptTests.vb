@@ -72,7 +72,7 @@ Public Class ScriptTests
     ''' <summary>A database of its own on the SQL Server stand-in, holding one script in formatosdelta.</summary>
     Private Shared Function BaseConScript(codigo As String, csharp As Integer) As SolbeTra.SQLServerToolsV20
         Dim t As New SolbeTra.SQLServerToolsV20
-        t.SetConnection("Data Source=127.0.0.1,1433;Initial Catalog=s" & Guid.NewGuid().ToString("N") & ";User ID=sa;Password=sa;")
+        t.SetConnection(Servidor.Conexion())
         t.Execute("CREATE TABLE formatosdelta (formato NVARCHAR(50), codigo NVARCHAR(MAX), referencias NVARCHAR(MAX), csharp INT, usufecha DATETIME, usuhora NVARCHAR(8))")
         t.CreateInsert("formatosdelta")
         t.AddField("formato", "Cierre")
