@@ -124,7 +124,7 @@ Partial Public Class CFDI33
         rfcE = Comprobante.Emisor.Rfc
         rfcR = Comprobante.Receptor.Rfc
         Tot = Comprobante.Total
-        uuidfecha = uuidfecha
+        uuidfecha = Me.UUID
 
         uuid = "?re=" & rfcE & "&rr=" & rfcR & "&tt=" & Tot & "&id=" & uuidfecha
 

@@ -32,7 +32,7 @@ Partial Public Class CFDI33
     Public StringCadenaOriginal As String
     Public StringSello As String
     Public Comprobante As New Comprobante
-    Private digestMethod As String
+    Private digestMethod As String = "SHA256"
     Public llavePublica As New Certificado
     Private Const numeroMaximoDemo As Integer = 50
     Public formato As New ReportesCLOUDV20
@@ -41,8 +41,8 @@ Partial Public Class CFDI33
     Public PresicionTotales As Integer = 2
     Public PresicionMoneda As Integer = 2
     'Datos para el servicio de timbrado
-    Public Comando As String
-    Public UrlWebService As String
+    Public Comando As String = ""
+    Public UrlWebService As String = ""
     'Prueba de timbrado
     Public modoDePrueba As Boolean
     Public UUID As String

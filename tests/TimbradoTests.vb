@@ -1,0 +1,48 @@
+Imports System.IO
+Imports Xunit
+
+''' <summary>
+''' Stamping, cancelling and the SAT's queries, through 006's COM class CFDISAT33V20 as the host calls it, against the
+''' web-service stand-in (stubs/WebServices, started by .ci/run on http://localhost:8090/).
+''' </summary>
+Public Class TimbradoTests
+
+    Private Const Clave As String = "12345678a"
+    Private ReadOnly trabajo As String = Carpeta()
+    Private ReadOnly cer As String = trabajo & "csd.cer"
+    Private ReadOnly key As String = trabajo & "csd.key"
+    Private ReadOnly par As Org.BouncyCastle.Crypto.AsymmetricCipherKeyPair = CreaCsd(cer, key, Clave)
+
+    ' A sealed and stamped invoice; the stamped XML stays in memory (sinPDF: no post-stamp script is run).
+    Private Function Timbrada(receptor As String, precio As Double, Optional folio As String = "15") As SolbeTra.CFDISAT33V20
+        Dim fe As New SolbeTra.CFDISAT33V20()
+        fe.nuevaFacturaElectronica(cer, key, Clave, trabajo, AppDomain.CurrentDomain.BaseDirectory, "SHA256", "", "").sinPDF = True
+        fe.datosComprobante("MXN", 0, "Contado", Date.Now.AddMinutes(-5), folio, "01", "PUE", "", "1", "A", "ingreso", "")
+        fe.datosEmisor("EMPRESA DE PRUEBA", "AAA010101AAA")
+        fe.AgregarRegimenFiscal("601")
+        fe.datosReceptor("CLIENTE", receptor, "G03", "", "")
+        fe.datosExpedidoEn("45079")
+        Dim c = fe.ConceptoNuevo("51142002", 2, "ASPIRINA 100MG", 0, "7501", "H87", "PIEZA", precio, "IVA", "Tasa", 0.16, 0)
+        fe.TrasladoImpuesto(c, 2 * precio, 0.32 * precio, "IVA", "Tasa", "0.160000")
+        fe.calculaImportes()
+        Assert.Equal("Ok.", fe.generaFacturaElectronica())
+        Return fe
+    End Function
+
+    Private Function Archivo(fe As SolbeTra.CFDISAT33V20) As String
+        Dim f = trabajo & fe.UUID() & ".xml"
+        File.WriteAllText(f, fe.ComprobanteXML())
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub UnaFacturaSeSellaTimbraYConsulta()
+        Dim fe = Timbrada("XAXX010101000", 50)
+        Assert.Matches("^[0-9A-F-]{36}$", fe.UUID())
+        Assert.Contains("tfd:TimbreFiscalDigital", fe.ComprobanteXML())
+        Dim f = Archivo(fe)
+        Assert.Equal("S - Comprobante obtenido satisfactoriamente. Vigente", fe.validaSAT(f))
+        Assert.True(CInt(fe.ConsultaTimbres("AAA010101AAA")) >= 1)
+    End Sub
+
+End Class
