@@ -45,4 +45,36 @@ Public Class TimbradoTests
         Assert.True(CInt(fe.ConsultaTimbres("AAA010101AAA")) >= 1)
     End Sub
 
+    <Fact>
+    Public Sub UnaFacturaAlPublicoSeCancelaSinAceptacion()
+        Dim fe = Timbrada("XAXX010101000", 50)
+        Dim acuse = XElement.Parse(fe.cancelaCFDI(fe.ComprobanteXML(), True))
+        Assert.Equal("201", acuse.Element("Folios").Element("EstatusUUID").Value)
+        Assert.Contains("Cancelado sin aceptación", fe.ConsultaEstadoCancelacion(fe.ComprobanteXML(), ""))
+        Assert.EndsWith(" Cancelado", fe.validaSAT(Archivo(fe)))
+        Assert.Equal("202", fe.fe.cancelaCFDISat("AAA010101AAA", Date.Now, fe.UUID()))
+    End Sub
+
+    <Fact>
+    Public Sub UnaFacturaMayorEsperaLaRespuestaDelReceptor()
+        Dim fe = Timbrada("BBB010101BB1", 5000)
+        Assert.StartsWith("Ok.<Acuse", fe.cancelaCFDI2("AAA010101AAA", fe.UUID(), Clave))
+        Assert.Contains(fe.UUID(), fe.ConsAutPendientes("BBB010101BB1"))
+        Assert.StartsWith("1000", fe.AutorizaCancelacion("BBB010101BB1", fe.UUID(), "Rechazo"))
+        Assert.EndsWith(" Vigente", fe.validaSAT(Archivo(fe)))
+        Assert.Equal("201", fe.fe.cancelaCFDISat("AAA010101AAA", Date.Now, fe.UUID()))
+        Assert.StartsWith("1000", fe.AutorizaCancelacion("BBB010101BB1", fe.UUID(), "Aceptacion"))
+        Assert.Contains("Cancelado con aceptación", fe.ConsultaEstadoCancelacion("", fe.UUID()))
+        Assert.DoesNotContain(fe.UUID(), fe.ConsAutPendientes("BBB010101BB1"))
+    End Sub
+
+    <Fact>
+    Public Sub UnSelloQueNoCorrespondeNoSeTimbra()
+        Dim fe = Timbrada("XAXX010101000", 50, "16")
+        Dim sellado = File.ReadAllText(trabajo & "CFDI-AAA010101AAA-A-16.xml").Replace("Folio=""16""", "Folio=""17""")
+        Dim otra As New SolbeTra.CFDISAT33V20()
+        otra.nuevaFacturaElectronica(cer, key, Clave, trabajo, AppDomain.CurrentDomain.BaseDirectory, "SHA256", "", "").sinPDF = True
+        Assert.StartsWith("<ERROR>302", otra.generaFacturaElectronica("", sellado))
+    End Sub
+
 End Class

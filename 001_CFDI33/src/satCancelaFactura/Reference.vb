@@ -37,8 +37,8 @@ Namespace satCancelaFactura
         <System.Xml.Serialization.XmlElementAttribute("Folios")>
         Public Property Folios() As CancelacionFolios()
 
-        '''<remarks/>
-        <System.Xml.Serialization.XmlElementAttribute("Signature", [Namespace]:="http://www.w3.org/2000/09/xmldsig#")>
+        '''<remarks>Read as XmlAnyElement: Mono's XmlSerializer reads an XmlElement-typed element member as its first child only.</remarks>
+        <System.Xml.Serialization.XmlAnyElementAttribute("Signature", [Namespace]:="http://www.w3.org/2000/09/xmldsig#")>
         Public Property Signature() As System.Xml.XmlElement
 
         '''<remarks/>
