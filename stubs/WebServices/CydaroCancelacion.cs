@@ -8,12 +8,10 @@ namespace WebServices
 {
     public class CydaroCancelacion : Servicio
     {
-        public override string Ns => "https://solberix.como/";
-
         public override object Responde(string op, Func<string, string> p, XElement peticion)
         {
             if (op != "cancelaCFDI") throw new NotSupportedException(op);
-            XNamespace ns = Ns;
+            XNamespace ns = peticion.Name.Namespace;
             using (var c = Timbres.Abre())
             {
                 string estatus = Timbres.Cancela(c, p("uuid"), p("rfc"));

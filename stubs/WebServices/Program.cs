@@ -11,29 +11,35 @@ using System.Xml.Linq;
 
 namespace WebServices
 {
-    // One service: its namespace and the answer to each operation (a string, or the content of the <opResult> element).
+    // One service: the answer to each operation (a string, or the content of the <opResult> element). It is given in the
+    // namespace of the request, the proxy's own.
     public abstract class Servicio
     {
-        public abstract string Ns { get; }
         public abstract object Responde(string op, Func<string, string> p, XElement peticion);
     }
 
     public static class Host
     {
-        public static string Datos;
+        public static string Datos, Prefijo;
         public static readonly XNamespace Soap = "http://schemas.xmlsoap.org/soap/envelope/";
         public static readonly XNamespace Xsi = "http://www.w3.org/2001/XMLSchema-instance";
         static readonly Dictionary<string, Servicio> servicios = new Dictionary<string, Servicio>(StringComparer.OrdinalIgnoreCase);
 
         static void Main(string[] args)
         {
-            string prefijo = args.Length > 0 ? args[0] : "http://localhost:8090/";
+            string prefijo = Prefijo = args.Length > 0 ? args[0] : "http://localhost:8090/";
             Datos = Path.GetFullPath(args.Length > 1 ? args[1] : "data");
             Directory.CreateDirectory(Datos);
             servicios["/ZaldaTra.asmx"] = new Timbrado();
             servicios["/CancelaCFDService.svc"] = new SatCancelacion();
             servicios["/ConsultaCFDIService.svc"] = new SatConsulta();
             servicios["/cydaro/ZaldaTra.asmx"] = new CydaroCancelacion();
+            servicios["/timbrado/ZaldaTra.asmx"] = new TimbradoVentas();
+            servicios["/pos.asmx"] = new Pos();
+            servicios["/storage.asmx"] = new Facturacion();
+            servicios["/wsCorreo.asmx"] = new Correo();
+            servicios["/SQLiteWeb.asmx"] = new SQLiteWeb();
+            servicios["/serverService.asmx"] = new ServerService();
             var listener = new HttpListener();
             listener.Prefixes.Add(prefijo);
             listener.Start();
@@ -59,7 +65,7 @@ namespace WebServices
                 var peticion = XDocument.Parse(texto).Root.Element(Soap + "Body").Elements().First();
                 string op = peticion.Name.LocalName;
                 Func<string, string> p = n => (string)peticion.Elements().FirstOrDefault(e => e.Name.LocalName == n);
-                XNamespace ns = s.Ns;
+                XNamespace ns = peticion.Name.Namespace;
                 object resultado = s.Responde(op, p, peticion);
                 if (resultado is bool) resultado = (bool)resultado ? "true" : "false";
                 cuerpo = new XElement(ns + (op + "Response"), resultado == null ? null : new XElement(ns + (op + "Result"), resultado));

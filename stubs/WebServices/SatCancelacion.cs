@@ -11,8 +11,6 @@ namespace WebServices
 {
     public class SatCancelacion : Servicio
     {
-        public override string Ns => "http://cancelacfd.sat.gob.mx";
-
         public override object Responde(string op, Func<string, string> p, XElement peticion)
         {
             if (op != "CancelaCFD") throw new NotSupportedException(op);

@@ -9,7 +9,6 @@ namespace WebServices
 {
     public class SatConsulta : Servicio
     {
-        public override string Ns => "http://tempuri.org/";
         static readonly XNamespace Acuse = "http://schemas.datacontract.org/2004/07/Sat.Cfdi.Negocio.ConsultaCfdi.Servicio";
 
         public override object Responde(string op, Func<string, string> p, XElement peticion)

@@ -14,7 +14,6 @@ namespace WebServices
 {
     public class Timbrado : Servicio
     {
-        public override string Ns => "http://timbrado.example/";
         public const string RfcProvCertif = "ZTS000101AA0";
         public const string NoCertificadoSAT = "00001000000500000001";
 
@@ -25,7 +24,7 @@ namespace WebServices
             using (var c = Timbres.Abre())
                 switch (op)
                 {
-                    case "Timbre33": return Timbre33(c, p("rfc"), p("xmlString"));
+                    case "Timbre33": return Timbre33(c, p("rfc"), p("xmlString"), p("ventas"));
                     case "ConsultaTimbres":
                         return Db.Consulta(c, "SELECT COUNT(*) FROM timbres WHERE rfc = @0", p("RFC")).Rows[0][0].ToString();
                     case "cancelaFacturaRFacil":
@@ -49,7 +48,8 @@ namespace WebServices
             throw new NotSupportedException(op);
         }
 
-        string Timbre33(Mono.Data.Sqlite.SqliteConnection c, string rfc, string xml)
+        // ventas: the GUIDs of the sales the invoice bills, separated by commas, semicolons, bars or spaces.
+        string Timbre33(Mono.Data.Sqlite.SqliteConnection c, string rfc, string xml, string ventas)
         {
             XmlDocument doc;
             try { doc = Timbres.Lee(xml); } catch (XmlException ex) { return Error("301 XML mal formado: " + ex.Message); }
@@ -91,6 +91,8 @@ namespace WebServices
             Db.Ejecuta(c, "INSERT INTO timbres VALUES (@0, @1, @2, @3, @4, @5, @6, @7, @8, 'Vigente', '', '')", uuid, rfc,
                 receptor == null ? "" : receptor.GetAttribute("Rfc"), raiz.GetAttribute("Total"), raiz.GetAttribute("Serie"),
                 raiz.GetAttribute("Folio"), fecha, raiz.GetAttribute("Certificado"), doc.OuterXml);
+            foreach (var venta in (ventas ?? "").Split(new[] { ',', ';', '|', ' ' }, StringSplitOptions.RemoveEmptyEntries))
+                Db.Ejecuta(c, "INSERT INTO ventas VALUES (@0, @1, @2, @3)", rfc, venta, uuid, fecha);
             return doc.OuterXml;
         }
 

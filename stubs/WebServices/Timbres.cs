@@ -18,7 +18,8 @@ namespace WebServices
 
         public static SqliteConnection Abre() => Db.Abre("timbres",
             "CREATE TABLE IF NOT EXISTS timbres (uuid TEXT PRIMARY KEY, rfc TEXT, rfcReceptor TEXT, total TEXT, serie TEXT, folio TEXT, " +
-            "fecha TEXT, certificado TEXT, xml TEXT, estado TEXT, estatusCancelacion TEXT, fechaCancelacion TEXT)");
+            "fecha TEXT, certificado TEXT, xml TEXT, estado TEXT, estatusCancelacion TEXT, fechaCancelacion TEXT)",
+            "CREATE TABLE IF NOT EXISTS ventas (rfc TEXT, guid TEXT, uuid TEXT, fecha TEXT)");
 
         public static XmlDocument Lee(string xml)
         {
