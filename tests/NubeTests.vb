@@ -70,6 +70,7 @@ Public Class NubeTests
         Assert.False(g.authorizedAccess())
         Assert.Null(g.SQLSelectAsDataTable("SELECT 1"))
         Assert.Equal("No tiene permitido el acceso", g.SQLExec("DELETE FROM ventas"))
+        Assert.Equal("No se iniciado su cuenta en la nube use el Metodo StartGalviRen", g.enviaCorreo("EMPRESA", "a@b.mx", "A", "Hola", "x", False, "", ""))
     End Sub
 
     <Fact>

@@ -12,20 +12,22 @@ Public Class TimbradoTests
     Private ReadOnly cer As String = trabajo & "csd.cer"
     Private ReadOnly key As String = trabajo & "csd.key"
     Private ReadOnly par As Org.BouncyCastle.Crypto.AsymmetricCipherKeyPair = CreaCsd(cer, key, Clave)
+    Private ReadOnly id As String = Guid.NewGuid().ToString("N").ToUpper()
 
     ' A sealed and stamped invoice; the stamped XML stays in memory (sinPDF: no post-stamp script is run).
-    Private Function Timbrada(receptor As String, precio As Double, Optional folio As String = "15") As SolbeTra.CFDISAT33V20
+    Private Function Timbrada(receptor As String, precio As Double, Optional folio As String = "15", Optional emisor As String = "AAA010101AAA",
+                              Optional correo As String = "", Optional ventas As String = "") As SolbeTra.CFDISAT33V20
         Dim fe As New SolbeTra.CFDISAT33V20()
         fe.nuevaFacturaElectronica(cer, key, Clave, trabajo, AppDomain.CurrentDomain.BaseDirectory, "SHA256", "", "").sinPDF = True
         fe.datosComprobante("MXN", 0, "Contado", Date.Now.AddMinutes(-5), folio, "01", "PUE", "", "1", "A", "ingreso", "")
-        fe.datosEmisor("EMPRESA DE PRUEBA", "AAA010101AAA")
+        fe.datosEmisor("EMPRESA DE PRUEBA", emisor)
         fe.AgregarRegimenFiscal("601")
         fe.datosReceptor("CLIENTE", receptor, "G03", "", "")
         fe.datosExpedidoEn("45079")
         Dim c = fe.ConceptoNuevo("51142002", 2, "ASPIRINA 100MG", 0, "7501", "H87", "PIEZA", precio, "IVA", "Tasa", 0.16, 0)
         fe.TrasladoImpuesto(c, 2 * precio, 0.32 * precio, "IVA", "Tasa", "0.160000")
         fe.calculaImportes()
-        Assert.Equal("Ok.", fe.generaFacturaElectronica())
+        Assert.Equal("Ok.", fe.generaFacturaElectronica("", "", "", correo, ventas))
         Return fe
     End Function
 
@@ -75,6 +77,43 @@ Public Class TimbradoTests
         Dim otra As New SolbeTra.CFDISAT33V20()
         otra.nuevaFacturaElectronica(cer, key, Clave, trabajo, AppDomain.CurrentDomain.BaseDirectory, "SHA256", "", "").sinPDF = True
         Assert.StartsWith("<ERROR>302", otra.generaFacturaElectronica("", sellado))
+    End Sub
+
+    <Fact>
+    Public Sub LasVentasYElFolioDeUnaFacturaTimbradaSeConsultan()
+        Dim emisor = "E" & id.Substring(0, 11)
+        Dim fe = Timbrada("XAXX010101000", 50, "7", emisor, "", id & "-1," & id & "-2")
+        Dim g As New SolbeTra.SolbeTra()
+        Assert.Equal(fe.UUID(), fe.uuidSerieFolio(emisor, "A", "7"))
+        Assert.Equal("Ok." & fe.UUID(), g.uuidPorSerieFolio(emisor, "A", "7"))
+        Assert.Equal("", fe.uuidPorSerieFolio(emisor, "A", "8"))
+        Assert.Equal("Ok." & fe.UUID(), g.ventaFacturada(emisor, id & "-2"))
+        Assert.Equal({id & "-1", id & "-2"}, XElement.Parse(fe.obtieneVentas(emisor, "", 0)).Elements("venta").Select(Function(v) v.Attribute("guid").Value).ToArray())
+        Assert.Equal("7501", XElement.Parse(fe.articulo("aspirina")).Element("articulo").Attribute("NoIdentificacion").Value)
+        fe.cancelaCFDI2(emisor, fe.UUID(), Clave)
+        Assert.Equal("No facturada", g.ventaFacturada(emisor, id & "-2"))
+    End Sub
+
+    <Fact>
+    Public Sub LaFacturaTimbradaSeGuardaEnLaNubeYSeEnviaPorCorreo()
+        Dim emisor = "M" & id.Substring(0, 11), receptor = "R" & id.Substring(11, 11)
+        Dim sql As New CFDI33.SQLiteWeb.SQLiteWeb
+        sql.Url = New CFDI33.net.solberix.poscloud1.serverService().servidor(emisor)
+        sql.ExecSQL(emisor, "", "", "CREATE TABLE configuracion (ID INTEGER PRIMARY KEY ASC, correo TEXT, correos TEXT)")
+        sql.ExecSQL(emisor, "", "", "INSERT INTO configuracion (correo, correos) VALUES ('ventas@empresa.mx', 'a@empresa.mx, b@empresa.mx')")
+        Dim fe = Timbrada(receptor, 50, "9", emisor, "cliente@correo.mx")
+        fe.enviarPorCorreo(True)
+        fe.fe.procesaCFDI(fe.xmlMain(), "")
+        For Each cuenta In {emisor, receptor}
+            Dim f = sql.SelectSQL(cuenta, "", "", "SELECT UUID, receptor, importe FROM facturas").Table.Rows(0)
+            Assert.Equal({fe.UUID(), receptor, "100"}, f.ItemArray.Select(Function(v) v.ToString()).ToArray())
+        Next
+        ' The stand-in delivers each message as an .eml file (headers, blank line, base64 body) under its data folder.
+        Dim correos = Directory.GetFiles(Path.Combine(Environment.GetEnvironmentVariable("WEBSERVICES_DATA"), "correo")).
+            Select(Function(a) File.ReadAllText(a).Split({vbCrLf & vbCrLf}, 2, StringSplitOptions.None)).
+            Where(Function(m) Text.Encoding.UTF8.GetString(Convert.FromBase64String(m(1))).Contains(fe.UUID())).Select(Function(m) m(0)).ToArray()
+        Assert.Equal({"a@empresa.mx", "b@empresa.mx", "cliente@correo.mx", "ventas@empresa.mx"},
+                     correos.Select(Function(m) m.Split({"To: "}, StringSplitOptions.None)(1).Split(""""c)(1)).OrderBy(Function(a) a).ToArray())
     End Sub
 
 End Class

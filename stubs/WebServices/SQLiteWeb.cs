@@ -29,7 +29,7 @@ namespace WebServices
                     Db.Ejecuta(c, p("SQL"));
                     return Resultado(ns, null, null, op == "ExecSQL_ID" ? (long)Db.Consulta(c, "SELECT last_insert_rowid()").Rows[0][0] : 0);
                 }
-                catch (SqliteException ex) { return Resultado(ns, null, ex.Message, 0); }
+                catch (SqliteException ex) { Console.Error.WriteLine(p("SQL") + " => " + ex.Message); return Resultado(ns, null, ex.Message, 0); }
             }
         }
 
