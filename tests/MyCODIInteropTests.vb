@@ -29,4 +29,15 @@ Public Class MyCODIInteropTests
         Assert.Equal("{""tipoDePago"":22,""datosDeoperacion"":{""cuentaBeneficiarioDos"":""012345678901234567"",""monto"":""150.00"",""nombreBeneficiarioDos"":""TIENDA"",""numeroDeReferencia"":""15"",""tipoDecuentaBeneficiariaDos"":""40"",""u_id"":""u1"",""concepto"":""Venta 15""}}", c.sjSon)
     End Sub
 
+    <Fact>
+    Public Sub LosCobrosSeRegistranEnElServicio()
+        Dim id = Guid.NewGuid().ToString("N")
+        Dim c As New MyCODIInterop.MyCODIInterop
+        Assert.Matches("^Ok\.\d+$", c.mensajeDeCobro("5512345678", "Venta 15", "2024-03-05", "150.00", "1", "15", "R2", "R3", "40", "012345678901234567", "TIENDA", id))
+        Assert.StartsWith("Error: el cobro", c.mensajeDeCobro("5512345678", "Venta 15", "2024-03-05", "150.00", "1", "15", "R2", "R3", "40", "012345678901234567", "TIENDA", id))
+        Assert.StartsWith("Error: el monto", c.mensajeDeCobro("5512345678", "Venta 15", "2024-03-05", "0", "1", "15", "R2", "R3", "40", "012345678901234567", "TIENDA", id & "0"))
+        Assert.Matches("^Ok\.\d+$", c.mensajeDeCobroQR(id & "1", "5512345678", "Venta 15", "2024-03-05", "150.00", "1", "15", "R2", "R3"))
+        Assert.Matches("^Ok\.\d+$", c.mensajeDeCobroQR22("012345678901234567", "150.00", "TIENDA", "15", "40", id & "2", "Venta 15"))
+    End Sub
+
 End Class

@@ -40,6 +40,7 @@ namespace WebServices
             servicios["/wsCorreo.asmx"] = new Correo();
             servicios["/SQLiteWeb.asmx"] = new SQLiteWeb();
             servicios["/serverService.asmx"] = new ServerService();
+            servicios["/MyCODI.asmx"] = new MyCODI();
             var listener = new HttpListener();
             listener.Prefixes.Add(prefijo);
             listener.Start();
