@@ -71,6 +71,7 @@ Public Class NubeTests
         Assert.Null(g.SQLSelectAsDataTable("SELECT 1"))
         Assert.Equal("No tiene permitido el acceso", g.SQLExec("DELETE FROM ventas"))
         Assert.Equal("No se iniciado su cuenta en la nube use el Metodo StartGalviRen", g.enviaCorreo("EMPRESA", "a@b.mx", "A", "Hola", "x", False, "", ""))
+        Assert.StartsWith("Error", New SolbeTra.GalviRenToolsV20().registroEnLinea("", "S1", "C1", usuario))
     End Sub
 
     <Fact>
@@ -101,6 +102,22 @@ Public Class NubeTests
         Dim ventas = XElement.Parse(fe.BuscaVentas(rfc, "S1", New Date(2024, 1, 1), New Date(2024, 12, 31)))
         Assert.Equal({"1", "2"}, ventas.Elements("ventas").Select(Function(v) v.Element("ventanumero").Value).ToArray())
         Assert.Equal("UUID-1", sql.SelectSQL(rfc, "", "", "SELECT UUID FROM ventas WHERE venta = '2'").Table.Rows(0)(0))
+    End Sub
+
+    <Fact>
+    Public Sub SQLWebToolsLlevaElSQLAlServidorSQL()
+        ' The web SQL service runs it on the SQL Server stand-in (stubs/SqlServer, 127.0.0.1:1433), in a database of its own.
+        Dim t As New SolbeTra.SQLWebTools("http://localhost:8090/SQLConnection.asmx", "Data Source=127.0.0.1,1433;Initial Catalog=w" & id & ";User ID=sa;Password=sa;")
+        Assert.Equal("Ok.", t.SQLExec("CREATE TABLE clientes (id INT IDENTITY(1,1) PRIMARY KEY, nombre NVARCHAR(50), saldo FLOAT)"))
+        t.CreateInsert("clientes")
+        t.AddField("nombre", "O'Neil")
+        t.AddField("saldo", 12.5)
+        Assert.Equal("Ok.", t.Exec())
+        Assert.Equal("Ok.2", t.SQLExec_id("INSERT INTO clientes (nombre, saldo) VALUES ('Ana', 3)"))
+        Dim tabla = t.SQLTable("SELECT nombre, saldo FROM clientes ORDER BY id")
+        Assert.Equal({"O'Neil", "Ana"}, tabla.Rows.Cast(Of DataRow)().Select(Function(r) r("nombre").ToString()).ToArray())
+        Assert.Equal(12.5, CDbl(tabla.Rows(0)("saldo")))
+        Assert.Contains("clientez", Assert.Throws(Of Exception)(Function() t.SQLTable("SELECT * FROM clientez")).Message)
     End Sub
 
 End Class

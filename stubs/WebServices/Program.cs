@@ -41,6 +41,7 @@ namespace WebServices
             servicios["/SQLiteWeb.asmx"] = new SQLiteWeb();
             servicios["/serverService.asmx"] = new ServerService();
             servicios["/MyCODI.asmx"] = new MyCODI();
+            servicios["/SQLConnection.asmx"] = new SQLConnection();
             var listener = new HttpListener();
             listener.Prefixes.Add(prefijo);
             listener.Start();

@@ -33,8 +33,8 @@ namespace WebServices
             }
         }
 
-        // SQLiteResult: the table as XmlSerializer writes a DataTable (schema and diffgram), IsOk, LastError, LastID.
-        static object[] Resultado(XNamespace ns, DataTable t, string error, long id)
+        // SQLiteResult (and SQLConnection's SQLResult): the table as XmlSerializer writes a DataTable (schema and diffgram), IsOk, LastError, LastID.
+        public static object[] Resultado(XNamespace ns, DataTable t, string error, long id)
         {
             var sb = new System.Text.StringBuilder();
             using (var w = XmlWriter.Create(sb, new XmlWriterSettings { OmitXmlDeclaration = true }))
