@@ -26,6 +26,12 @@ Public Class NubeTests
     End Sub
 
     <Fact>
+    Public Sub UnDocumentoSinCertificadoConsultaLasCancelacionesPendientes()
+        ' nuevoDocumento builds CFDI33 with New(): the service address is the setting's, not Nothing.
+        Assert.Equal("<UUIDS />", fe.ConsAutPendientes(id))
+    End Sub
+
+    <Fact>
     Public Sub LosMensajesSeEntreganHastaQueSeEntienden()
         Dim r = fe.insertaMensajes(id, "OFICINA", "CAJA1", "<m>hola</m>")
         Assert.StartsWith("Ok.", r)
