@@ -1,0 +1,119 @@
+Imports System.IO
+Imports Xunit
+
+''' <summary>
+''' Stamping, cancelling and the SAT's queries, through 006's COM class CFDISAT33V20 as the host calls it, against the
+''' web-service stand-in (stubs/WebServices, started by .ci/run on http://localhost:8090/).
+''' </summary>
+Public Class TimbradoTests
+
+    Private Const Clave As String = "12345678a"
+    Private ReadOnly trabajo As String = Carpeta()
+    Private ReadOnly cer As String = trabajo & "csd.cer"
+    Private ReadOnly key As String = trabajo & "csd.key"
+    Private ReadOnly par As Org.BouncyCastle.Crypto.AsymmetricCipherKeyPair = CreaCsd(cer, key, Clave)
+    Private ReadOnly id As String = Guid.NewGuid().ToString("N").ToUpper()
+
+    ' A sealed and stamped invoice; the stamped XML stays in memory (sinPDF: no post-stamp script is run).
+    Private Function Timbrada(receptor As String, precio As Double, Optional folio As String = "15", Optional emisor As String = "AAA010101AAA",
+                              Optional correo As String = "", Optional ventas As String = "") As SolbeTra.CFDISAT33V20
+        Dim fe As New SolbeTra.CFDISAT33V20()
+        fe.nuevaFacturaElectronica(cer, key, Clave, trabajo, AppDomain.CurrentDomain.BaseDirectory, "SHA256", "", "").sinPDF = True
+        fe.datosComprobante("MXN", 0, "Contado", Date.Now.AddMinutes(-5), folio, "01", "PUE", "", "1", "A", "ingreso", "")
+        fe.datosEmisor("EMPRESA DE PRUEBA", emisor)
+        fe.AgregarRegimenFiscal("601")
+        fe.datosReceptor("CLIENTE", receptor, "G03", "", "")
+        fe.datosExpedidoEn("45079")
+        Dim c = fe.ConceptoNuevo("51142002", 2, "ASPIRINA 100MG", 0, "7501", "H87", "PIEZA", precio, "IVA", "Tasa", 0.16, 0)
+        fe.TrasladoImpuesto(c, 2 * precio, 0.32 * precio, "IVA", "Tasa", "0.160000")
+        fe.calculaImportes()
+        Assert.Equal("Ok.", fe.generaFacturaElectronica("", "", "", correo, ventas))
+        Return fe
+    End Function
+
+    Private Function Archivo(fe As SolbeTra.CFDISAT33V20) As String
+        Dim f = trabajo & fe.UUID() & ".xml"
+        File.WriteAllText(f, fe.ComprobanteXML())
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub UnaFacturaSeSellaTimbraYConsulta()
+        Dim fe = Timbrada("XAXX010101000", 50)
+        Assert.Matches("^[0-9A-F-]{36}$", fe.UUID())
+        Assert.Contains("tfd:TimbreFiscalDigital", fe.ComprobanteXML())
+        Dim f = Archivo(fe)
+        Assert.Equal("S - Comprobante obtenido satisfactoriamente. Vigente", fe.validaSAT(f))
+        Assert.True(CInt(fe.ConsultaTimbres("AAA010101AAA")) >= 1)
+    End Sub
+
+    <Fact>
+    Public Sub UnaFacturaAlPublicoSeCancelaSinAceptacion()
+        Dim fe = Timbrada("XAXX010101000", 50)
+        Dim acuse = XElement.Parse(fe.cancelaCFDI(fe.ComprobanteXML(), True))
+        Assert.Equal("201", acuse.Element("Folios").Element("EstatusUUID").Value)
+        Assert.Contains("Cancelado sin aceptación", fe.ConsultaEstadoCancelacion(fe.ComprobanteXML(), ""))
+        Assert.EndsWith(" Cancelado", fe.validaSAT(Archivo(fe)))
+        Assert.Equal("202", fe.fe.cancelaCFDISat("AAA010101AAA", Date.Now, fe.UUID()))
+    End Sub
+
+    <Fact>
+    Public Sub UnaFacturaMayorEsperaLaRespuestaDelReceptor()
+        Dim fe = Timbrada("BBB010101BB1", 5000)
+        Assert.StartsWith("Ok.<Acuse", fe.cancelaCFDI2("AAA010101AAA", fe.UUID(), Clave))
+        Assert.Contains(fe.UUID(), fe.ConsAutPendientes("BBB010101BB1"))
+        Assert.StartsWith("1000", fe.AutorizaCancelacion("BBB010101BB1", fe.UUID(), "Rechazo"))
+        Assert.EndsWith(" Vigente", fe.validaSAT(Archivo(fe)))
+        Assert.Equal("201", fe.fe.cancelaCFDISat("AAA010101AAA", Date.Now, fe.UUID()))
+        Assert.StartsWith("1000", fe.AutorizaCancelacion("BBB010101BB1", fe.UUID(), "Aceptacion"))
+        Assert.Contains("Cancelado con aceptación", fe.ConsultaEstadoCancelacion("", fe.UUID()))
+        Assert.DoesNotContain(fe.UUID(), fe.ConsAutPendientes("BBB010101BB1"))
+    End Sub
+
+    <Fact>
+    Public Sub UnSelloQueNoCorrespondeNoSeTimbra()
+        Dim fe = Timbrada("XAXX010101000", 50, "16")
+        Dim sellado = File.ReadAllText(trabajo & "CFDI-AAA010101AAA-A-16.xml").Replace("Folio=""16""", "Folio=""17""")
+        Dim otra As New SolbeTra.CFDISAT33V20()
+        otra.nuevaFacturaElectronica(cer, key, Clave, trabajo, AppDomain.CurrentDomain.BaseDirectory, "SHA256", "", "").sinPDF = True
+        Assert.StartsWith("<ERROR>302", otra.generaFacturaElectronica("", sellado))
+    End Sub
+
+    <Fact>
+    Public Sub LasVentasYElFolioDeUnaFacturaTimbradaSeConsultan()
+        Dim emisor = "E" & id.Substring(0, 11)
+        Dim fe = Timbrada("XAXX010101000", 50, "7", emisor, "", id & "-1," & id & "-2")
+        Dim g As New SolbeTra.SolbeTra()
+        Assert.Equal(fe.UUID(), fe.uuidSerieFolio(emisor, "A", "7"))
+        Assert.Equal("Ok." & fe.UUID(), g.uuidPorSerieFolio(emisor, "A", "7"))
+        Assert.Equal("", fe.uuidPorSerieFolio(emisor, "A", "8"))
+        Assert.Equal("Ok." & fe.UUID(), g.ventaFacturada(emisor, id & "-2"))
+        Assert.Equal({id & "-1", id & "-2"}, XElement.Parse(fe.obtieneVentas(emisor, "", 0)).Elements("venta").Select(Function(v) v.Attribute("guid").Value).ToArray())
+        Assert.Equal("7501", XElement.Parse(fe.articulo("aspirina")).Element("articulo").Attribute("NoIdentificacion").Value)
+        fe.cancelaCFDI2(emisor, fe.UUID(), Clave)
+        Assert.Equal("No facturada", g.ventaFacturada(emisor, id & "-2"))
+    End Sub
+
+    <Fact>
+    Public Sub LaFacturaTimbradaSeGuardaEnLaNubeYSeEnviaPorCorreo()
+        Dim emisor = "M" & id.Substring(0, 11), receptor = "R" & id.Substring(11, 11)
+        Dim sql As New CFDI33.SQLiteWeb.SQLiteWeb
+        sql.Url = New CFDI33.net.solberix.poscloud1.serverService().servidor(emisor)
+        sql.ExecSQL(emisor, "", "", "CREATE TABLE configuracion (ID INTEGER PRIMARY KEY ASC, correo TEXT, correos TEXT)")
+        sql.ExecSQL(emisor, "", "", "INSERT INTO configuracion (correo, correos) VALUES ('ventas@empresa.mx', 'a@empresa.mx, b@empresa.mx')")
+        Dim fe = Timbrada(receptor, 50, "9", emisor, "cliente@correo.mx")
+        fe.enviarPorCorreo(True)
+        fe.fe.procesaCFDI(fe.xmlMain(), "")
+        For Each cuenta In {emisor, receptor}
+            Dim f = sql.SelectSQL(cuenta, "", "", "SELECT UUID, receptor, importe FROM facturas").Table.Rows(0)
+            Assert.Equal({fe.UUID(), receptor, "100"}, f.ItemArray.Select(Function(v) v.ToString()).ToArray())
+        Next
+        ' The stand-in delivers each message as an .eml file (headers, blank line, base64 body) under its data folder.
+        Dim correos = Directory.GetFiles(Path.Combine(Environment.GetEnvironmentVariable("WEBSERVICES_DATA"), "correo")).
+            Select(Function(a) File.ReadAllText(a).Split({vbCrLf & vbCrLf}, 2, StringSplitOptions.None)).
+            Where(Function(m) Text.Encoding.UTF8.GetString(Convert.FromBase64String(m(1))).Contains(fe.UUID())).Select(Function(m) m(0)).ToArray()
+        Assert.Equal({"a@empresa.mx", "b@empresa.mx", "cliente@correo.mx", "ventas@empresa.mx"},
+                     correos.Select(Function(m) m.Split({"To: "}, StringSplitOptions.None)(1).Split(""""c)(1)).OrderBy(Function(a) a).ToArray())
+    End Sub
+
+End Class
