@@ -335,8 +335,8 @@ Partial Public Class CFDI33
                         Comprobante.Impuestos = New ComprobanteImpuestos
                         Comprobante.Impuestos.TotalImpuestosRetenidosSpecified = True
                         Comprobante.Impuestos.TotalImpuestosRetenidos = 0
-                        salvaComprobante("C:\FacturaElectronica\Comprobantes\xmlTemp.xml")
-                        formato.LoadDataFromXML("C:\FacturaElectronica\Comprobantes\xmlTemp.xml", "DatosFactura")
+                        salvaComprobante(DirectorioDeTrabajo & "xmlTemp.xml")
+                        formato.LoadDataFromXML(DirectorioDeTrabajo & "xmlTemp.xml", "DatosFactura")
                         restauraComprobante(backxmlMain)
                     Else
                         formato.LoadDataFromXML(xmlMain, "DatosFactura")
@@ -374,10 +374,10 @@ Partial Public Class CFDI33
 
             Me.formato.AddVariable("EmisorRFC", Comprobante.Emisor.Rfc)
             Me.formato.AddVariable("EmisorNombre", Comprobante.Emisor.Nombre)
-            Me.formato.AddVariable("EmisorRegimen", Comprobante.Emisor.RegimenFiscal)
+            Me.formato.AddVariable("EmisorRegimen", Comprobante.Emisor.RegimenFiscal.ToString().Replace("Item", ""))
             Me.formato.AddVariable("ReceptorRFC", Comprobante.Receptor.Rfc)
             Me.formato.AddVariable("ReceptorNombre", Comprobante.Receptor.Nombre)
-            Me.formato.AddVariable("ReceptorUso", Comprobante.Receptor.UsoCFDI)
+            Me.formato.AddVariable("ReceptorUso", Comprobante.Receptor.UsoCFDI.ToString())
 
             Dim Vencimiento As Date = Comprobante.Fecha
             Dim Saldo As Double = Comprobante.Total
@@ -392,12 +392,12 @@ Partial Public Class CFDI33
 
 
             If Not (Design) And Not m_designe Then
-                Dim result As String = Me.formato.ExportToPDF(xmlMain.ToUpper.Replace(".XML", ".PDF"))
+                Dim result As String = Me.formato.ExportToPDF(Path.ChangeExtension(xmlMain, ".PDF"))
                 If result <> "Ok." Then
                     Return result
                 Else
                     If (enviarCorreo = True) Then
-                        Me.procesaCFDI(xmlMain, xmlMain.ToUpper.Replace(".XML", ".PDF"))
+                        Me.procesaCFDI(xmlMain, Path.ChangeExtension(xmlMain, ".PDF"))
                     End If
                 End If
             Else

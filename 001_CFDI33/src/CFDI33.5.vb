@@ -184,7 +184,7 @@ Partial Public Class CFDI33
             Else
                 formato.LoadReport(MainDirectory & "comprobanteCFDI.mrt")
             End If
-            formato.LoadDataFromXML(AppDomain.CurrentDomain.BaseDirectory & "\TempWithOutAddenda.xml", "DatosFactura")
+            formato.LoadDataFromXML(AppDomain.CurrentDomain.BaseDirectory & "TempWithOutAddenda.xml", "DatosFactura")
             Dim m_strConLetra = ""
             Dim m_strCurrencyL = ""
             If Not String.IsNullOrEmpty(Me.Comprobante.Moneda) Then
@@ -216,11 +216,8 @@ Partial Public Class CFDI33
             If EditFormat Then
                 formato.DesignReport()
             Else
-                ' The whole path is upper-cased before ".XML" is swapped. For example,
-                ' "c:\f\a.xml" becomes "C:\F\A.PDF", which Windows resolves to the same
-                ' folder.
-                formato.ExportToPDF(xmlFile.ToUpper().Replace(".XML", ".PDF"))
-                procesaCFDI(xmlFile, xmlFile.ToUpper().Replace(".XML", ".PDF"))
+                formato.ExportToPDF(IO.Path.ChangeExtension(xmlFile, ".PDF"))
+                procesaCFDI(xmlFile, IO.Path.ChangeExtension(xmlFile, ".PDF"))
             End If
             Return "Ok."
         Catch ex As Exception

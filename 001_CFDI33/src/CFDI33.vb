@@ -85,7 +85,7 @@ Partial Public Class CFDI33
     'Descarga desde el PAC
     'Enviar el CFDI por correo electrónico
     Public enviarCorreo As Boolean
-    Public correo As String
+    Public correo As String = ""
 
     Public ine As INE
 

@@ -286,7 +286,7 @@ Public Class CFDISAT33V20
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function xml2pdfWithoutAddenda(xmlFile As String, Optional ArchivoFormato As String = "", Optional EditFormat As Boolean = False) As String
-        Return fe.xml2pdfWithoutAddenda(xmlFile, ArchivoFormato, False)
+        Return fe.xml2pdfWithoutAddenda(xmlFile, ArchivoFormato, EditFormat)
     End Function
 
     Public Function AgregaAddenda(sFile As String, sAddenda As String) As String
