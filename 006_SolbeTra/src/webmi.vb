@@ -140,7 +140,7 @@ Public Class webmi
 
     Public Function Execute(cql As String) As String
         Try
-            session.Execute(cql)
+            Rows = session.Execute(cql)
             Return "Ok."
         Catch ex As Exception
             Console.WriteLine("Error execute: " + ex.ToString())
