@@ -15,7 +15,7 @@ Public Class productossat
         clientWeb.Headers.Add("Accept: application/json")
         clientWeb.Headers.Add("api-key: YOUR_SEARCH_API_KEY")
 
-        Dim rs As String = clientWeb.DownloadString("https://satproducts.search.example/indexes/productossatindex/docs?" & "api-version=2016-09-01" & "&search=" & ToSearch)
+        Dim rs As String = clientWeb.DownloadString(My.MySettings.Default.CFDI33_productossat_index & "/docs?" & "api-version=2016-09-01" & "&search=" & ToSearch)
 
         Return rs
 
@@ -28,7 +28,7 @@ Public Class productossat
         clientWeb.Headers.Add("Accept: application/json")
         clientWeb.Headers.Add("api-key: YOUR_SEARCH_API_KEY")
 
-        stringxml = clientWeb.DownloadString("https://satproducts.search.example/indexes/productossatindex/docs?" & "api-version=2016-09-01" & "&search=" & ToSearch)
+        stringxml = clientWeb.DownloadString(My.MySettings.Default.CFDI33_productossat_index & "/docs?" & "api-version=2016-09-01" & "&search=" & ToSearch)
 
         Dim reader As JsonTextReader = New JsonTextReader(New System.IO.StringReader(stringxml))
 

@@ -58,7 +58,7 @@ Public Class webSocketsClient
     Public Function SendByConnectinId(ByVal ConnectinId As String, ByVal message As String)
         Try
             If Connection.State <> 1 Then Return "Error: No se ha conectado el servidor"
-            hub.Invoke("SendByMachineId", ConnectinId, message)
+            hub.Invoke("SendByConnectionId", ConnectinId, message)
             Return "Ok."
         Catch ex As Exception
             Return "Error: " + ex.Message()

@@ -97,5 +97,13 @@ Namespace My
                 Return CType(Me("GalviRen_com_solberix_wsCorreo"), String)
             End Get
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("http://localhost:8091/indexes/productossatindex")>
+        Public ReadOnly Property CFDI33_productossat_index() As String
+            Get
+                Return CType(Me("CFDI33_productossat_index"), String)
+            End Get
+        End Property
     End Class
 End Namespace
