@@ -361,7 +361,7 @@ Namespace webpayplus
 
             request.AddHeader("cache-control", "no-cache")
             request.AddHeader("content-type", "application/x-www-form-urlencoded")
-            request.AddQueryParameter(sParams, 4)
+            request.AddParameter("application/x-www-form-urlencoded", sParams, ParameterType.RequestBody)
 
             Dim response As IRestResponse = client.Execute(request)
 
