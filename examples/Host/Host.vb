@@ -1,9 +1,9 @@
 ''' <summary>
-''' Does the POS host's part, no more: creates a back-end COM class by its ProgId, calls one of its
-''' methods late-bound with the arguments of the command line and prints what comes back. A control
-''' is shown on a form; while a window is open (the control's, or one the call opened) the program
-''' keeps running.
-''' Usage: mono Host.exe ProgId method [arguments...]
+''' Does the POS host's part, no more: creates a back-end COM class by its ProgId, calls its methods
+''' late-bound with the arguments of the command line, one call after another on the same object,
+''' and prints what each gives back. A control is shown on a form; while a window is open (the
+''' control's, or one a call opened) the program keeps running.
+''' Usage: mono Host.exe ProgId method [arguments...] [-- method [arguments...]]...
 ''' </summary>
 Module Host
     Sub Main(args As String())
@@ -14,7 +14,15 @@ Module Host
             f.Controls.Add(o)
             f.Show()
         End If
-        Console.WriteLine(CallByName(o, args(1), CallType.Method, args.Skip(2).ToArray()))
+        Dim llamada As New List(Of String)
+        For Each a As String In args.Skip(1).Concat({"--"})
+            If a <> "--" Then
+                llamada.Add(a)
+            Else
+                Console.WriteLine(CallByName(o, llamada(0), CallType.Method, llamada.Skip(1).ToArray()))
+                llamada.Clear()
+            End If
+        Next
         While Application.OpenForms.Count > 0
             Application.DoEvents()
             Threading.Thread.Sleep(20)
