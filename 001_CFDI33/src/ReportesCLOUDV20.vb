@@ -42,7 +42,7 @@ Public Class ReportesCLOUDV20
             ' The first comma-separated part is the simple name, so "Stimulsoft.Report,
             ' Version=..." resolves to Stimulsoft.Report.dll whatever version is requested.
             Dim data() As String = args.Name.Split(","c)
-            Dim fileName As String = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location) & "\" & data(0) & ".dll"
+            Dim fileName As String = System.IO.Path.Combine(System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly.Location), data(0) & ".dll")
             If System.IO.File.Exists(fileName) Then
                 Return System.Reflection.Assembly.LoadFile(fileName)
             End If
