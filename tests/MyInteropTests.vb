@@ -105,7 +105,7 @@ Public Class MyInteropTests
         For i As Integer = 1 To 50
             Thread.Sleep(100)
             cmd = Directory.GetDirectories("/proc").Select(Function(d) LeeCmdline(d)).FirstOrDefault(Function(s) s.Contains(formato))
-            If cmd IsNot Nothing AndAlso i > 20 Then Exit For
+            If cmd IsNot Nothing Then Exit For
         Next
         Assert.Contains("meeditor.exe " & formato & " u1 caja1 ", cmd)
         Process.Start("pkill", "-f " & formato).WaitForExit()

@@ -90,7 +90,8 @@ Public Class NubeTests
         Dim primero = CInt(pide(id & "1").Split("|"c)(1))
         Assert.Equal("Ok.|" & (primero + 1), pide(id & "2"))
         Assert.StartsWith("Error", pide(id & "2"))
-        Assert.Equal("Ok.B|" & id.Length, fe.crearFacturaEnLineaConSerieFolio(usuario, "clave", "B", id.Length.ToString(), id & "3", "<venta/>", rfc, "I",
+        Dim folio = New Random().Next(1, 99999)
+        Assert.Equal("Ok.B|" & folio, fe.crearFacturaEnLineaConSerieFolio(usuario, "clave", "B", folio.ToString(), id & "3", "<venta/>", rfc, "I",
                      "XAXX010101000", "Contado", "01", "PUE", "PUBLICO", "", "06600", "", "", "", "", "", "", "MEX", "", ""))
         Assert.StartsWith("Error", fe.crearFacturaEnLinea(usuario, "otra", id & "4", "<venta/>", rfc, "I", "XAXX010101000", "Contado", "01", "PUE",
                                                            "PUBLICO", "", "06600", "", "", "", "", "", "", "MEX", "", ""))
