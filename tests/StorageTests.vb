@@ -201,7 +201,7 @@ Public Class StorageTests
         fe.TrasladoImpuesto(c, 100, 16, "IVA", "Tasa", 0.16D)
         fe.calculaImportes()
         Assert.Equal("Ok.", fe.salvaComprobante())
-        ' insertCfdiOnCloud cannot run here: validaCFDI loads the SAT schemas from the internet. Its
+        ' insertCfdiOnCloud is not run here: its validaCFDI wants a stamped invoice (TimbradoTests). Its
         ' upload goes through insertarBytes' storage, which obtieneCFDI reads back.
         Dim uuid = Guid.NewGuid().ToString()
         Assert.Equal("Ok.", g.insertarBytes("cfdis-aaa010101aaa", "aaa010101aaa-" & uuid & ".xml", File.ReadAllBytes(trabajo & "CFDI-AAA010101AAA-A-15.xml")))

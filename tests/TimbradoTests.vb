@@ -47,6 +47,22 @@ Public Class TimbradoTests
         Assert.True(CInt(fe.ConsultaTimbres("AAA010101AAA")) >= 1)
     End Sub
 
+    ' validaCFDI reads the SAT's schemas at the invoice's xsi:schemaLocation URLs; the test process asks for them through
+    ' the web-service stand-in as its HTTP proxy (http_proxy in tests/Backend.runsettings).
+    <Fact>
+    Public Sub UnaFacturaTimbradaEsValida()
+        Dim fe = Timbrada("XAXX010101000", 50)
+        Assert.Equal("Ok. El documento es correcto", fe.fe.validaCFDI(Archivo(fe)))
+    End Sub
+
+    <Fact>
+    Public Sub UnTimbreConUnaFechaQueNoEsFechaNoEsValido()
+        Dim fe = Timbrada("XAXX010101000", 50)
+        Dim f = Archivo(fe)
+        File.WriteAllText(f, Text.RegularExpressions.Regex.Replace(fe.ComprobanteXML(), "FechaTimbrado=""[^""]*""", "FechaTimbrado=""ayer"""))
+        Assert.Equal("The 'FechaTimbrado' attribute has an invalid value according to its data type." & vbCrLf, fe.fe.validaCFDI(f))
+    End Sub
+
     <Fact>
     Public Sub UnaFacturaAlPublicoSeCancelaSinAceptacion()
         Dim fe = Timbrada("XAXX010101000", 50)

@@ -43,7 +43,8 @@ namespace WebServices
             servicios["/MyCODI.asmx"] = new MyCODI();
             servicios["/SQLConnection.asmx"] = new SQLConnection();
             var listener = new HttpListener();
-            listener.Prefixes.Add(prefijo);
+            // Any host name on the prefix's port: the SAT's schemas are asked for as a proxy, with the SAT's host name.
+            listener.Prefixes.Add(prefijo.Replace(new Uri(prefijo).Host, "*"));
             listener.Start();
             Console.WriteLine("Listening on " + prefijo + ", data in " + Datos);
             while (true)
@@ -55,6 +56,7 @@ namespace WebServices
 
         static void Atiende(HttpListenerContext ctx)
         {
+            if (ctx.Request.HttpMethod == "GET" && ctx.Request.Url.AbsolutePath.StartsWith("/sitio_internet/")) { Esquema(ctx); return; }
             int codigo = 200;
             XElement cuerpo;
             try
@@ -86,6 +88,21 @@ namespace WebServices
             ctx.Response.ContentType = "text/xml; charset=utf-8";
             ctx.Response.ContentLength64 = bytes.Length;
             ctx.Response.OutputStream.Write(bytes, 0, bytes.Length);
+            ctx.Response.Close();
+        }
+
+        // The SAT's schemas, asked for at www.sat.gob.mx/sitio_internet/... through this host as the HTTP proxy: files under sat/.
+        static void Esquema(HttpListenerContext ctx)
+        {
+            string archivo = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "sat" + ctx.Request.Url.AbsolutePath);
+            if (File.Exists(archivo))
+            {
+                var bytes = File.ReadAllBytes(archivo);
+                ctx.Response.ContentType = "text/xml";
+                ctx.Response.ContentLength64 = bytes.Length;
+                ctx.Response.OutputStream.Write(bytes, 0, bytes.Length);
+            }
+            else ctx.Response.StatusCode = 404;
             ctx.Response.Close();
         }
     }
