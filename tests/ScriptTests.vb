@@ -111,6 +111,13 @@ Public Class ScriptTests
         Assert.Equal("u1:p1", New SolbeTra.GalviRenToolsV20().RunFromDatabase2("Cierre", t.ConnectionString(), "p1", "u1", "caja1", Carpeta()))
     End Sub
 
+    <Fact>
+    Public Sub ExecRemoteProcessCorreElScriptEnElServidor()
+        Dim t = BaseConScript(Script("VisualBasic"), 0)
+        Dim web As New SolbeTra.SQLWebTools("http://localhost:8090/SQLConnection.asmx", t.ConnectionString())
+        Assert.Equal("u1:p1", web.ExecRemoteProcess("Cierre", t.ConnectionString(), "p1", "u1", "caja1", Carpeta()))
+    End Sub
+
     Private Function Netscript(script As String) As String
         Dim p As New Process
         p.StartInfo = New ProcessStartInfo("mono", Path.Combine(programa, "netscript.exe") & " " & script) With {

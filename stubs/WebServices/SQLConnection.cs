@@ -1,6 +1,7 @@
 // Stand-in for the web SQL service SQLConnection (namespace https://pos-service.example/), written for this project:
 // runs the SQL on the SQL Server the request's connection string names (here, the SQL Server stand-in) and answers
-// the SQLResult the proxy reads (table, IsOk, LastError, LastID).
+// the SQLResult the proxy reads (table, IsOk, LastError, LastID). ExecRemoteProcess runs a script kept in that database's
+// formatosdelta on this machine, through 006's own script runner (GalviRenToolsV20.RunFromDatabase, same arguments).
 using System;
 using System.Data;
 using System.Data.SqlClient;
@@ -12,6 +13,8 @@ namespace WebServices
     {
         public override object Responde(string op, Func<string, string> p, XElement peticion)
         {
+            if (op == "ExecRemoteProcess")
+                return new SolbeTra.GalviRenToolsV20().RunFromDatabase(p("scriptName"), p("ConnectionString"), p("parameters"), p("Uid"), p("Estacion"), p("AppPath"));
             if (op != "SelectSQL" && op != "ExecSQL" && op != "ExecSQL_ID") throw new NotSupportedException(op);
             XNamespace ns = peticion.Name.Namespace;
             try
