@@ -14,8 +14,7 @@ Public Class Servicios
     Public Const InterfaceId As String = "0d2f696c-b599-402c-b0c4-29cd2f420e37"
     Public Const EventsId As String = "ac21508f-8505-46d1-91d6-40e6a28b95e2"
     ''' <summary>
-    ''' This is a field and is never reset. An operation that doesn't set it returns whatever the
-    ''' previous call left here.
+    ''' A field, emptied at the start of every call, so an operation that doesn't set it returns "".
     ''' </summary>
     Public Respuesta As String = ""
 #End Region
@@ -26,7 +25,8 @@ Public Class Servicios
     Dim PIN As String = ""
     Dim TAE As New Global.TiempoAire.Tae.TiempoAire
     Dim SRV As New Global.TiempoAire.PagoServicios.PagosServicios
-    Dim sArchivoDLL As String = Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\SolbeRix\tmabep.dll"
+    ' The user's application data folder: the machine-wide one is not writable for every user.
+    Dim sArchivoDLL As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "SolbeRix", "tmabep.dll")
 
 #End Region
 
@@ -39,10 +39,11 @@ Public Class Servicios
     ''' </summary>
     Public Function LlamaAlServicio(ByVal Operacion As String, Optional ProveedorTiempoAire As String = "", Optional Venta As Integer = 0, Optional Usuario As String = "", Optional sCadenaDeConexionSolbeRix As String = "") As String
         Try
+            Respuesta = ""
 
             ' The data folder is created before anything else because sArchivoDLL points inside
             ' it.
-            Funciones.CreaCarpeta(Environment.GetFolderPath(Environment.SpecialFolder.CommonApplicationData) & "\SolbeRix")
+            Funciones.CreaCarpeta(Path.GetDirectoryName(sArchivoDLL))
 
             Funciones.ComprobarVersion()
 
@@ -183,7 +184,7 @@ Public Class Servicios
             sSaldo = TAE.ConsultaSaldo(IDPOS, PIN)
             ' A known "unavailable" text is passed through unchanged, because FormatCurrency would
             ' throw on it.
-            If sSaldo.IndexOf("No es posible consultar su saldo en este momento.") > 0 Then
+            If sSaldo.IndexOf("No es posible consultar su saldo en este momento.") >= 0 Then
                 Return sSaldo
             End If
 
@@ -223,7 +224,7 @@ Public Class Servicios
             SR.Close()
 
             sSaldo = SRV.SaldosServicios(IDPOS, PIN)
-            If sSaldo.IndexOf("No es posible consultar su saldo en este momento.") > 0 Then
+            If sSaldo.IndexOf("No es posible consultar su saldo en este momento.") >= 0 Then
                 Return sSaldo
             End If
 
@@ -241,7 +242,7 @@ Public Class Servicios
     Private Function ActualizaBDSolbeRix(ByVal sCadenaDeConexion As String) As Boolean
         Try
             ' Any connection string without "MYSQL" in it is treated as SQL Server.
-            If UCase(sCadenaDeConexion).IndexOf("MYSQL") > 0 Then
+            If UCase(sCadenaDeConexion).IndexOf("MYSQL") >= 0 Then
 
                 Dim dtDatos As DataTable = Funciones.CreaDataTable("SHOW TABLES LIKE 'abonostae'", sCadenaDeConexion)
 

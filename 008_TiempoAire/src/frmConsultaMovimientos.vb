@@ -45,9 +45,9 @@ Public Class frmConsultaMovimientos
 
 #Region "Accion boton ACEPTAR"
     Private Sub cmdAceptar_Click(sender As Object, e As EventArgs) Handles cmdAceptar.Click
-        ' Dates are sent as day/month/year text with a four-digit year, and the time of day is
-        ' dropped. The result must contain a table named "Recargas" for DataMember.
-        dgvRecargas.DataSource = t.ConsultaRecargas(IDPOS, dtpFInicial.Value.ToString("dd/MM/yyyy"), dtpFFinal.Value.ToString("dd/MM/yyyy"))
+        ' Dates are sent as dates (day/month/year text was read back by the culture's date order),
+        ' and the time of day is dropped. The result must contain a table named "Recargas" for DataMember.
+        dgvRecargas.DataSource = t.ConsultaRecargas(IDPOS, dtpFInicial.Value.Date, dtpFFinal.Value.Date)
         dgvRecargas.DataMember = "Recargas"
         dgvRecargas.AutoResizeColumns()
     End Sub

@@ -31,6 +31,7 @@ Public Class frmConsultaMovimientosServicios
         If IDPOS = "" Then
             ParentObject.Respuesta = "No puede hacer uso de esta funcionalidad, su punto de venta debe estar registrado"
             Me.Close()
+            Exit Sub
         End If
 
         Try

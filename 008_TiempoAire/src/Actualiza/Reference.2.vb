@@ -66,4 +66,20 @@ Namespace Actualiza
         End Property
     End Class
     
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.6.1038.0")>  _
+    Public Delegate Sub HelloWorldCompletedEventHandler(ByVal sender As Object, ByVal e As HelloWorldCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.6.1038.0")>  _
+    Public Delegate Sub NuevaVersionTAECompletedEventHandler(ByVal sender As Object, ByVal e As NuevaVersionTAECompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.6.1038.0")>  _
+    Public Delegate Sub InfoCambiosTAECompletedEventHandler(ByVal sender As Object, ByVal e As InfoCambiosTAECompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "4.6.1038.0")>  _
+    Public Delegate Sub LigadeDescargaTAECompletedEventHandler(ByVal sender As Object, ByVal e As LigadeDescargaTAECompletedEventArgs)
+    
 End Namespace
