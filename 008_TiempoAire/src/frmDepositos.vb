@@ -242,7 +242,7 @@ Public Class frmDepositos
     ''' Each bank change clears the account list and queries the service again for that bank's
     ''' accounts.
     ''' </summary>
-    Private Sub cbBancos_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbBancos.TextChanged
+    Private Sub cbBancos_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbBancos.SelectedIndexChanged
         Dim dtCuentas As DataTable
         cbCuentas.Items.Clear()
         dtCuentas = tae.ConsultaCuentas(cbBancos.Text).Tables(0)

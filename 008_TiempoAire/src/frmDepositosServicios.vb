@@ -226,7 +226,7 @@ Public Class frmDepositosServicios
     ''' Every change of bank queries the service again. The accounts are cleared first so that
     ''' accounts of the previous bank do not remain.
     ''' </summary>
-    Private Sub cbBancos_TextChanged(sender As Object, e As EventArgs) Handles cbBancos.TextChanged
+    Private Sub cbBancos_TextChanged(sender As Object, e As EventArgs) Handles cbBancos.SelectedIndexChanged
         Dim DT As DataTable = PagosWS.ConsultaCuentas(cbBancos.Text).Tables(0)
         cbCuentas.Items.Clear()
         For Each reg In DT.Rows

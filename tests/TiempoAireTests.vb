@@ -1,0 +1,227 @@
+Imports System.IO
+Imports System.Threading
+Imports System.Windows.Forms
+Imports TiempoAire
+Imports Xunit
+
+''' <summary>
+''' 008's COM class TiempoAire.Servicios as the host calls it (LlamaAlServicio), its dialogs worked by
+''' a thread that waits for each window; the services are the stand-in on port 8094 (stubs/TaeServicios),
+''' whose data starts with terminal 1001 (PIN 4321, tienda@example.com). Each test first sets up this
+''' station for that terminal (NUEVAESTACION).
+''' </summary>
+Public Class TiempoAireTests
+
+    Private Shared ReadOnly Archivo As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "SolbeRix", "tmabep.dll")
+    Private Shared Anterior As Form
+
+    Public Sub New()
+        Assert.Equal("Ok.", Llama("NUEVAESTACION", En(Of frmRecuperaIDPOS)(Sub(f)
+                                                                                Pon(f, "txtIDPOS", "1001")
+                                                                                Pon(f, "txtPIN", "4321")
+                                                                                Pon(f, "txtCorreo", "tienda@example.com")
+                                                                                Pulsa(f, "cmdAceptar")
+                                                                            End Sub)))
+    End Sub
+
+    <Fact>
+    Public Sub RecargaRestaDelSaldoYSaleEnElReporte()
+        Dim saldo As Decimal = SaldoDe("CONSULTASALDO")
+        Dim r As String = Llama("RECARGA", En(Of frmRecargaTAE)(Sub(f)
+                                                                     Pon(f, "cbCarrier", "Telcel")
+                                                                     Pon(f, "cbMontos", "20")
+                                                                     Pon(f, "txtNumero", "5512345678")
+                                                                     Pon(f, "txtRepNumero", "5512345678")
+                                                                     Pulsa(f, "cmdAceptar")
+                                                                 End Sub))
+        Assert.StartsWith("Recarga registrada con folio ", r)
+        Assert.Equal(saldo - 20, SaldoDe("CONSULTASALDO"))
+        Dim folio As String = r.Split(" "c, ","c)(4)
+        Dim filas As List(Of DataRowView) = Nothing
+        Assert.Equal("Operación cancelada por el usuario", Llama("CONSULTARECARGAS", En(Of frmConsultaMovimientos)(Sub(f) filas = Busca(f))))
+        Assert.Contains(filas, Function(c) c("folio").ToString() = folio AndAlso c("numero") = "5512345678")
+    End Sub
+
+    <Fact>
+    Public Sub RecargaConNumerosDistintosNoSeEnvia()
+        Dim saldo As String = Llama("CONSULTASALDO")
+        Dim aviso As String = ""
+        Assert.Equal("Operación cancelada por el usuario", Llama("RECARGA", En(Of frmRecargaTAE)(Sub(f)
+                                                                                                      Pon(f, "cbCarrier", "Telcel")
+                                                                                                      Pon(f, "cbMontos", "20")
+                                                                                                      Pon(f, "txtNumero", "5512345678")
+                                                                                                      Pon(f, "txtRepNumero", "5512345679")
+                                                                                                      Pulsa(f, "cmdAceptar")
+                                                                                                  End Sub),
+                                                                 En(Of frmMensaje)(Sub(m)
+                                                                                       aviso = m.Controls("txtMensaje").Text
+                                                                                       m.Close()
+                                                                                   End Sub),
+                                                                 En(Of frmRecargaTAE)(Sub(f) Pulsa(f, "cmdCancelar")),
+                                                                 En(Of frmMensaje)(Sub(m) m.Close())))
+        Assert.Equal("La confirmación del número es diferente al número ingresado", aviso)
+        Assert.Equal(saldo, Llama("CONSULTASALDO"))
+    End Sub
+
+    <Fact>
+    Public Sub PagoDeServicioRestaDelSaldoYSaleEnElReporte()
+        Dim saldo As Decimal = SaldoDe("CONSULTASALDOSRV")
+        Dim referencia As String = "R" & Environment.TickCount
+        Dim r As String = Llama("PAGOSERVICIOS", En(Of frmPagodeServicios)(Sub(f)
+                                                                                Pon(f, "cbProveed", "CFE")
+                                                                                Pon(f, "txtReferencia", referencia)
+                                                                                Pon(f, "txtConfirmacion", referencia)
+                                                                                Pon(f, "txtMonto", "10")
+                                                                                Pulsa(f, "cmdAceptar")
+                                                                            End Sub))
+        Assert.StartsWith("Pago registrado con folio ", r)
+        Assert.Equal(saldo - 10, SaldoDe("CONSULTASALDOSRV"))
+        Dim filas As List(Of DataRowView) = Nothing
+        Llama("CONSULTAMOVSSRV", En(Of frmConsultaMovimientosServicios)(Sub(f) filas = Busca(f)))
+        Assert.Contains(filas, Function(c) c("referencia") = referencia AndAlso c("proveedor") = "CFE")
+    End Sub
+
+    <Theory>
+    <InlineData("REPORTAPAGO", "frmDepositos", "CONSULTAPAGOS")>
+    <InlineData("REPORTAPAGOSRV", "frmDepositosServicios", "CONSULTAPAGOSSRV")>
+    Public Sub DepositoReportadoSaleEnLaConsulta(reporte As String, forma As String, consulta As String)
+        Dim referencia As String = "D" & Environment.TickCount
+        Dim aviso As String = ""
+        Llama(reporte, En(Of Form)(Sub(f)
+                                       Elige(f, "cbBancos", "BBVA")
+                                       Elige(f, "cbCuentas", "9876543210")
+                                       Pon(f, "txtReferencia", referencia)
+                                       Pon(f, "txtMonto", "250")
+                                       Pulsa(f, "cmdAceptar")
+                                   End Sub, forma),
+                       En(Of frmMensaje)(Sub(m)
+                                             aviso = m.Controls("txtMensaje").Text
+                                             m.Close()
+                                         End Sub))
+        Assert.Equal("Reporte exitoso, debe esperar a que se active su saldo", aviso)
+        Dim filas As List(Of DataRowView) = Nothing
+        Llama(consulta, En(Of frmConsultaDepositos)(Sub(f) filas = Busca(f)))
+        Assert.Contains(filas, Function(c) c("referencia") = referencia AndAlso c("banco") = "BBVA" AndAlso c("monto") = 250 AndAlso c("cuenta") = If(forma = "frmDepositos", "9876543210", ""))
+    End Sub
+
+    <Fact>
+    Public Sub CuentasPagoMuestraLasCuentas()
+        Dim texto As String = ""
+        Assert.Equal("Ok.", Llama("CUENTASPAGO", En(Of frmMensaje)(Sub(m)
+                                                                        texto = m.Controls("txtMensaje").Text
+                                                                        m.Close()
+                                                                    End Sub)))
+        Assert.Equal("Banamex" & vbNewLine & "Cuenta 0123456789" & vbNewLine & vbNewLine & "BBVA" & vbNewLine & "Cuenta 9876543210", texto)
+    End Sub
+
+    <Fact>
+    Public Sub AltaPDVRegistraUnaTerminalNueva()
+        Dim aviso As String = ""
+        Assert.Equal("Ok.", Llama("ALTAPDV", En(Of frmAltaPDV)(Sub(f)
+                                                                    Pon(f, "txtNombre", "Tienda Norte")
+                                                                    Pon(f, "txtCorreo", "norte@example.com")
+                                                                    Pulsa(f, "cmdAceptar")
+                                                                End Sub),
+                                            En(Of frmMensaje)(Sub(m)
+                                                                  aviso = m.Controls("txtMensaje").Text
+                                                                  m.Close()
+                                                              End Sub)))
+        Assert.StartsWith("Su punto de venta quedó registrado con el ID ", aviso)
+        ' The new terminal has no balance yet.
+        Assert.Equal(FormatCurrency(0), Llama("CONSULTASALDO"))
+    End Sub
+
+    <Fact>
+    Public Sub AcercaDeYOperacionDesconocida()
+        Assert.Equal("", Llama("ACERCADE", En(Of frmAcerca)(Sub(f) Pulsa(f, "cmdAceptar"))))
+        Assert.Equal("Operación inválida", Llama("recarga"))
+    End Sub
+
+    <Fact>
+    Public Sub SinRegistroLasOperacionesSeNiegan()
+        File.Delete(Archivo)
+        Assert.Equal("La operación no pudo ser procesada correctamente, inténtelo más tarde", Llama("CONSULTASALDO"))
+        Assert.Equal("No puede hacer uso de esta funcionalidad, su punto de venta debe estar registrado", Llama("CONSULTAMOVSSRV"))
+        Assert.Equal("Operación cancelada por el usuario", Llama("RECARGA", En(Of frmPregunta)(Sub(p) Pulsa(p, "btnNo")), En(Of frmPregunta)(Sub(p) Pulsa(p, "btnNo"))))
+    End Sub
+
+    <Fact>
+    Public Sub SaldoDeTerminalDesconocidaDaElAvisoDelServicio()
+        ' The credentials file holds its lines shifted up by 12 (key 777).
+        File.WriteAllLines(Archivo, {"9999", "1111"}.Select(Function(s) String.Concat(s.Select(Function(c) ChrW(AscW(c) + 12)))))
+        Assert.Equal("No es posible consultar su saldo en este momento.", Llama("CONSULTASALDO"))
+    End Sub
+
+    <Fact>
+    Public Sub LaTablaAbonostaeEnMySQL()
+        Dim cs As String = "Server=/run/mysqld/mysqld.sock;Protocol=Unix;Database=solberix;User ID=solberix;Password=solberix"
+        Using cn As New MySqlConnector.MySqlConnection(cs)
+            cn.Open()
+            Call New MySqlConnector.MySqlCommand("DROP TABLE IF EXISTS abonostae", cn).ExecuteNonQuery()
+            ' The given CREATE TABLE ends in TYPE = MyISAM, which MariaDB no longer takes, so without the table every operation is refused.
+            Assert.StartsWith("No puede utilizar este componente", New Servicios().LlamaAlServicio("XYZ", sCadenaDeConexionSolbeRix:=cs))
+            Call New MySqlConnector.MySqlCommand("CREATE TABLE abonostae (id INT NOT NULL, PRIMARY KEY(id)) ENGINE = MyISAM", cn).ExecuteNonQuery()
+        End Using
+        Assert.Equal("Operación inválida", New Servicios().LlamaAlServicio("XYZ", sCadenaDeConexionSolbeRix:=cs))
+    End Sub
+
+    ''' <summary>
+    ''' Calls the operation; meanwhile each step waits for its window (one other than the previous
+    ''' step's) and works it on the window's thread.
+    ''' </summary>
+    Private Function Llama(operacion As String, ParamArray pasos() As Action) As String
+        Anterior = Nothing
+        Dim hilo As New Thread(Sub()
+                                   For Each paso In pasos
+                                       paso()
+                                   Next
+                               End Sub)
+        hilo.IsBackground = True
+        hilo.Start()
+        Return New Servicios().LlamaAlServicio(operacion)
+    End Function
+
+    Private Function En(Of T As Form)(accion As Action(Of T), Optional nombre As String = Nothing) As Action
+        Return Sub()
+                   Dim f As T = Nothing
+                   For i As Integer = 1 To 300
+                       Thread.Sleep(100)
+                       Try
+                           f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso x IsNot Anterior AndAlso (nombre Is Nothing OrElse x.Name = nombre))
+                       Catch ex As InvalidOperationException
+                       End Try
+                       If f IsNot Nothing Then Exit For
+                   Next
+                   Anterior = f
+                   f.BeginInvoke(accion, f)
+               End Sub
+    End Function
+
+    Private Shared Sub Pon(f As Form, control As String, texto As String)
+        f.Controls.Find(control, True)(0).Text = texto
+    End Sub
+
+    Private Shared Sub Elige(f As Form, lista As String, texto As String)
+        Dim cb = CType(f.Controls.Find(lista, True)(0), ComboBox)
+        cb.SelectedIndex = cb.FindStringExact(texto)
+    End Sub
+
+    Private Shared Sub Pulsa(f As Form, boton As String)
+        CType(f.Controls.Find(boton, True)(0), Button).PerformClick()
+    End Sub
+
+    Private Function SaldoDe(operacion As String) As Decimal
+        Return Decimal.Parse(Llama(operacion), Globalization.NumberStyles.Currency)
+    End Function
+
+    ''' <summary>
+    ''' Asks for today's records in a report window and closes it; gives back the rows shown.
+    ''' </summary>
+    Private Shared Function Busca(f As Form) As List(Of DataRowView)
+        Pulsa(f, "cmdAceptar")
+        Dim filas = f.Controls.OfType(Of DataGridView)().Single().Rows.Cast(Of DataGridViewRow)().Select(Function(r) TryCast(r.DataBoundItem, DataRowView)).Where(Function(r) r IsNot Nothing).ToList()
+        Pulsa(f, "cmdCancelar")
+        Return filas
+    End Function
+
+End Class
