@@ -49,6 +49,7 @@ static class Program
             [Pagos + "ConsultaDespositos"] = () => Depositos("srv"),
             [Pagos + "DepositosServicios"] = () => Deposito("srv"),
             [Pagos + "ConsultaBanco"] = Bancos,
+            [Pagos + "ConsultaCuentas"] = () => Lista("Cuentas", "cuenta", T("bancos").Select("banco = '" + p["banco"].Replace("'", "''") + "'").Select(r => r["cuenta"])),
             [Pagos + "URLdeServicio"] = () => Parametro("url"),
             [Act + "NuevaVersionTAE"] = () => Parametro("version"),
             [Act + "InfoCambiosTAE"] = () => Parametro("cambios"),
