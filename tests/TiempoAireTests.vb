@@ -165,6 +165,15 @@ Public Class TiempoAireTests
         Assert.Equal("Operación inválida", New Servicios().LlamaAlServicio("XYZ", sCadenaDeConexionSolbeRix:=cs))
     End Sub
 
+    <Fact>
+    Public Sub LaTablaAbonostaeEnSQLServer()
+        ' The SQL Server stand-in (stubs/SqlServer): the first call creates the table, the next finds it.
+        Dim cs As String = Servidor.Conexion()
+        Assert.Equal("Operación inválida", New Servicios().LlamaAlServicio("XYZ", sCadenaDeConexionSolbeRix:=cs))
+        Assert.Equal(1, New SolbeTra.GlobalFunctions().SQLTable("SELECT TABLE_NAME FROM Information_Schema.Tables WHERE TABLE_NAME = 'abonostae'", cs).Rows.Count)
+        Assert.Equal("Operación inválida", New Servicios().LlamaAlServicio("XYZ", sCadenaDeConexionSolbeRix:=cs))
+    End Sub
+
     ''' <summary>
     ''' Calls the operation; meanwhile each step waits for its window (one other than the previous
     ''' step's) and works it on the window's thread.

@@ -121,7 +121,14 @@ namespace SqlServer
             {
                 string s = parts[i];
                 s = Regex.Replace(s, @"\bSCOPE_IDENTITY\s*\(\s*\)", "last_insert_rowid()", RegexOptions.IgnoreCase);
-                s = Regex.Replace(s, @"\b(BIG)?INT\s+IDENTITY\s*\(\s*\d+\s*,\s*\d+\s*\)(\s+PRIMARY\s+KEY)?", "INTEGER PRIMARY KEY AUTOINCREMENT", RegexOptions.IgnoreCase);
+                s = Regex.Replace(s, @"\[?dbo\]?\.", "", RegexOptions.IgnoreCase);
+                s = Regex.Replace(s, @"\bGETDATE\s*\(\s*\)", "CURRENT_TIMESTAMP", RegexOptions.IgnoreCase);
+                s = Regex.Replace(s, @"\bInformation_Schema\.Tables\b", "(SELECT name AS TABLE_NAME FROM main.sqlite_master WHERE type = 'table')", RegexOptions.IgnoreCase);
+                // A clustered key on the identity column: the column is SQLite's rowid key already; the storage options go.
+                if (Regex.IsMatch(s, @"\bIDENTITY\s*\(", RegexOptions.IgnoreCase))
+                    s = Regex.Replace(s, @",\s*CONSTRAINT\s+\S+\s+PRIMARY\s+KEY\s+CLUSTERED\s*\(\s*\[?\w+\]?\s*(\(\s*Asc\s*\))?\s*\)\s*WITH\s*\([^)]*\)\s*ON\s+\[PRIMARY\]", "", RegexOptions.IgnoreCase);
+                s = Regex.Replace(s, @"\s+ON\s+\[PRIMARY\]", "", RegexOptions.IgnoreCase);
+                s = Regex.Replace(s, @"\[?\b(BIG)?INT\b\]?\s+IDENTITY\s*\(\s*\d+\s*,\s*\d+\s*\)(\s+PRIMARY\s+KEY)?", "INTEGER PRIMARY KEY AUTOINCREMENT", RegexOptions.IgnoreCase);
                 s = Regex.Replace(s, @"\(\s*MAX\s*\)", "(-1)", RegexOptions.IgnoreCase);
                 if (Regex.IsMatch(s, @"\bsys\.", RegexOptions.IgnoreCase))
                 {
