@@ -6,6 +6,7 @@ Imports Xunit
 ''' 003's editor windows on a database of the SQL Server stand-in that holds formatosdelta,
 ''' formatosdetalle and formasdelta; the windows are shown and their buttons clicked.
 ''' </summary>
+<Collection("Ventanas")>
 Public Class EditorTests
 
     Private ReadOnly cn As String = Conexion()

@@ -8,6 +8,7 @@ Imports Xunit
 ''' 004's COM control FenriBexComm as the POS host uses it, the editor it opens, and the starts of
 ''' 002 netscript and 003 meeditor.
 ''' </summary>
+<Collection("Ventanas")>
 Public Class MyInteropTests
 
     <Fact>

@@ -7,6 +7,7 @@ Imports Xunit
 ''' The report jobs: 006's COM class ReportesCLOUDV20 (kept in 001) and the invoice PDF of
 ''' CFDISAT33V20 with the default template comprobanteCFDI.mrt shipped beside CFDI33.dll.
 ''' </summary>
+<Collection("Ventanas")>
 Public Class ReportesTests
 
     Private Const Clave As String = "12345678a"

@@ -10,6 +10,7 @@ Imports Xunit
 ''' whose data starts with terminal 1001 (PIN 4321, tienda@example.com). Each test first sets up this
 ''' station for that terminal (NUEVAESTACION).
 ''' </summary>
+<Collection("Ventanas")>
 Public Class TiempoAireTests
 
     Private Shared ReadOnly Archivo As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "SolbeRix", "tmabep.dll")
@@ -176,7 +177,7 @@ Public Class TiempoAireTests
 
     ''' <summary>
     ''' Calls the operation; meanwhile each step waits for its window (one other than the previous
-    ''' step's) and works it on the window's thread.
+    ''' step's, and not one closed a moment ago) and works it on the window's thread.
     ''' </summary>
     Private Function Llama(operacion As String, ParamArray pasos() As Action) As String
         Anterior = Nothing
@@ -196,7 +197,7 @@ Public Class TiempoAireTests
                    For i As Integer = 1 To 300
                        Thread.Sleep(100)
                        Try
-                           f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso x IsNot Anterior AndAlso (nombre Is Nothing OrElse x.Name = nombre))
+                           f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso x.DialogResult = DialogResult.None AndAlso x IsNot Anterior AndAlso (nombre Is Nothing OrElse x.Name = nombre))
                        Catch ex As InvalidOperationException
                        End Try
                        If f IsNot Nothing Then Exit For
