@@ -35,7 +35,7 @@ static class Program
             [Tae + "ConsultaDespositos"] = () => Depositos("tae"),
             [Tae + "RepDeposito"] = () => Deposito("tae"),
             [Tae + "ConsultaBanco"] = Bancos,
-            [Tae + "ConsultaCuentas"] = () => Lista("Cuentas", "cuenta", T("bancos").Select("banco = '" + p["banco"].Replace("'", "''") + "'").Select(r => r["cuenta"])),
+            [Tae + "ConsultaCuentas"] = Cuentas,
             [Tae + "ConsultaCtaBanco"] = () => string.Join(";", T("bancos").Rows.Cast<DataRow>().Select(r => r["banco"] + "|Cuenta " + r["cuenta"])),
             [Tae + "URLdeServicio"] = () => Parametro("url"),
             [Tae + "TraeSiguiente"] = Siguiente,
@@ -49,7 +49,7 @@ static class Program
             [Pagos + "ConsultaDespositos"] = () => Depositos("srv"),
             [Pagos + "DepositosServicios"] = () => Deposito("srv"),
             [Pagos + "ConsultaBanco"] = Bancos,
-            [Pagos + "ConsultaCuentas"] = () => Lista("Cuentas", "cuenta", T("bancos").Select("banco = '" + p["banco"].Replace("'", "''") + "'").Select(r => r["cuenta"])),
+            [Pagos + "ConsultaCuentas"] = Cuentas,
             [Pagos + "URLdeServicio"] = () => Parametro("url"),
             [Act + "NuevaVersionTAE"] = () => Parametro("version"),
             [Act + "InfoCambiosTAE"] = () => Parametro("cambios"),
@@ -130,6 +130,7 @@ static class Program
     }
 
     static object Bancos() => Lista("Bancos", "banco", T("bancos").Rows.Cast<DataRow>().Select(r => r["banco"]));
+    static object Cuentas() => Lista("Cuentas", "cuenta", T("bancos").Select("banco = '" + p["banco"].Replace("'", "''") + "'").Select(r => r["cuenta"]));
 
     static object Saldo(string columna)
     {
