@@ -6,7 +6,7 @@ Imports Xunit
 
 ''' <summary>
 ''' 008's COM class TiempoAire.Servicios as the host calls it (LlamaAlServicio), its dialogs worked by
-''' a thread that waits for each window; the services are the stand-in on port 8094 (stubs/TaeServicios),
+''' a thread that waits for each window; the services are the stand-in stubs/WebServices (port 8090),
 ''' whose data starts with terminal 1001 (PIN 4321, tienda@example.com). Each test first sets up this
 ''' station for that terminal (NUEVAESTACION).
 ''' </summary>

@@ -42,6 +42,7 @@ namespace WebServices
             servicios["/serverService.asmx"] = new ServerService();
             servicios["/MyCODI.asmx"] = new MyCODI();
             servicios["/SQLConnection.asmx"] = new SQLConnection();
+            servicios["/TiempoAire.asmx"] = servicios["/PagosServicios.asmx"] = servicios["/wsActualizar.asmx"] = new TiempoAire();
             var listener = new HttpListener();
             // Any host name on the prefix's port: the SAT's schemas are asked for as a proxy, with the SAT's host name.
             listener.Prefixes.Add(prefijo.Replace(new Uri(prefijo).Host, "*"));

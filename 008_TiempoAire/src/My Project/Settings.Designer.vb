@@ -19,7 +19,7 @@ Namespace My
 
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),
-         Global.System.Configuration.DefaultSettingValueAttribute("http://localhost:8094/TiempoAire.asmx")>
+         Global.System.Configuration.DefaultSettingValueAttribute("http://localhost:8090/TiempoAire.asmx")>
         Public ReadOnly Property TiempoAire_Tae_Servicios() As String
             Get
                 Return CType(Me("TiempoAire_Tae_Servicios"), String)
@@ -28,7 +28,7 @@ Namespace My
 
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),
-         Global.System.Configuration.DefaultSettingValueAttribute("http://localhost:8094/PagosServicios.asmx")>
+         Global.System.Configuration.DefaultSettingValueAttribute("http://localhost:8090/PagosServicios.asmx")>
         Public ReadOnly Property TiempoAire_PagoServicios_Servicios() As String
             Get
                 Return CType(Me("TiempoAire_PagoServicios_Servicios"), String)
@@ -37,7 +37,7 @@ Namespace My
 
         <Global.System.Configuration.ApplicationScopedSettingAttribute(),
          Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl),
-         Global.System.Configuration.DefaultSettingValueAttribute("http://localhost:8094/wsActualizar.asmx")>
+         Global.System.Configuration.DefaultSettingValueAttribute("http://localhost:8090/wsActualizar.asmx")>
         Public ReadOnly Property TiempoAire_Actualiza_wsActualizar() As String
             Get
                 Return CType(Me("TiempoAire_Actualiza_wsActualizar"), String)
