@@ -60,16 +60,16 @@ Public Class ScriptTests
         Dim fuente As String = Path.Combine(app, "script.txt")
         File.WriteAllText(fuente, Script(lenguaje))
         Assert.Equal("Ok.", t.CompileScriptToDll("", "Uno", "", "u1", "caja1", app, "", False, fuente))
-        Assert.True(File.Exists(Path.GetDirectoryName(fuente) & "\uno.dll"))
+        Assert.True(File.Exists(Path.Combine(app, "uno.dll")))
         Assert.Equal("Ok.", t.CompileScriptToDll2(Script(lenguaje), "Dos", "", "u1", "caja1", app, "", False))
-        Assert.True(File.Exists(app & "\SourceScript\Dos.dll"))
+        Assert.True(File.Exists(Path.Combine(app, "SourceScript", "Dos.dll")))
         Assert.Equal("Ok.", t.CompileFromDemandScript("", "Dos", "", "u1", "caja1", app, "", Now.AddMinutes(-1)))
         Assert.Equal("Ok.", t.OnlyCompileFromDemandScript(Script(lenguaje), "Tres", "", "u1", "caja1", app, "", Now.ToString("yyyy-MM-dd HH:mm:ss")))
-        Assert.True(File.Exists(app & "\SourceScript\Tres.dll"))
+        Assert.True(File.Exists(Path.Combine(app, "SourceScript", "Tres.dll")))
         Assert.StartsWith("Error: Línea:", t.CompileScriptToDll2(Script(lenguaje, "Nada"), "Cuatro", "", "u1", "caja1", app, "", False))
     End Sub
 
-    ''' <summary>A database of its own on the SQL Server stand-in, holding one script in formatosdelta.</summary>
+    ''' <summary>A database of its own on the SQL Server stand-in, holding one script in formatosdelta that references SolbeTra.dll.</summary>
     Private Shared Function BaseConScript(codigo As String, csharp As Integer) As SolbeTra.SQLServerToolsV20
         Dim t As New SolbeTra.SQLServerToolsV20
         t.SetConnection(Servidor.Conexion())
@@ -77,7 +77,7 @@ Public Class ScriptTests
         t.CreateInsert("formatosdelta")
         t.AddField("formato", "Cierre")
         t.AddField("codigo", codigo)
-        t.AddField("referencias", "")
+        t.AddField("referencias", Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SolbeTra.dll"))
         t.AddField("csharp", csharp)
         Assert.Equal("Ok.", t.Exec())
         Fecha(t, Now.AddMinutes(-1))
@@ -97,6 +97,7 @@ Public Class ScriptTests
         Dim t = BaseConScript(Script("VisualBasic"), 0)
         Dim c As New MyInterop.FenriBexComm With {.ConnectionString = t.ConnectionString(), .Uid = "u1", .AppPath = Carpeta()}
         Assert.Equal("u1:p1", c.RunFromDatabase("Cierre", "p1"))
+        Assert.True(File.Exists(Path.Combine(c.AppPath, "SourceScript", "Cierre.dll")))
         ' A changed script with the same date runs from the DLL; a newer date compiles it again.
         t.Execute("UPDATE formatosdelta SET codigo = '" & Script("VisualBasic", """nuevo""").Replace("'", "''") & "'")
         Assert.Equal("u1:p2", c.RunFromDatabase("Cierre", "p2"))
@@ -150,7 +151,7 @@ End Class")
     Public Sub SolbeTraNetscript2PasaParametrosConexionYCarpeta()
         Dim app As String = Carpeta()
         Assert.Equal("INSERT INTO  ventas  ( total) VALUES (43);||" & app & "|" & app & "|Data Source=srv;" & vbLf & "Ok." & vbLf,
-                     New SolbeTra.SolbeTra().netscript2(ScriptDeNetscript(), "", "21.5", "Provider=SQLOLEDB.1;Data Source=srv;", app))
+                     New SolbeTra.SolbeTra().netscript2(ScriptDeNetscript("SolbeTra.GlobalFunctions"), "{App}/SolbeTra.dll", "21.5", "Provider=SQLOLEDB.1;Data Source=srv;", app))
     End Sub
 
     <Fact>

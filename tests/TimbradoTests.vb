@@ -31,8 +31,9 @@ Public Class TimbradoTests
         Return fe
     End Function
 
+    ' The XML goes to a folder whose name has capitals: the validations keep the path's case.
     Private Function Archivo(fe As SolbeTra.CFDISAT33V20) As String
-        Dim f = trabajo & fe.UUID() & ".xml"
+        Dim f = Path.Combine(Directory.CreateDirectory(trabajo & "Recibidas").FullName, fe.UUID() & ".xml")
         File.WriteAllText(f, fe.ComprobanteXML())
         Return f
     End Function

@@ -136,7 +136,7 @@ Partial Public Class CFDI33
             Return resultado
         End If
         Comprobante.Addenda = Nothing
-        Dim archivoSinAddenda As String = xmlcfdi.ToLower().Replace(".xml", "-sinaddenda.xml")
+        Dim archivoSinAddenda As String = Replace(xmlcfdi, ".xml", "-sinaddenda.xml", Compare:=CompareMethod.Text)
         salvaComprobante(archivoSinAddenda)
 
         Dim document As XmlDocument = New XmlDocument()
@@ -188,7 +188,7 @@ Partial Public Class CFDI33
             Return resultado
         End If
         Comprobante.Addenda = Nothing
-        Dim archivoSinAddenda As String = xmlcfdi.ToLower().Replace(".xml", "-sinaddenda.xml")
+        Dim archivoSinAddenda As String = Replace(xmlcfdi, ".xml", "-sinaddenda.xml", Compare:=CompareMethod.Text)
         salvaComprobante(archivoSinAddenda)
 
         Dim sr As XmlReaderSettings = New XmlReaderSettings()

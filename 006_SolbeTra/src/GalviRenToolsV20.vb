@@ -42,18 +42,18 @@ Public Class GalviRenToolsV20
         ReferencesArray = References.Split(";")
         AssemblyArray = args.Name.Split(",")
         For Each FileName In ReferencesArray
-            If FileName.IndexOf(AssemblyArray(0).Trim.ToLower) > 0 Then
+            If FileName.ToLower.IndexOf(AssemblyArray(0).Trim.ToLower) > 0 Then
                 If IO.File.Exists(FileName) Then Return System.Reflection.Assembly.LoadFile(FileName)
             End If
         Next
         RuntimeDir = System.Runtime.InteropServices.RuntimeEnvironment.GetRuntimeDirectory
-        waklyFile = AppPath & "\SourceScript\" & AssemblyArray(0) & ".dll"
+        waklyFile = Path.Combine(AppPath, "SourceScript", AssemblyArray(0) & ".dll")
         If IO.File.Exists(waklyFile) Then Return System.Reflection.Assembly.LoadFile(waklyFile)
-        waklyFile = AppPath & "\GalviRen\" & AssemblyArray(0) & ".dll"
+        waklyFile = Path.Combine(AppPath, "GalviRen", AssemblyArray(0) & ".dll")
         If IO.File.Exists(waklyFile) Then Return System.Reflection.Assembly.LoadFile(waklyFile)
-        waklyFile = AppPath & "\plugins\" & AssemblyArray(0) & ".dll"
+        waklyFile = Path.Combine(AppPath, "plugins", AssemblyArray(0) & ".dll")
         If IO.File.Exists(waklyFile) Then Return System.Reflection.Assembly.LoadFile(waklyFile)
-        waklyFile = Path.GetDirectoryName(RuntimeDir) & "\" & AssemblyArray(0) & ".dll"
+        waklyFile = Path.Combine(Path.GetDirectoryName(RuntimeDir), AssemblyArray(0) & ".dll")
         If IO.File.Exists(waklyFile) Then Return System.Reflection.Assembly.LoadFile(waklyFile) Else Return Nothing
 
     End Function
@@ -77,7 +77,7 @@ Public Class GalviRenToolsV20
         If dt.Rows.Count = 0 Then Return "Error script no localizado"
         If dt.Rows(0)("csharp") & "" = "1" Then Me.setLenguage("CSharp")
 
-        Result = RunAssembly2(dt.Rows(0)("codigo"), scriptName, Now, dt.Rows(0)("referencias").ToString.ToLower.Replace("{app}", AppPath), Uid, Estacion, AppPath, ConnectionString, True, parameters)
+        Result = RunAssembly2(dt.Rows(0)("codigo"), scriptName, Now, System.Text.RegularExpressions.Regex.Replace(dt.Rows(0)("referencias").ToString, "(?i)\{app\}", Function(m) AppPath), Uid, Estacion, AppPath, ConnectionString, True, parameters)
         If Result.ToLower.IndexOf("error") >= 0 Then
             Return Result
         End If
@@ -104,7 +104,7 @@ Public Class GalviRenToolsV20
             End If
 
             ''Cargando el Assembly que se encuentra en EXE
-            FileDll = AppPath & "\" & AssemblyName & ".dll"
+            FileDll = Path.Combine(AppPath, AssemblyName & ".dll")
             If System.IO.File.Exists(FileDll) Then
                 ''Cargando el Assembly que esta compilado en DLL
                 Dim fechaDLL As DateTime
@@ -202,7 +202,7 @@ Public Class GalviRenToolsV20
 
         miSQLTool = New SQLServerToolsV20
 
-        FileDll = AppPath & "\SourceScript\" & scriptName & ".dll"
+        FileDll = Path.Combine(AppPath, "SourceScript", scriptName & ".dll")
         dt = miSQLTool.SQLTable("SELECT usufecha, usuhora, referencias, csharp FROM formatosdelta WHERE formato = '" & scriptName.Replace("'", "''") & "'", ConnectionString)
         If dt.Rows.Count = 0 Then Return "Error script no localizado"
         If dt.Rows(0)("csharp") & "" = "1" Then Me.setLenguage("CSharp")
@@ -220,7 +220,7 @@ Public Class GalviRenToolsV20
             Codigo = dt.Rows(0)("codigo")
         End If
 
-        Result = RunAssemblyFromDemand(Codigo, scriptName, dateTimeLimite, dt.Rows(0)("referencias").ToString.ToLower.Replace("{app}", AppPath), Uid, Estacion, AppPath, ConnectionString, True, parameters, MyParent)
+        Result = RunAssemblyFromDemand(Codigo, scriptName, dateTimeLimite, System.Text.RegularExpressions.Regex.Replace(dt.Rows(0)("referencias").ToString, "(?i)\{app\}", Function(m) AppPath), Uid, Estacion, AppPath, ConnectionString, True, parameters, MyParent)
         If Result.ToLower.IndexOf("error") >= 0 Then
             Return Result
         End If
@@ -446,7 +446,7 @@ Public Class GalviRenToolsV20
             CompParams.GenerateInMemory = True
         Else
             CompParams.GenerateInMemory = False
-            CompParams.OutputAssembly = Path.GetDirectoryName(fileSource) & "\" & AssemblyName.ToLower & ".dll"
+            CompParams.OutputAssembly = Path.Combine(Path.GetDirectoryName(fileSource), AssemblyName.ToLower & ".dll")
         End If
         CompParams.ReferencedAssemblies.Add("System.dll")
         CompParams.ReferencedAssemblies.Add("System.Windows.Forms.dll")
@@ -509,7 +509,8 @@ Public Class GalviRenToolsV20
             CompParams.GenerateInMemory = True
         Else
             CompParams.GenerateInMemory = False
-            CompParams.OutputAssembly = AppPath & "\SourceScript\" & AssemblyName & ".dll"
+            CompParams.OutputAssembly = Path.Combine(AppPath, "SourceScript", AssemblyName & ".dll")
+            Directory.CreateDirectory(Path.GetDirectoryName(CompParams.OutputAssembly))
         End If
         CompParams.ReferencedAssemblies.Add("System.dll")
         CompParams.ReferencedAssemblies.Add("System.Windows.Forms.dll")
@@ -571,7 +572,7 @@ Public Class GalviRenToolsV20
             CompParams.GenerateInMemory = True
         Else
             CompParams.GenerateInMemory = False
-            CompParams.OutputAssembly = Path.GetDirectoryName(fileSource) & "\" & AssemblyName.ToLower & ".dll"
+            CompParams.OutputAssembly = Path.Combine(Path.GetDirectoryName(fileSource), AssemblyName.ToLower & ".dll")
         End If
         CompParams.ReferencedAssemblies.Add("System.dll")
         CompParams.ReferencedAssemblies.Add("System.Windows.Forms.dll")
@@ -669,9 +670,9 @@ Public Class GalviRenToolsV20
 
     Public Function CompileFromDemandScript(Codigo As String, AssemblyName As String, references As String, Uid As String, Estacion As String, AppPath As String, ConnectionString As String, DateReference As DateTime) As String
         Dim Result As String
-        Dim FileDll As String = AppPath & "\SourceScript\" & AssemblyName & ".dll"
+        Dim FileDll As String = Path.Combine(AppPath, "SourceScript", AssemblyName & ".dll")
 
-        If Not IO.File.Exists(AppPath & "\SourceScript\" & AssemblyName & ".dll") Then
+        If Not IO.File.Exists(Path.Combine(AppPath, "SourceScript", AssemblyName & ".dll")) Then
             Result = CompileScriptToDll2(Codigo, AssemblyName, references, Uid, Estacion, AppPath, ConnectionString, False)
             If Result <> "Ok." Then
                 Return Result
@@ -701,14 +702,14 @@ Public Class GalviRenToolsV20
 
     Public Function OnlyCompileFromDemandScript(Codigo As String, AssemblyName As String, references As String, Uid As String, Estacion As String, AppPath As String, ConnectionString As String, DateReference As String) As String
         Dim Result As String
-        Dim FileDll As String = AppPath & "\SourceScript\" & AssemblyName & ".dll"
+        Dim FileDll As String = Path.Combine(AppPath, "SourceScript", AssemblyName & ".dll")
 
         Dim provider As System.Globalization.CultureInfo
         Dim dateTimeLimite As DateTime
         provider = System.Globalization.CultureInfo.InvariantCulture
         dateTimeLimite = DateTime.ParseExact(DateReference, "yyyy-MM-dd HH:mm:ss", provider)
 
-        If Not IO.File.Exists(AppPath & "\SourceScript\" & AssemblyName & ".dll") Then
+        If Not IO.File.Exists(Path.Combine(AppPath, "SourceScript", AssemblyName & ".dll")) Then
             Result = CompileScriptToDll2(Codigo, AssemblyName, references, Uid, Estacion, AppPath, ConnectionString, False)
             If Result <> "Ok." Then
                 Return Result

@@ -163,10 +163,10 @@ Partial Public Class SolbeTra
             End If
 
 
-            If System.IO.File.Exists(PathToSave & "\" & myserv.fileName) Then
-                System.IO.File.Delete(PathToSave & "\" & myserv.fileName)
+            If System.IO.File.Exists(System.IO.Path.Combine(PathToSave, myserv.fileName)) Then
+                System.IO.File.Delete(System.IO.Path.Combine(PathToSave, myserv.fileName))
             End If
-            System.IO.File.WriteAllBytes(PathToSave & "\" & myserv.fileName, data)
+            System.IO.File.WriteAllBytes(System.IO.Path.Combine(PathToSave, myserv.fileName), data)
 
             Return "Ok." & myserv.fileName
         Catch ex As Exception

@@ -53,8 +53,8 @@ Imports System.Runtime.InteropServices
 
 
         Dim systemDirectory As String = System.Runtime.InteropServices.RuntimeEnvironment.GetRuntimeDirectory()
-        If System.IO.File.Exists(System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location) & "\" + n + ".dll") Then
-            Return System.Reflection.Assembly.LoadFile(System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location) & "\" + n + ".dll")
+        If System.IO.File.Exists(System.IO.Path.Combine(System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location), n + ".dll")) Then
+            Return System.Reflection.Assembly.LoadFile(System.IO.Path.Combine(System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location), n + ".dll"))
         Else
             For Each a In assemblyDomain.GetAssemblies()
                 If a.FullName = args.Name Then Return a
@@ -621,11 +621,11 @@ Imports System.Runtime.InteropServices
         Dim cp As GalviRenToolsV20
         cp = New GalviRenToolsV20
 
-        If System.IO.File.Exists(System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location) & "\" & vbscript) Then
-            vbscript = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location) & "\" & vbscript
+        If System.IO.File.Exists(System.IO.Path.Combine(System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location), vbscript)) Then
+            vbscript = System.IO.Path.Combine(System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location), vbscript)
         End If
 
-        Referencias = Referencias.ToLower.Replace("{app}", System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location))
+        Referencias = System.Text.RegularExpressions.Regex.Replace(Referencias, "(?i)\{app\}", Function(m) System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location))
 
         If Not System.IO.File.Exists(vbscript) Then
             Return "Error archivo de script no existe:" & vbscript
@@ -660,11 +660,11 @@ Imports System.Runtime.InteropServices
         Dim cp As GalviRenToolsV20
         cp = New GalviRenToolsV20
 
-        If System.IO.File.Exists(System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location) & "\" & vbscript) Then
-            vbscript = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location) & "\" & vbscript
+        If System.IO.File.Exists(System.IO.Path.Combine(System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location), vbscript)) Then
+            vbscript = System.IO.Path.Combine(System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location), vbscript)
         End If
 
-        Referencias = Referencias.ToLower.Replace("{app}", System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location))
+        Referencias = System.Text.RegularExpressions.Regex.Replace(Referencias, "(?i)\{app\}", Function(m) System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location))
 
         If Not System.IO.File.Exists(vbscript) Then
             Return "Error archivo de script no existe:" & vbscript
