@@ -13,12 +13,15 @@ Public Class TimbradoTests
     Private ReadOnly key As String = trabajo & "csd.key"
     Private ReadOnly par As Org.BouncyCastle.Crypto.AsymmetricCipherKeyPair = CreaCsd(cer, key, Clave)
     Private ReadOnly id As String = Guid.NewGuid().ToString("N").ToUpper()
+    Private ReadOnly programa As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "/"
 
-    ' A sealed and stamped invoice; the stamped XML stays in memory (sinPDF: no post-stamp script is run).
+    ' A sealed and stamped invoice, at the stamping service's setting (no address given); the stamped XML stays in memory
+    ' (sinPDF: no post-stamp script is run), unless it is mailed, which the post-stamp script does after the PDF.
     Private Function Timbrada(receptor As String, precio As Double, Optional folio As String = "15", Optional emisor As String = "AAA010101AAA",
-                              Optional correo As String = "", Optional ventas As String = "") As SolbeTra.CFDISAT33V20
+                              Optional correo As String = "", Optional ventas As String = "", Optional enviar As Boolean = False) As SolbeTra.CFDISAT33V20
         Dim fe As New SolbeTra.CFDISAT33V20()
-        fe.nuevaFacturaElectronica(cer, key, Clave, trabajo, AppDomain.CurrentDomain.BaseDirectory, "SHA256", "", "").sinPDF = True
+        fe.nuevaFacturaElectronica(cer, key, Clave, trabajo, programa).sinPDF = Not enviar
+        fe.enviarPorCorreo(enviar)
         fe.datosComprobante("MXN", 0, "Contado", Date.Now.AddMinutes(-5), folio, "01", "PUE", "", "1", "A", "ingreso", "")
         fe.datosEmisor("EMPRESA DE PRUEBA", emisor)
         fe.AgregarRegimenFiscal("601")
@@ -60,8 +63,11 @@ Public Class TimbradoTests
     Public Sub UnTimbreConUnaFechaQueNoEsFechaNoEsValido()
         Dim fe = Timbrada("XAXX010101000", 50)
         Dim f = Archivo(fe)
+        Assert.Equal("Ok.", fe.validaXML(f))
         File.WriteAllText(f, Text.RegularExpressions.Regex.Replace(fe.ComprobanteXML(), "FechaTimbrado=""[^""]*""", "FechaTimbrado=""ayer"""))
         Assert.Equal("The 'FechaTimbrado' attribute has an invalid value according to its data type." & vbCrLf, fe.fe.validaCFDI(f))
+        ' validaXML reads the schemas at the SAT's addresses it names, each served by the stand-in.
+        Assert.StartsWith("The 'FechaTimbrado' attribute is invalid - The value 'ayer' is invalid according to its datatype", fe.validaXML(f))
     End Sub
 
     <Fact>
@@ -114,13 +120,19 @@ Public Class TimbradoTests
     <Fact>
     Public Sub LaFacturaTimbradaSeGuardaEnLaNubeYSeEnviaPorCorreo()
         Dim emisor = "M" & id.Substring(0, 11), receptor = "R" & id.Substring(11, 11)
+        ' The issuer's mail addresses, registered in the maker's database ZaldaTra (on the SQL Server stand-in).
+        Using c As New SqlClient.SqlConnection("Data Source=127.0.0.1,1433;Initial Catalog=ZaldaTra;User ID=sa;Password=sa")
+            c.Open()
+            Dim alta As New SqlClient.SqlCommand("INSERT INTO registros (rfc, correo, correos) VALUES (@rfc, @correo, @correos)", c)
+            alta.Parameters.AddWithValue("@rfc", emisor)
+            alta.Parameters.AddWithValue("@correo", "ventas@empresa.mx")
+            alta.Parameters.AddWithValue("@correos", "a@empresa.mx, b@empresa.mx")
+            alta.ExecuteNonQuery()
+        End Using
+        Dim fe = Timbrada(receptor, 50, "9", emisor, "cliente@correo.mx", enviar:=True)
+        Assert.True(File.Exists(trabajo & "CFDI-" & emisor & "-A-9.PDF"))
         Dim sql As New CFDI33.SQLiteWeb.SQLiteWeb
         sql.Url = New CFDI33.net.solberix.poscloud1.serverService().servidor(emisor)
-        sql.ExecSQL(emisor, "", "", "CREATE TABLE configuracion (ID INTEGER PRIMARY KEY ASC, correo TEXT, correos TEXT)")
-        sql.ExecSQL(emisor, "", "", "INSERT INTO configuracion (correo, correos) VALUES ('ventas@empresa.mx', 'a@empresa.mx, b@empresa.mx')")
-        Dim fe = Timbrada(receptor, 50, "9", emisor, "cliente@correo.mx")
-        fe.enviarPorCorreo(True)
-        fe.fe.procesaCFDI(fe.xmlMain(), "")
         For Each cuenta In {emisor, receptor}
             Dim f = sql.SelectSQL(cuenta, "", "", "SELECT UUID, receptor, importe FROM facturas").Table.Rows(0)
             Assert.Equal({fe.UUID(), receptor, "100"}, f.ItemArray.Select(Function(v) v.ToString()).ToArray())
@@ -131,6 +143,22 @@ Public Class TimbradoTests
             Where(Function(m) Text.Encoding.UTF8.GetString(Convert.FromBase64String(m(1))).Contains(fe.UUID())).Select(Function(m) m(0)).ToArray()
         Assert.Equal({"a@empresa.mx", "b@empresa.mx", "cliente@correo.mx", "ventas@empresa.mx"},
                      correos.Select(Function(m) m.Split({"To: "}, StringSplitOptions.None)(1).Split(""""c)(1)).OrderBy(Function(a) a).ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub LasFacturasTimbradasSeGuardanEnLaNubeYSeLeen()
+        Dim emisor = "N" & id.Substring(0, 11)
+        Dim g = TrasLaLicencia(emisor)
+        Dim facturas = {Timbrada("XAXX010101000", 50, "31", emisor), Timbrada("XAXX010101000", 70, "32", emisor)}
+        For Each fe In facturas
+            Assert.Equal("Ok." & vbCrLf, g.insertCfdiOnCloud(Archivo(fe)))
+            Assert.Equal(fe.fe.Comprobante.Total, g.obtieneCFDI("YOUR_ACCESS_KEY", emisor, fe.UUID()).Comprobante.Total)
+        Next
+        Assert.Equal(facturas.Select(Function(fe) fe.UUID()).OrderBy(Function(u) u),
+                     g.obtieneFacturas("2000-01-01T00:00:00Z").Select(Function(f) f.RowKey.Substring(11)).OrderBy(Function(u) u))
+        Dim alterada = Archivo(facturas(0))
+        File.WriteAllText(alterada, File.ReadAllText(alterada).Replace("Folio=""31""", "Folio=""33"""))
+        Assert.Equal("La firma digital del comprobante (sello) no es valido", g.insertCfdiOnCloud(alterada))
     End Sub
 
 End Class

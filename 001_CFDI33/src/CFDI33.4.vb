@@ -238,6 +238,8 @@ Partial Public Class CFDI33
         End If
 
 
+        ' The seal is checked against the certificate the invoice carries.
+        llavePublica.leerDeBase64(Comprobante.Certificado)
         If verificaFirma() = False Then
             If File.Exists(archivoSinAddenda) Then
                 Try
@@ -473,7 +475,7 @@ Partial Public Class CFDI33
         sResult = sqlSucursales.SelectSQL(Me.Comprobante.Emisor.Rfc.Trim.ToUpper, "usuario_sqlite", "<SQLITE_PASSWORD>", "SELECT * FROM configuracion")
         If sResult.IsOk Then
             If sResult.Table.Rows.Count = 0 Then
-                Dim Wdatos As DataTable = CreaDataTable(String.Format("SELECT correo, correos  FROM registros WHERE rfc = '{0}'", Me.Comprobante.Emisor.Rfc.Replace("'", "''")), "Data Source=tcp:db.example,3314; Initial Catalog=ZaldaTra;User Id=sa;Password=<DB_PASSWORD>")
+                Dim Wdatos As DataTable = CreaDataTable(String.Format("SELECT correo, correos  FROM registros WHERE rfc = '{0}'", Me.Comprobante.Emisor.Rfc.Replace("'", "''")), My.MySettings.Default.CFDI33_ZaldaTra_registros)
                 If Wdatos.Rows.Count > 0 Then
                     Dim build As New SQLiteBuilder
                     build.CreateInsert("configuracion")

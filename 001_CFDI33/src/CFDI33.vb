@@ -156,7 +156,8 @@ Partial Public Class CFDI33
 
     'Constructor
     Sub New()
-
+        ' With no folder given, the original-chain stylesheet is the one beside this library.
+        xsltDirectory = Path.Combine(Path.GetDirectoryName(GetType(CFDI33).Assembly.Location), "xslv3") & Path.DirectorySeparatorChar
 
     End Sub
 

@@ -38,7 +38,7 @@ Public Class CFDISAT33V20
     ''' Stores the new instance in fe and also returns it, so the caller and this wrapper share one
     ''' object. A caller that omits Test passes True.
     ''' </summary>
-    Public Function nuevaFacturaElectronica(sCertificado As String, sLlavePrivada As String, sClavePrivada As String, sDirectioDeTrabajo As String, MyDirectory As String, Optional sMetodo As String = "SHA256", Optional Comando As String = "", Optional UrlService As String = "https://timbrado33.example/ZaldaTra.asmx", Optional Test As Boolean = True, Optional nPresicion As Integer = 0) As CFDI33.CFDI33
+    Public Function nuevaFacturaElectronica(sCertificado As String, sLlavePrivada As String, sClavePrivada As String, sDirectioDeTrabajo As String, MyDirectory As String, Optional sMetodo As String = "SHA256", Optional Comando As String = "", Optional UrlService As String = "", Optional Test As Boolean = True, Optional nPresicion As Integer = 0) As CFDI33.CFDI33
         fe = New CFDI33.CFDI33(sCertificado, sLlavePrivada, sClavePrivada, sDirectioDeTrabajo, MyDirectory, sMetodo, Comando, UrlService, Test, nPresicion)
         Return fe
     End Function

@@ -57,7 +57,7 @@ namespace WebServices
 
         static void Atiende(HttpListenerContext ctx)
         {
-            if (ctx.Request.HttpMethod == "GET" && ctx.Request.Url.AbsolutePath.StartsWith("/sitio_internet/")) { Esquema(ctx); return; }
+            if (ctx.Request.HttpMethod == "GET") { Esquema(ctx); return; }
             int codigo = 200;
             XElement cuerpo;
             try
@@ -92,10 +92,12 @@ namespace WebServices
             ctx.Response.Close();
         }
 
-        // The SAT's schemas, asked for at www.sat.gob.mx/sitio_internet/... through this host as the HTTP proxy: files under sat/.
+        // The SAT's schemas, asked for at www.sat.gob.mx (or www.sat.mx) through this host as the HTTP proxy: files under sat/.
+        // An address without sitio_internet/ (www.sat.gob.mx/cfd/3/cfdv33.xsd) names the same file as the one with it.
         static void Esquema(HttpListenerContext ctx)
         {
             string archivo = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "sat" + ctx.Request.Url.AbsolutePath);
+            if (!File.Exists(archivo)) archivo = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "sat/sitio_internet" + ctx.Request.Url.AbsolutePath);
             if (File.Exists(archivo))
             {
                 var bytes = File.ReadAllBytes(archivo);

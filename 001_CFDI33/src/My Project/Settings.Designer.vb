@@ -105,5 +105,13 @@ Namespace My
                 Return CType(Me("CFDI33_productossat_index"), String)
             End Get
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(),
+         Global.System.Configuration.DefaultSettingValueAttribute("Data Source=127.0.0.1,1433; Initial Catalog=ZaldaTra;User Id=sa;Password=<DB_PASSWORD>")>
+        Public ReadOnly Property CFDI33_ZaldaTra_registros() As String
+            Get
+                Return CType(Me("CFDI33_ZaldaTra_registros"), String)
+            End Get
+        End Property
     End Class
 End Namespace
