@@ -142,6 +142,24 @@ Public Class EditorTests
     End Sub
 
     <Fact>
+    Public Sub ElBotonClaseAgregaLaClaseDeLaTablaOMuestraSuError()
+        Call New SolbeTra.GlobalFunctions().ExecSQL("CREATE TABLE clientes (id INT IDENTITY(1,1) PRIMARY KEY, nombre NVARCHAR(50))", cn)
+        Dim f As New meeditor.frmEditor("ventas", "u1", "caja1", app, cn, New SolbeTra.SolbeTra, Nothing)
+        f.Show()
+        Dim tabla As Control = f.Controls.Find("txtTabla", True)(0), estado As Control = f.Controls.Find("lblEstado", True)(0)
+        tabla.Text = "clientes"
+        Clic(f, "btnClase")
+        Assert.Contains("Public Class clientes", f.Controls.Find("Editor", True)(0).Text)
+        Assert.Equal(2, CType(f.Controls.Find("dgvCampos", True)(0), DataGridView).Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
+        ' A table that does not exist: the error goes to the status line and the editor stays open.
+        tabla.Text = "noexiste"
+        Clic(f, "btnClase")
+        Assert.NotEqual("", estado.Text)
+        Assert.True(f.Visible)
+        f.Close()
+    End Sub
+
+    <Fact>
     Public Sub FrmPeriodoGuardaLaPeriodicidadDelServicio()
         Dim editor As New meeditor.frmEditor("ventas", "u1", "caja1", app, cn, New SolbeTra.SolbeTra, Nothing)
         Dim s As New meeditor.frmServicios(editor)

@@ -188,6 +188,22 @@ Public Class StorageTests
     End Sub
 
     <Fact>
+    Public Sub ElPaqueteSubidoSeListaYSeDescarga()
+        Dim cuenta = "U" & id
+        Dim g = TrasLaLicencia(cuenta)
+        Dim paquete = Path.Combine(Carpeta(), "ventas.upg"), datos = Encoding.UTF8.GetBytes("paquete " & id)
+        File.WriteAllBytes(paquete, datos)
+        Assert.Equal("Ok.", g.insertaUpgrade(cuenta, paquete))
+        Dim subido = XElement.Parse(g.getUpgrades("")).Elements("upgrades").Single()
+        Assert.Equal("ventas.upg", subido.@fileName)
+        ' The download goes through the pos service, which reads the blob store the upload wrote to.
+        Dim destino = Carpeta()
+        Assert.Equal("Ok.ventas.upg", g.getUpgrade(subido.@RowKey, destino))
+        Assert.Equal(datos, File.ReadAllBytes(Path.Combine(destino, "ventas.upg")))
+        Assert.StartsWith("Error:", g.getUpgrade(Guid.NewGuid().ToString(), destino))
+    End Sub
+
+    <Fact>
     Public Sub ElCfdiGuardadoSeLeeConLaClave()
         Dim trabajo = Carpeta()
         CreaCsd(trabajo & "csd.cer", trabajo & "csd.key", "12345678a")

@@ -28,6 +28,8 @@ Public Class frmEditor
         Me.ConnectionString = ConnectionString
         Me.galviren = galviren
         Me.MyParent = MyParent
+        ' The configuracion folder holds the field descriptions (iadb.db) and the services database (frmServicios).
+        IO.Directory.CreateDirectory(IO.Path.Combine(AppPath, "configuracion"))
         iadbConnectionString = "Data Source=" & IO.Path.Combine(AppPath, "configuracion", "iadb.db") & ";Version=3;New=True;"
         txtClave.Text = formato
         Try
@@ -127,14 +129,18 @@ Public Class frmEditor
     ''' a double click on one opens it in frmIAEdit.
     ''' </summary>
     Private Sub btnClase_Click(sender As Object, e As EventArgs) Handles btnClase.Click
-        Dim ia As New SQLIA(ConnectionString, iadbConnectionString, AppPath)
-        Editor.Text &= vbCrLf & ia.genCode({txtTabla.Text.Trim})
-        Using da As New SqliteDataAdapter("SELECT * FROM iadb WHERE table_name = @tabla ORDER BY field_name", iadbConnectionString)
-            da.SelectCommand.Parameters.AddWithValue("@tabla", txtTabla.Text.Trim)
-            Dim dt As New DataTable
-            da.Fill(dt)
-            dgvCampos.DataSource = dt
-        End Using
+        Try
+            Dim ia As New SQLIA(ConnectionString, iadbConnectionString, AppPath)
+            Editor.Text &= vbCrLf & ia.genCode({txtTabla.Text.Trim})
+            Using da As New SqliteDataAdapter("SELECT * FROM iadb WHERE table_name = @tabla ORDER BY field_name", iadbConnectionString)
+                da.SelectCommand.Parameters.AddWithValue("@tabla", txtTabla.Text.Trim)
+                Dim dt As New DataTable
+                da.Fill(dt)
+                dgvCampos.DataSource = dt
+            End Using
+        Catch ex As Exception
+            lblEstado.Text = ex.Message
+        End Try
     End Sub
 
     Private Sub dgvCampos_CellDoubleClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvCampos.CellDoubleClick

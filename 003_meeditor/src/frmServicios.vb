@@ -15,7 +15,6 @@ Public Class frmServicios
         ' Agregue cualquier inicialización después de la llamada a InitializeComponent().
         Me.f = f
         ' The file lives under the editor's AppPath, in the configuracion folder.
-        IO.Directory.CreateDirectory(IO.Path.Combine(f.AppPath, "configuracion"))
         sqliteConnectionString = "Data Source=" & IO.Path.Combine(f.AppPath, "configuracion", "serviceconfig.db") & ";Version=3;New=True;"
         sqlite.SetConnection(sqliteConnectionString)
         iniDataBase()

@@ -1,12 +1,14 @@
 // Stand-in for the POS cloud service pos (namespace https://retailsync.example/), written for this project: strings and
 // bytes kept as files under data/pos, messages, devices and users in data/pos.db, sales and folios from the stamps
-// (Timbres.cs), postal codes from codigospostales.txt.
+// (Timbres.cs), postal codes from codigospostales.txt; the FenriBex blobs (upgrade packages) from the blob store 006
+// uploads them to.
 using System;
 using System.IO;
 using System.Linq;
 using System.Security.Cryptography;
 using System.Text;
 using System.Xml.Linq;
+using Microsoft.WindowsAzure.Storage;
 using Mono.Data.Sqlite;
 
 namespace WebServices
@@ -52,11 +54,20 @@ namespace WebServices
                 case "obtieneString": return Lee(Archivo("string", p("container"), p("fileName")));
                 case "insertarBytes": return Guarda(Archivo("bytes", p("container"), p("file")), Convert.FromBase64String(p("Data") ?? ""));
                 case "obtenerBytes":
-                case "obtenerBytesFenriBex":
                     {
-                        string a = Archivo(op == "obtenerBytes" ? "bytes" : "fenribex", p("container"), p("file"));
+                        string a = Archivo("bytes", p("container"), p("file"));
                         if (!File.Exists(a)) throw new FileNotFoundException("No existe " + p("file"));
                         return Convert.ToBase64String(File.ReadAllBytes(a));
+                    }
+                case "obtenerBytesFenriBex":
+                    {
+                        // The store of 006's storageTool (SolbeTra.insertarBytes, insertaUpgrade): its setting ventas1, on azurite.
+                        var blob = CloudStorageAccount.Parse(SolbeTra.gf.keyString("", "3284388892433223434", "ventas1")).CreateCloudBlobClient()
+                            .GetContainerReference((p("container") ?? "").ToLower()).GetBlockBlobReference(p("file") ?? "");
+                        if (!blob.Exists()) throw new FileNotFoundException("No existe " + p("file"));
+                        var datos = new MemoryStream();
+                        blob.DownloadToStream(datos);
+                        return Convert.ToBase64String(datos.ToArray());
                     }
                 case "ColoniasDeCodigoPOSTAL":
                     {
