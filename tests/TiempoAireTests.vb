@@ -15,6 +15,8 @@ Public Class TiempoAireTests
 
     Private Shared ReadOnly Archivo As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "SolbeRix", "tmabep.dll")
     Private Shared Anterior As Form
+    Private Shared Fallo As String
+    Private Shared Terminada As Boolean
 
     Public Sub New()
         Assert.Equal("Ok.", Llama("NUEVAESTACION", En(Of frmRecuperaIDPOS)(Sub(f)
@@ -177,34 +179,88 @@ Public Class TiempoAireTests
 
     ''' <summary>
     ''' Calls the operation; meanwhile each step waits for its window (one other than the previous
-    ''' step's, and not one closed a moment ago) and works it on the window's thread.
+    ''' step's, and not one closed a moment ago) and works it on the window's thread once it takes
+    ''' input. A step whose window does not come, or a call still open 30 s after its last step, fails
+    ''' the test: the open windows are closed until the call returns. A step still waiting when the
+    ''' call returns fails at once.
     ''' </summary>
-    Private Function Llama(operacion As String, ParamArray pasos() As Action) As String
+    Private Function Llama(operacion As String, ParamArray pasos() As Func(Of Boolean)) As String
         Anterior = Nothing
+        Fallo = Nothing
+        Terminada = False
         Dim hilo As New Thread(Sub()
                                    For Each paso In pasos
-                                       paso()
+                                       If Not paso() Then Exit For
                                    Next
+                                   For i As Integer = 1 To 300
+                                       If Terminada OrElse Fallo IsNot Nothing Then Exit For
+                                       Thread.Sleep(100)
+                                   Next
+                                   If Not Terminada AndAlso Fallo Is Nothing Then Fallo = "La llamada no terminó después de sus pasos"
+                                   Do Until Terminada
+                                       Try
+                                           For Each x As Form In Application.OpenForms.Cast(Of Form)().Where(Function(v) v.Visible).ToList()
+                                               x.BeginInvoke(New Action(AddressOf x.Close))
+                                           Next
+                                       Catch ex As InvalidOperationException
+                                       End Try
+                                       Thread.Sleep(500)
+                                   Loop
                                End Sub)
         hilo.IsBackground = True
         hilo.Start()
-        Return New Servicios().LlamaAlServicio(operacion)
+        Dim r As String = New Servicios().LlamaAlServicio(operacion)
+        Terminada = True
+        hilo.Join()
+        Assert.True(Fallo Is Nothing, Fallo & ": " & r)
+        Return r
     End Function
 
-    Private Function En(Of T As Form)(accion As Action(Of T), Optional nombre As String = Nothing) As Action
-        Return Sub()
-                   Dim f As T = Nothing
+    Private Function En(Of T As Form)(accion As Action(Of T), Optional nombre As String = Nothing) As Func(Of Boolean)
+        Return Function()
                    For i As Integer = 1 To 300
                        Thread.Sleep(100)
+                       If Terminada Then Exit For
+                       Dim f As T = Nothing
                        Try
-                           f = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible AndAlso x.DialogResult = DialogResult.None AndAlso x IsNot Anterior AndAlso (nombre Is Nothing OrElse x.Name = nombre))
+                           f = Application.OpenForms.OfType(Of T)().LastOrDefault(Function(x) x.Visible AndAlso x.DialogResult = DialogResult.None AndAlso x IsNot Anterior AndAlso (nombre Is Nothing OrElse x.Name = nombre))
                        Catch ex As InvalidOperationException
                        End Try
-                       If f IsNot Nothing Then Exit For
+                       If f IsNot Nothing AndAlso Trabaja(f, accion) Then
+                           Anterior = f
+                           Return True
+                       End If
                    Next
-                   Anterior = f
-                   f.BeginInvoke(accion, f)
-               End Sub
+                   Fallo = "No se abrió una ventana " & GetType(T).Name & " que tomara la entrada"
+                   Return False
+               End Function
+    End Function
+
+    ''' <summary>
+    ''' On the window's thread: works the window if it takes input with no window over it (it is the
+    ''' last one shown that is still open); False if not, or if its thread does not answer within a second.
+    ''' </summary>
+    Private Shared Function Trabaja(Of T As Form)(f As T, accion As Action(Of T)) As Boolean
+        Dim candado As New Object
+        Dim listo As Boolean? = Nothing
+        Dim respuesta As New ManualResetEventSlim()
+        Try
+            f.BeginInvoke(Sub()
+                              SyncLock candado
+                                  If listo.HasValue Then Return
+                                  listo = f.CanFocus AndAlso f.DialogResult = DialogResult.None AndAlso Application.OpenForms.Cast(Of Form)().Last(Function(x) x.Visible) Is f
+                              End SyncLock
+                              respuesta.Set()
+                              If listo Then accion(f)
+                          End Sub)
+        Catch ex As InvalidOperationException
+            Return False
+        End Try
+        respuesta.Wait(1000)
+        SyncLock candado
+            If Not listo.HasValue Then listo = False
+            Return listo.Value
+        End SyncLock
     End Function
 
     Private Shared Sub Pon(f As Form, control As String, texto As String)
