@@ -20,14 +20,15 @@ Public Class ReportesTests
         End Using
     End Function
 
-    ''' <summary>Closes the window a call opens, once it is open.</summary>
+    ''' <summary>Closes the window a call opens (the last one shown that is still open) until the call returns.</summary>
     Private Shared Function CierraVentana(llamada As Func(Of String)) As String
         Dim t As New Timer With {.Interval = 200}
         Dim titulo As String = ""
         AddHandler t.Tick, Sub()
-                               If Application.OpenForms.Count = 0 Then Return
-                               titulo = Application.OpenForms(0).Text
-                               Application.OpenForms(0).Close()
+                               Dim f As Form = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x.Visible)
+                               If f Is Nothing Then Return
+                               titulo = f.Text
+                               f.Close()
                            End Sub
         t.Start()
         Dim r = llamada()
