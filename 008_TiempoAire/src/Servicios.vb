@@ -92,12 +92,12 @@ Public Class Servicios
                     sCta = sCta.Replace("|", vbNewLine)
                     sCta = sCta.Replace(";", vbNewLine & vbNewLine)
                     If Not String.IsNullOrEmpty(sCta) Then
-                        Funciones.MyMessage(sCta, 1, "Información de cuentas")
+                        Funciones.MyMessage(sCta, Funciones.TipoMensaje.Informacion, "Información de cuentas")
                         ' Both branches return "Ok.". The caller can't tell whether the account
                         ' data was shown.
                         Return "Ok."
                     Else
-                        Funciones.MyMessage("No se puede mostrar la información en este momento, inténtelo nuevamente más tarde", 4, "Información de cuentas")
+                        Funciones.MyMessage("No se puede mostrar la información en este momento, inténtelo nuevamente más tarde", Funciones.TipoMensaje.Error, "Información de cuentas")
                         Return "Ok."
                     End If
                 Case "CONSULTAPAGOS"

@@ -48,7 +48,7 @@ Public Class frmConsultaDepositos
     End Sub
 
     Private Sub frmConsultaDepositos_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Me.KeyPress
-        If e.KeyChar = ChrW(27) Then cmdCancelar.PerformClick()
+        If e.KeyChar = ChrW(Keys.Escape) Then cmdCancelar.PerformClick()
     End Sub
 
 End Class

@@ -38,7 +38,7 @@ Public Class frmConsultaMovimientos
             txtSaldo.Text = FormatCurrency(saldo)
 
         Catch ex As Exception
-            MyMessage("No es posible acceder al servicio, intente mas tarde o vefique su conexion a internet.", 4, "Error en conexión")
+            MyMessage("No es posible acceder al servicio, intente mas tarde o vefique su conexion a internet.", TipoMensaje.Error, "Error en conexión")
         End Try
 
     End Sub
@@ -106,8 +106,8 @@ Public Class frmConsultaMovimientos
     End Sub
 
     Private Sub Form1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Me.KeyPress
-        ' Character 27 is Escape. It reaches the form only because KeyPreview is True.
-        If e.KeyChar = ChrW(27) Then
+        ' Escape reaches the form only because KeyPreview is True.
+        If e.KeyChar = ChrW(Keys.Escape) Then
             ParentObject.Respuesta = "Operación cancelada por el usuario"
             Me.Close()
         End If

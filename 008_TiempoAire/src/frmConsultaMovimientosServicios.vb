@@ -98,7 +98,7 @@ Public Class frmConsultaMovimientosServicios
     End Sub
 
     Private Sub Form1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
-        If e.KeyChar = ChrW(27) Then
+        If e.KeyChar = ChrW(Keys.Escape) Then
             Me.ParentObject.Respuesta = "Operación cancelada por el usuario"
             Me.Close()
         End If

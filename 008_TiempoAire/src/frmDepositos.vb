@@ -73,10 +73,10 @@ Public Class frmDepositos
         ' Only the exact reply "Ok." counts as success; any other text is appended to the error
         ' message.
         If Resp = "Ok." Then
-            MyMessage("Reporte exitoso, debe esperar a que se active su saldo", 1, "Mensaje")
+            MyMessage("Reporte exitoso, debe esperar a que se active su saldo", TipoMensaje.Informacion, "Mensaje")
             Me.Close()
         Else
-            MyMessage("Error al enviar reporte " + Resp, 4, "Error")
+            MyMessage("Error al enviar reporte " + Resp, TipoMensaje.Error, "Error")
             Me.Close()
         End If
 
@@ -90,31 +90,31 @@ Public Class frmDepositos
 
         If String.IsNullOrEmpty(cbBancos.Text) Then
             cbBancos.Focus()
-            MyMessage("Debe teclear el banco donde se realizo el deposito o transferencia", 1, "")
+            MyMessage("Debe teclear el banco donde se realizo el deposito o transferencia", TipoMensaje.Informacion, "")
             Return False
         End If
 
         If String.IsNullOrEmpty(txtReferencia.Text) Then
             txtReferencia.Focus()
-            MyMessage("Debe teclear la referencia del deposito o transferencia", 1, "")
+            MyMessage("Debe teclear la referencia del deposito o transferencia", TipoMensaje.Informacion, "")
             Return False
         End If
 
         If String.IsNullOrEmpty(txtMonto.Text) Then
-            MyMessage("Debe teclear el importe del deposito", 1, "")
+            MyMessage("Debe teclear el importe del deposito", TipoMensaje.Informacion, "")
             txtMonto.Focus()
             Return False
         End If
 
         If Not IsNumeric(txtMonto.Text) Then
             txtMonto.Focus()
-            MyMessage("El importe debe ser numerico", 1, "")
+            MyMessage("El importe debe ser numerico", TipoMensaje.Informacion, "")
             Return False
         End If
 
         If txtMonto.Text <= 0 Then
             txtMonto.Focus()
-            MyMessage("El monto no puede ser menor o igual a 0", 1, "")
+            MyMessage("El monto no puede ser menor o igual a 0", TipoMensaje.Informacion, "")
             Return False
         End If
 
@@ -133,7 +133,7 @@ Public Class frmDepositos
     ''' Escape is caught even when a child control has focus, because KeyPreview is True.
     ''' </summary>
     Private Sub Form1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
-        If e.KeyChar = ChrW(27) Then
+        If e.KeyChar = ChrW(Keys.Escape) Then
             ParentObject.Respuesta = "Operación cancelada por el usuario"
             Me.Close()
         End If

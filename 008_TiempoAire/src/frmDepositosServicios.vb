@@ -67,10 +67,10 @@ Public Class frmDepositosServicios
         ' Only the exact reply "Ok." counts as success. Any other text is shown to the user as the
         ' error.
         If sRespuesta = "Ok." Then
-            MyMessage("Reporte exitoso, debe esperar a que se active su saldo", 1, "Mensaje")
+            MyMessage("Reporte exitoso, debe esperar a que se active su saldo", TipoMensaje.Informacion, "Mensaje")
             Me.Close()
         Else
-            MyMessage("Error al enviar reporte " & sRespuesta, 4, "Error")
+            MyMessage("Error al enviar reporte " & sRespuesta, TipoMensaje.Error, "Error")
             Me.Close()
         End If
     End Sub
@@ -79,25 +79,25 @@ Public Class frmDepositosServicios
         'Validamos que exista captura en los campos
         If String.IsNullOrEmpty(cbBancos.Text) Then
             cbBancos.Focus()
-            MyMessage("Debe teclear el banco donde se realizo el deposito o transferencia", 1, "")
+            MyMessage("Debe teclear el banco donde se realizo el deposito o transferencia", TipoMensaje.Informacion, "")
             Return False
         End If
         If String.IsNullOrEmpty(txtReferencia.Text) Then
             txtReferencia.Focus()
-            MyMessage("Debe teclear la referencia del deposito o transferencia", 1, "")
+            MyMessage("Debe teclear la referencia del deposito o transferencia", TipoMensaje.Informacion, "")
             Return False
         End If
         ' The numeric check comes before the amount check so that CDbl below never gets text it
         ' cannot convert.
         If String.IsNullOrEmpty(txtMonto.Text) OrElse Not IsNumeric(txtMonto.Text) Then
-            MyMessage("Debe teclear el importe del deposito", 1, "")
+            MyMessage("Debe teclear el importe del deposito", TipoMensaje.Informacion, "")
             txtMonto.Focus()
             Return False
         End If
         ' Zero and negative amounts are rejected.
         If CDbl(txtMonto.Text) <= 0 Then
             txtMonto.Focus()
-            MyMessage("El monto no puede ser menor o igual a 0", 1, "")
+            MyMessage("El monto no puede ser menor o igual a 0", TipoMensaje.Informacion, "")
             Return False
         End If
         Return True
@@ -111,8 +111,8 @@ Public Class frmDepositosServicios
     End Sub
 
     Private Sub Form1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
-        ' Chr(27) is Escape. KeyPreview lets the form see it whichever control has focus.
-        If e.KeyChar = Chr(27) Then
+        ' KeyPreview lets the form see Escape whichever control has focus.
+        If e.KeyChar = ChrW(Keys.Escape) Then
             ParentObject.Respuesta = "Operación cancelada por el usuario"
             Me.Close()
         End If

@@ -24,7 +24,7 @@ Public Class frmMensaje
 
     Private Sub Form1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles MyBase.KeyPress
         ' This fires only because KeyPreview is set on the form.
-        If e.KeyChar = ChrW(27) Then Me.Close() ' si se presiona ESC es como presionar el botón Aceptar
+        If e.KeyChar = ChrW(Keys.Escape) Then Me.Close() ' si se presiona ESC es como presionar el botón Aceptar
     End Sub
 
     Private Sub EstableceImagen(ByVal Imagen As Integer)

@@ -106,7 +106,7 @@ Public Class frmPagodeServicios
             Me.Cursor = Cursors.Default
             Me.Close()
         Catch ex As Exception
-            MyMessage("La recarga de tiempo aire no pudo ser procesada correctamente, inténtelo nuevamente dando clic en el botón Aceptar" & vbCrLf & vbCrLf & "Motivo:" & vbCrLf & ex.Message, 4, "Error")
+            MyMessage("La recarga de tiempo aire no pudo ser procesada correctamente, inténtelo nuevamente dando clic en el botón Aceptar" & vbCrLf & vbCrLf & "Motivo:" & vbCrLf & ex.Message, TipoMensaje.Error, "Error")
             cmdAceptar.Enabled = True
         End Try
     End Sub
@@ -118,31 +118,31 @@ Public Class frmPagodeServicios
     Private Function ValidaDatos() As Boolean
 
         If String.IsNullOrEmpty(cbProveed.Text) Then
-            MyMessage("Debe de seleccionar al proveedor del servicio.", 1, "")
+            MyMessage("Debe de seleccionar al proveedor del servicio.", TipoMensaje.Informacion, "")
             cbProveed.Focus()
             Exit Function
         End If
 
         If String.IsNullOrEmpty(txtReferencia.Text) Then
-            MyMessage("Debe ingresar la referencia", 1, "")
+            MyMessage("Debe ingresar la referencia", TipoMensaje.Informacion, "")
             txtReferencia.Focus()
             Exit Function
         End If
 
         If String.IsNullOrEmpty(txtConfirmacion.Text) Then
-            MyMessage("Debe ingresar la confirmación de la referencia", 1, "")
+            MyMessage("Debe ingresar la confirmación de la referencia", TipoMensaje.Informacion, "")
             txtConfirmacion.Focus()
             Exit Function
         End If
 
         If String.IsNullOrEmpty(txtMonto.Text) Then
-            MyMessage("Debe ingresar el monto a pagar.", 1, "")
+            MyMessage("Debe ingresar el monto a pagar.", TipoMensaje.Informacion, "")
             txtMonto.Focus()
             Exit Function
         End If
 
         If String.IsNullOrEmpty(txtSKU.Text) Then
-            MyMessage("Debe ingresar el SKU del servicio", 1, "")
+            MyMessage("Debe ingresar el SKU del servicio", TipoMensaje.Informacion, "")
             txtSKU.Focus()
             Exit Function
         End If
@@ -150,7 +150,7 @@ Public Class frmPagodeServicios
         ' Compared as typed, before the trimming applied when sending, so spaces must match in
         ' both boxes.
         If txtReferencia.Text <> txtConfirmacion.Text Then
-            MyMessage("La confirmación es diferente a la referencia ingresada", 4, "Error")
+            MyMessage("La confirmación es diferente a la referencia ingresada", TipoMensaje.Error, "Error")
             txtConfirmacion.Focus()
             Exit Function
         End If
@@ -185,15 +185,15 @@ Public Class frmPagodeServicios
 
     Private Sub cmdCancelar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancelar.Click
         ParentObject.Respuesta = "Operación cancelada por el usuario"
-        MyMessage("Operación cancelada por el usuario", 1, "Aviso")
+        MyMessage("Operación cancelada por el usuario", TipoMensaje.Informacion, "Aviso")
         Me.Close()
     End Sub
 
     Private Sub Form1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
-        ' Chr(27) is Escape; KeyPreview lets the form see it before the focused control.
-        If e.KeyChar = Chr(27) Then
+        ' KeyPreview lets the form see Escape before the focused control.
+        If e.KeyChar = ChrW(Keys.Escape) Then
             ParentObject.Respuesta = "Operación cancelada por el usuario"
-            MyMessage("Operación cancelada por el usuario", 1, "Aviso")
+            MyMessage("Operación cancelada por el usuario", TipoMensaje.Informacion, "Aviso")
             Me.Close()
         End If
     End Sub
