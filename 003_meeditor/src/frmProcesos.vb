@@ -101,8 +101,7 @@ Public Class frmProcesos
     End Sub
 
     Private Sub DataGridView1_KeyDown(sender As Object, e As KeyEventArgs) Handles DataGridView1.KeyDown
-        ' 13 is the Enter key.
-        If e.KeyValue = 13 Then
+        If e.KeyValue = Keys.Enter Then
             If DataGridView1.SelectedRows.Count = 0 Then Exit Sub
             salvaProceso()
         End If
