@@ -35,7 +35,7 @@ Public Class webSocketsClient
     ''' <returns></returns>
     Public Function identification(ByVal machineIid As String, ByVal machineName As String) As String
         Try
-            If Connection.State <> 1 Then Return "Error: No se ha conectado el servidor"
+            If Connection.State <> Microsoft.AspNet.SignalR.Client.ConnectionState.Connected Then Return "Error: No se ha conectado el servidor"
             ' Wait blocks until the server completes Login. The send methods do not wait, so
             ' their "Ok." only means the call was started.
             hub.Invoke("Login", machineIid, machineName).Wait()
@@ -47,7 +47,7 @@ Public Class webSocketsClient
 
     Public Function SendByMachineId(ByVal machineId As String, ByVal message As String)
         Try
-            If Connection.State <> 1 Then Return "Error: No se ha conectado el servidor"
+            If Connection.State <> Microsoft.AspNet.SignalR.Client.ConnectionState.Connected Then Return "Error: No se ha conectado el servidor"
             hub.Invoke("SendByMachineId", machineId, message)
             Return "Ok."
         Catch ex As Exception
@@ -57,7 +57,7 @@ Public Class webSocketsClient
 
     Public Function SendByConnectinId(ByVal ConnectinId As String, ByVal message As String)
         Try
-            If Connection.State <> 1 Then Return "Error: No se ha conectado el servidor"
+            If Connection.State <> Microsoft.AspNet.SignalR.Client.ConnectionState.Connected Then Return "Error: No se ha conectado el servidor"
             hub.Invoke("SendByConnectionId", ConnectinId, message)
             Return "Ok."
         Catch ex As Exception
@@ -92,7 +92,7 @@ Public Class webSocketsClient
     ''' </summary>
     Public Function getMessage() As String
         Try
-            If Connection.State <> 1 Then Return "Error: No se ha conectado el servidor"
+            If Connection.State <> Microsoft.AspNet.SignalR.Client.ConnectionState.Connected Then Return "Error: No se ha conectado el servidor"
             ' Processes invocations from the hub
             hub.On("Send",
                     Sub(x)
