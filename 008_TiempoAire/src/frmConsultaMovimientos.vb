@@ -105,7 +105,7 @@ Public Class frmConsultaMovimientos
         e.Graphics.FillRegion(Tintado, New Region(r))
     End Sub
 
-    Private Sub Form1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Me.KeyPress
+    Private Sub frmConsultaMovimientos_KeyPress(sender As Object, e As KeyPressEventArgs) Handles Me.KeyPress
         ' Escape reaches the form only because KeyPreview is True.
         If e.KeyChar = ChrW(Keys.Escape) Then
             ParentObject.Respuesta = "Operación cancelada por el usuario"

@@ -97,7 +97,7 @@ Public Class frmConsultaMovimientosServicios
         Me.Close()
     End Sub
 
-    Private Sub Form1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
+    Private Sub frmConsultaMovimientosServicios_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
         If e.KeyChar = ChrW(Keys.Escape) Then
             Me.ParentObject.Respuesta = "Operación cancelada por el usuario"
             Me.Close()

@@ -132,7 +132,7 @@ Public Class frmDepositos
     ''' <summary>
     ''' Escape is caught even when a child control has focus, because KeyPreview is True.
     ''' </summary>
-    Private Sub Form1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
+    Private Sub frmDepositos_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
         If e.KeyChar = ChrW(Keys.Escape) Then
             ParentObject.Respuesta = "Operación cancelada por el usuario"
             Me.Close()
@@ -190,35 +190,35 @@ Public Class frmDepositos
         End If
     End Sub
 
-    Private Sub btnAceptar_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdAceptar.MouseDown
+    Private Sub cmdAceptar_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdAceptar.MouseDown
         cmdAceptar.BackColor = Color.SkyBlue
     End Sub
 
-    Private Sub btnAceptar_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdAceptar.MouseEnter
+    Private Sub cmdAceptar_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdAceptar.MouseEnter
         cmdAceptar.BackColor = Color.LightBlue
     End Sub
 
-    Private Sub btnAceptar_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdAceptar.MouseLeave
+    Private Sub cmdAceptar_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdAceptar.MouseLeave
         cmdAceptar.BackColor = Color.White
     End Sub
 
-    Private Sub btnAceptar_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdAceptar.MouseUp
+    Private Sub cmdAceptar_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdAceptar.MouseUp
         cmdAceptar.BackColor = Color.LightBlue
     End Sub
 
-    Private Sub btnCancelar_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdCancelar.MouseDown
+    Private Sub cmdCancelar_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdCancelar.MouseDown
         cmdCancelar.BackColor = Color.SkyBlue
     End Sub
 
-    Private Sub btnCancelar_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCancelar.MouseEnter
+    Private Sub cmdCancelar_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCancelar.MouseEnter
         cmdCancelar.BackColor = Color.LightBlue
     End Sub
 
-    Private Sub btnCancelar_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCancelar.MouseLeave
+    Private Sub cmdCancelar_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdCancelar.MouseLeave
         cmdCancelar.BackColor = Color.White
     End Sub
 
-    Private Sub btnCancelar_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdCancelar.MouseUp
+    Private Sub cmdCancelar_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdCancelar.MouseUp
         cmdCancelar.BackColor = Color.LightBlue
     End Sub
 
@@ -230,11 +230,11 @@ Public Class frmDepositos
         txtCorreo.Text = QuitaAcentos(txtCorreo.Text.Trim)
     End Sub
 
-    Private Sub txtFolio_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtReferencia.Leave
+    Private Sub txtReferencia_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtReferencia.Leave
         txtReferencia.Text = QuitaAcentos(txtReferencia.Text.Trim)
     End Sub
 
-    Private Sub txtComentarios_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtMensaje.Leave
+    Private Sub txtMensaje_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtMensaje.Leave
         txtMensaje.Text = QuitaAcentos(txtMensaje.Text.Trim)
     End Sub
 
@@ -242,7 +242,7 @@ Public Class frmDepositos
     ''' Each bank change clears the account list and queries the service again for that bank's
     ''' accounts.
     ''' </summary>
-    Private Sub cbBancos_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbBancos.SelectedIndexChanged
+    Private Sub cbBancos_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cbBancos.SelectedIndexChanged
         Dim dtCuentas As DataTable
         cbCuentas.Items.Clear()
         dtCuentas = tae.ConsultaCuentas(cbBancos.Text).Tables(0)

@@ -110,7 +110,7 @@ Public Class frmDepositosServicios
         Me.Close()
     End Sub
 
-    Private Sub Form1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
+    Private Sub frmDepositosServicios_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
         ' KeyPreview lets the form see Escape whichever control has focus.
         If e.KeyChar = ChrW(Keys.Escape) Then
             ParentObject.Respuesta = "Operación cancelada por el usuario"
@@ -171,35 +171,35 @@ Public Class frmDepositosServicios
         End If
     End Sub
 
-    Private Sub btnAceptar_MouseDown(sender As Object, e As MouseEventArgs) Handles cmdAceptar.MouseDown
+    Private Sub cmdAceptar_MouseDown(sender As Object, e As MouseEventArgs) Handles cmdAceptar.MouseDown
         cmdAceptar.BackColor = Color.SkyBlue
     End Sub
 
-    Private Sub btnAceptar_MouseEnter(sender As Object, e As EventArgs) Handles cmdAceptar.MouseEnter
+    Private Sub cmdAceptar_MouseEnter(sender As Object, e As EventArgs) Handles cmdAceptar.MouseEnter
         cmdAceptar.BackColor = Color.LightBlue
     End Sub
 
-    Private Sub btnAceptar_MouseLeave(sender As Object, e As EventArgs) Handles cmdAceptar.MouseLeave
+    Private Sub cmdAceptar_MouseLeave(sender As Object, e As EventArgs) Handles cmdAceptar.MouseLeave
         cmdAceptar.BackColor = Color.White
     End Sub
 
-    Private Sub btnAceptar_MouseUp(sender As Object, e As MouseEventArgs) Handles cmdAceptar.MouseUp
+    Private Sub cmdAceptar_MouseUp(sender As Object, e As MouseEventArgs) Handles cmdAceptar.MouseUp
         cmdAceptar.BackColor = Color.LightBlue
     End Sub
 
-    Private Sub btnCancelar_MouseDown(sender As Object, e As MouseEventArgs) Handles cmdCancelar.MouseDown
+    Private Sub cmdCancelar_MouseDown(sender As Object, e As MouseEventArgs) Handles cmdCancelar.MouseDown
         cmdCancelar.BackColor = Color.SkyBlue
     End Sub
 
-    Private Sub btnCancelar_MouseEnter(sender As Object, e As EventArgs) Handles cmdCancelar.MouseEnter
+    Private Sub cmdCancelar_MouseEnter(sender As Object, e As EventArgs) Handles cmdCancelar.MouseEnter
         cmdCancelar.BackColor = Color.LightBlue
     End Sub
 
-    Private Sub btnCancelar_MouseLeave(sender As Object, e As EventArgs) Handles cmdCancelar.MouseLeave
+    Private Sub cmdCancelar_MouseLeave(sender As Object, e As EventArgs) Handles cmdCancelar.MouseLeave
         cmdCancelar.BackColor = Color.White
     End Sub
 
-    Private Sub btnCancelar_MouseUp(sender As Object, e As MouseEventArgs) Handles cmdCancelar.MouseUp
+    Private Sub cmdCancelar_MouseUp(sender As Object, e As MouseEventArgs) Handles cmdCancelar.MouseUp
         cmdCancelar.BackColor = Color.LightBlue
     End Sub
 
@@ -214,11 +214,11 @@ Public Class frmDepositosServicios
         txtCorreo.Text = QuitaAcentos(txtCorreo.Text.Trim)
     End Sub
 
-    Private Sub txtFolio_Leave(sender As Object, e As EventArgs) Handles txtReferencia.Leave
+    Private Sub txtReferencia_Leave(sender As Object, e As EventArgs) Handles txtReferencia.Leave
         txtReferencia.Text = QuitaAcentos(txtReferencia.Text.Trim)
     End Sub
 
-    Private Sub txtComentarios_Leave(sender As Object, e As EventArgs) Handles txtMensaje.Leave
+    Private Sub txtMensaje_Leave(sender As Object, e As EventArgs) Handles txtMensaje.Leave
         txtMensaje.Text = QuitaAcentos(txtMensaje.Text.Trim)
     End Sub
 
@@ -226,7 +226,7 @@ Public Class frmDepositosServicios
     ''' Every change of bank queries the service again. The accounts are cleared first so that
     ''' accounts of the previous bank do not remain.
     ''' </summary>
-    Private Sub cbBancos_TextChanged(sender As Object, e As EventArgs) Handles cbBancos.SelectedIndexChanged
+    Private Sub cbBancos_SelectedIndexChanged(sender As Object, e As EventArgs) Handles cbBancos.SelectedIndexChanged
         Dim DT As DataTable = PagosWS.ConsultaCuentas(cbBancos.Text).Tables(0)
         cbCuentas.Items.Clear()
         For Each reg In DT.Rows

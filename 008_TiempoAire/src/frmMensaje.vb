@@ -22,7 +22,7 @@ Public Class frmMensaje
         Me.Close()
     End Sub
 
-    Private Sub Form1_KeyPress(sender As Object, e As KeyPressEventArgs) Handles MyBase.KeyPress
+    Private Sub frmMensaje_KeyPress(sender As Object, e As KeyPressEventArgs) Handles MyBase.KeyPress
         ' This fires only because KeyPreview is set on the form.
         If e.KeyChar = ChrW(Keys.Escape) Then Me.Close() ' si se presiona ESC es como presionar el botón Aceptar
     End Sub

@@ -189,7 +189,7 @@ Public Class frmPagodeServicios
         Me.Close()
     End Sub
 
-    Private Sub Form1_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
+    Private Sub frmPagodeServicios_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
         ' KeyPreview lets the form see Escape before the focused control.
         If e.KeyChar = ChrW(Keys.Escape) Then
             ParentObject.Respuesta = "Operación cancelada por el usuario"
@@ -230,30 +230,30 @@ Public Class frmPagodeServicios
 
     End Sub
 
-    Private Sub btnAceptar_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdAceptar.MouseDown
+    Private Sub cmdAceptar_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdAceptar.MouseDown
         cmdAceptar.BackColor = Color.SkyBlue
     End Sub
-    Private Sub btnAceptar_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAceptar.MouseEnter
+    Private Sub cmdAceptar_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAceptar.MouseEnter
         cmdAceptar.BackColor = Color.LightBlue
     End Sub
-    Private Sub btnAceptar_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAceptar.MouseLeave
+    Private Sub cmdAceptar_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAceptar.MouseLeave
         cmdAceptar.BackColor = Color.White
     End Sub
-    Private Sub btnAceptar_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdAceptar.MouseUp
+    Private Sub cmdAceptar_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdAceptar.MouseUp
         cmdAceptar.BackColor = Color.LightBlue
     End Sub
 
 
-    Private Sub btnCancelar_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdCancelar.MouseDown
+    Private Sub cmdCancelar_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdCancelar.MouseDown
         cmdCancelar.BackColor = Color.SkyBlue
     End Sub
-    Private Sub btnCancelar_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancelar.MouseEnter
+    Private Sub cmdCancelar_MouseEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancelar.MouseEnter
         cmdCancelar.BackColor = Color.LightBlue
     End Sub
-    Private Sub btnCancelar_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancelar.MouseLeave
+    Private Sub cmdCancelar_MouseLeave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCancelar.MouseLeave
         cmdCancelar.BackColor = Color.White
     End Sub
-    Private Sub btnCancelar_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdCancelar.MouseUp
+    Private Sub cmdCancelar_MouseUp(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdCancelar.MouseUp
         cmdCancelar.BackColor = Color.LightBlue
     End Sub
 

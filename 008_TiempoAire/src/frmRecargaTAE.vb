@@ -131,7 +131,7 @@ Public Class frmRecargaTAE
         Me.Close()
     End Sub
 
-    Private Sub frmRecargasTAE_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
+    Private Sub frmRecargaTAE_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles Me.KeyPress
         ' This reaches the form only because KeyPreview is True.
         If e.KeyChar = ChrW(Keys.Escape) Then
             ParentObject.Respuesta = "Operación cancelada por el usuario"
@@ -279,29 +279,29 @@ Public Class frmRecargaTAE
 
 #End Region
 
-    Private Sub btnAceptar_MouseDown(sender As Object, e As MouseEventArgs) Handles cmdAceptar.MouseDown
+    Private Sub cmdAceptar_MouseDown(sender As Object, e As MouseEventArgs) Handles cmdAceptar.MouseDown
         cmdAceptar.BackColor = Color.SkyBlue
     End Sub
-    Private Sub btnAceptar_MouseEnter(sender As Object, e As EventArgs) Handles cmdAceptar.MouseEnter
+    Private Sub cmdAceptar_MouseEnter(sender As Object, e As EventArgs) Handles cmdAceptar.MouseEnter
         cmdAceptar.BackColor = Color.LightBlue
     End Sub
-    Private Sub btnAceptar_MouseLeave(sender As Object, e As EventArgs) Handles cmdAceptar.MouseLeave
+    Private Sub cmdAceptar_MouseLeave(sender As Object, e As EventArgs) Handles cmdAceptar.MouseLeave
         cmdAceptar.BackColor = Color.White
     End Sub
-    Private Sub btnAceptar_MouseUp(sender As Object, e As MouseEventArgs) Handles cmdAceptar.MouseUp
+    Private Sub cmdAceptar_MouseUp(sender As Object, e As MouseEventArgs) Handles cmdAceptar.MouseUp
         cmdAceptar.BackColor = Color.LightBlue
     End Sub
 
-    Private Sub btnCancelar_MouseDown(sender As Object, e As MouseEventArgs) Handles cmdCancelar.MouseDown
+    Private Sub cmdCancelar_MouseDown(sender As Object, e As MouseEventArgs) Handles cmdCancelar.MouseDown
         cmdCancelar.BackColor = Color.SkyBlue
     End Sub
-    Private Sub btnCancelar_MouseEnter(sender As Object, e As EventArgs) Handles cmdCancelar.MouseEnter
+    Private Sub cmdCancelar_MouseEnter(sender As Object, e As EventArgs) Handles cmdCancelar.MouseEnter
         cmdCancelar.BackColor = Color.LightBlue
     End Sub
-    Private Sub btnCancelar_MouseLeave(sender As Object, e As EventArgs) Handles cmdCancelar.MouseLeave
+    Private Sub cmdCancelar_MouseLeave(sender As Object, e As EventArgs) Handles cmdCancelar.MouseLeave
         cmdCancelar.BackColor = Color.White
     End Sub
-    Private Sub btnCancelar_MouseUp(sender As Object, e As MouseEventArgs) Handles cmdCancelar.MouseUp
+    Private Sub cmdCancelar_MouseUp(sender As Object, e As MouseEventArgs) Handles cmdCancelar.MouseUp
         cmdCancelar.BackColor = Color.LightBlue
     End Sub
 
