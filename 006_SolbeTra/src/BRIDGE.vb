@@ -37,14 +37,14 @@ Public Class bridge
 
     Public Sub update()
         MyBase.ETag = "*"
-        Dim insertOperation As TableOperation = TableOperation.Replace(Me)
-        Table.Execute(insertOperation)
+        Dim replaceOperation As TableOperation = TableOperation.Replace(Me)
+        Table.Execute(replaceOperation)
     End Sub
 
     Public Sub delete()
         MyBase.ETag = "*"
-        Dim insertOperation As TableOperation = TableOperation.Delete(Me)
-        Table.Execute(insertOperation)
+        Dim deleteOperation As TableOperation = TableOperation.Delete(Me)
+        Table.Execute(deleteOperation)
     End Sub
 
     Public Sub insertOrUpdate()

@@ -24,8 +24,8 @@ Public Class Cancelaciones32
     ''' </summary>
     Public Sub New(ByVal rfc As String)
         ContinuationTocken = Nothing
-        Dim sql = gf.keyString(rfc.Trim.ToUpper, "3284388892433223434", "zaldatra")
-        storageAccount = CloudStorageAccount.Parse(sql)
+        Dim connectionString = gf.keyString(rfc.Trim.ToUpper, "3284388892433223434", "zaldatra")
+        storageAccount = CloudStorageAccount.Parse(connectionString)
         tableClient = storageAccount.CreateCloudTableClient()
     End Sub
     Public Function getItems(ByVal keyString As String, ByVal filtro As String) As List(Of Cancelaciones32)
@@ -63,8 +63,8 @@ Public Class Cancelaciones33
 
     Public Sub New(ByVal rfc As String)
         ContinuationTocken = Nothing
-        Dim sql = gf.keyString(rfc.Trim.ToUpper, "3284388892433223434", "zaldatra")
-        storageAccount = CloudStorageAccount.Parse(sql)
+        Dim connectionString = gf.keyString(rfc.Trim.ToUpper, "3284388892433223434", "zaldatra")
+        storageAccount = CloudStorageAccount.Parse(connectionString)
         tableClient = storageAccount.CreateCloudTableClient()
     End Sub
     Public Function getItems(ByVal keyString As String, ByVal filtro As String) As List(Of Cancelaciones33)

@@ -84,8 +84,8 @@ Public Class Facturas
         ' An ETag of "*" makes the replace unconditional, so it overwrites whatever is stored,
         ' including changes made by another writer. Replace still fails if the row does not exist.
         Me.ETag = "*"
-        Dim insertOperation As TableOperation = TableOperation.Replace(Me)
-        Table.Execute(insertOperation)
+        Dim replaceOperation As TableOperation = TableOperation.Replace(Me)
+        Table.Execute(replaceOperation)
     End Sub
     ''' <summary>
     ''' This takes two separate calls and is not atomic. If another writer creates the row between

@@ -44,10 +44,10 @@ Public Class Facturasporfecha
         Me.PartitionKey = RFC
         Me.RowKey = UUID
 
-        Dim accountName As String = gf.keyString(RFC, "3284388892433223434", "zaldatra")
+        Dim connectionString As String = gf.keyString(RFC, "3284388892433223434", "zaldatra")
 
 
-        storageAccount = CloudStorageAccount.Parse(accountName)
+        storageAccount = CloudStorageAccount.Parse(connectionString)
         tableClient = storageAccount.CreateCloudTableClient()
 
         Table = tableClient.GetTableReference("facturasporfecha")
@@ -65,8 +65,8 @@ Public Class Facturasporfecha
     End Sub
     Public Sub update()
         Me.ETag = "*"
-        Dim InsertOfUpdate As Microsoft.WindowsAzure.Storage.Table.TableOperation = TableOperation.Replace(Me)
-        Me.Table.Execute(InsertOfUpdate)
+        Dim replaceOperation As Microsoft.WindowsAzure.Storage.Table.TableOperation = TableOperation.Replace(Me)
+        Me.Table.Execute(replaceOperation)
     End Sub
     Public Sub insertOrUpdate()
         Table = tableClient.GetTableReference("facturasporfecha")

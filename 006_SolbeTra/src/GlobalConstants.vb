@@ -40,14 +40,14 @@ Public Class GlobalConstants
     Public Sub update()
         ' A wildcard ETag replaces the stored row whatever its current version.
         ETag = "*"
-        Dim insertOperation As TableOperation = TableOperation.Replace(Me)
-        Table.Execute(insertOperation)
+        Dim replaceOperation As TableOperation = TableOperation.Replace(Me)
+        Table.Execute(replaceOperation)
     End Sub
     Public Sub delete()
         ETag = "*"
         Table = tableClient.GetTableReference("GlobalConstants")
-        Dim insertOperation As TableOperation = TableOperation.Delete(Me)
-        Table.Execute(insertOperation)
+        Dim deleteOperation As TableOperation = TableOperation.Delete(Me)
+        Table.Execute(deleteOperation)
     End Sub
     Public Sub insertOrUpdate()
         Table = tableClient.GetTableReference("GlobalConstants")

@@ -48,8 +48,8 @@ Public Class Receptores
     Public Sub update()
         ' Replace overwrites every stored property and fails if no row with these keys exists
         ' or the ETag does not match.
-        Dim insertOperation As TableOperation = TableOperation.Replace(Me)
-        Table.Execute(insertOperation)
+        Dim replaceOperation As TableOperation = TableOperation.Replace(Me)
+        Table.Execute(replaceOperation)
     End Sub
     Public Sub insertOrUpdate()
         Dim tableClient As CloudTableClient = storageAccount.CreateCloudTableClient()

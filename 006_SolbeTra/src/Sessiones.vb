@@ -93,13 +93,13 @@ Public Class sessiones : Inherits TableEntity
         ' Replace and Delete need an ETag; "*" makes them overwrite or remove regardless of
         ' concurrent changes.
         Me.ETag = "*"
-        Dim insertOperation As TableOperation = TableOperation.Replace(Me)
-        Table.Execute(insertOperation)
+        Dim replaceOperation As TableOperation = TableOperation.Replace(Me)
+        Table.Execute(replaceOperation)
     End Sub
 
     Public Sub delete()
         Me.ETag = "*"
-        Dim insertOperation As TableOperation = TableOperation.Delete(Me)
-        Table.Execute(insertOperation)
+        Dim deleteOperation As TableOperation = TableOperation.Delete(Me)
+        Table.Execute(deleteOperation)
     End Sub
 End Class

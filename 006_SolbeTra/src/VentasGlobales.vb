@@ -13,8 +13,8 @@ Public Class VentasGlobales
     Dim tableClient As CloudTableClient
     Public Sub New(ByVal GUID As String, rfc As String)
 
-        Dim XX3 As String = gf.keyString(rfc, "3284388892433223434", "ventas0")
-        storageAccount = CloudStorageAccount.Parse(XX3)
+        Dim connectionString As String = gf.keyString(rfc, "3284388892433223434", "ventas0")
+        storageAccount = CloudStorageAccount.Parse(connectionString)
         tableClient = storageAccount.CreateCloudTableClient
         PartitionKey = Now.ToString("yyyy-MM-dd")
         RowKey = Now.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.ToLower.Trim
@@ -25,8 +25,8 @@ Public Class VentasGlobales
     Public Sub New()
     End Sub
     Public Sub insertar()
-        Dim insertOperation__1 = TableOperation.Insert(Me)
-        Table.Execute(insertOperation__1)
+        Dim insertOperation = TableOperation.Insert(Me)
+        Table.Execute(insertOperation)
     End Sub
     Public Sub update()
         ETag = "*"

@@ -174,26 +174,26 @@ Public Class descargaFactura
     ''' obtenerFacturas32, so one of them must run before this.
     ''' </summary>
     Public Sub obtenerFactura()
-        Dim todoQuery As TableOperation = TableOperation.Retrieve(Of Facturas33)(Me.PartitionKey, Me.RowKey)
-        Dim todoRes As TableResult = Table.Execute(todoQuery)
+        Dim retrieveOperation As TableOperation = TableOperation.Retrieve(Of Facturas33)(Me.PartitionKey, Me.RowKey)
+        Dim result As TableResult = Table.Execute(retrieveOperation)
         ' Result is Nothing when no row matches the keys. The copied fields then keep their
         ' earlier values, and only Mensaje changes.
-        If Not todoRes.Result Is Nothing Then
-            Correo = DirectCast(todoRes.Result, Facturas33).Correo
-            Folio = DirectCast(todoRes.Result, Facturas33).Folio
-            Serie = DirectCast(todoRes.Result, Facturas33).Serie
-            rfcReceptor = DirectCast(todoRes.Result, Facturas33).rfcReceptor
-            NombreReceptor = DirectCast(todoRes.Result, Facturas33).NombreReceptor
-            fechaTimbrado = DirectCast(todoRes.Result, Facturas33).fechaTimbrado
-            PAC = DirectCast(todoRes.Result, Facturas33).PAC
-            Estado = DirectCast(todoRes.Result, Facturas33).Estado
-            tipo = DirectCast(todoRes.Result, Facturas33).tipo
-            importe = DirectCast(todoRes.Result, Facturas33).importe
-            impuesto = DirectCast(todoRes.Result, Facturas33).impuesto
-            total = DirectCast(todoRes.Result, Facturas33).total
-            moneda = DirectCast(todoRes.Result, Facturas33).moneda
-            tipoDeCambio = DirectCast(todoRes.Result, Facturas33).tipoDeCambio
-            correoenviado = DirectCast(todoRes.Result, Facturas33).correoenviado
+        If Not result.Result Is Nothing Then
+            Correo = DirectCast(result.Result, Facturas33).Correo
+            Folio = DirectCast(result.Result, Facturas33).Folio
+            Serie = DirectCast(result.Result, Facturas33).Serie
+            rfcReceptor = DirectCast(result.Result, Facturas33).rfcReceptor
+            NombreReceptor = DirectCast(result.Result, Facturas33).NombreReceptor
+            fechaTimbrado = DirectCast(result.Result, Facturas33).fechaTimbrado
+            PAC = DirectCast(result.Result, Facturas33).PAC
+            Estado = DirectCast(result.Result, Facturas33).Estado
+            tipo = DirectCast(result.Result, Facturas33).tipo
+            importe = DirectCast(result.Result, Facturas33).importe
+            impuesto = DirectCast(result.Result, Facturas33).impuesto
+            total = DirectCast(result.Result, Facturas33).total
+            moneda = DirectCast(result.Result, Facturas33).moneda
+            tipoDeCambio = DirectCast(result.Result, Facturas33).tipoDeCambio
+            correoenviado = DirectCast(result.Result, Facturas33).correoenviado
             Mensaje = "Ok."
         Else
             Mensaje = "No se encontro factura"
@@ -209,11 +209,11 @@ Public Class descargaFactura
         Dim query As TableQuery(Of descargaFactura) = New TableQuery(Of descargaFactura)().Where(filtro)
         Dim total As Integer = 0
         Dim xsql As String = ""
-        Dim todoRes As TableQuerySegment(Of descargaFactura) = Table.ExecuteQuerySegmented(query, ContinuationTocken)
+        Dim segment As TableQuerySegment(Of descargaFactura) = Table.ExecuteQuerySegmented(query, ContinuationTocken)
         ' Saving the token lets the next call continue from here. Reset it to Nothing before
         ' switching tables or filters.
-        ContinuationTocken = todoRes.ContinuationToken
-        Return todoRes.Results
+        ContinuationTocken = segment.ContinuationToken
+        Return segment.Results
     End Function
     Public Function obtenerFacturas32(ByVal filtro As String) As List(Of descargaFactura)
         Dim tableClient = storageAccount.CreateCloudTableClient()
@@ -221,8 +221,8 @@ Public Class descargaFactura
         Dim query As TableQuery(Of descargaFactura) = New TableQuery(Of descargaFactura)().Where(filtro)
         Dim total As Integer = 0
         Dim xsql As String = ""
-        Dim todoRes As TableQuerySegment(Of descargaFactura) = Table.ExecuteQuerySegmented(query, ContinuationTocken)
-        ContinuationTocken = todoRes.ContinuationToken
-        Return todoRes.Results
+        Dim segment As TableQuerySegment(Of descargaFactura) = Table.ExecuteQuerySegmented(query, ContinuationTocken)
+        ContinuationTocken = segment.ContinuationToken
+        Return segment.Results
     End Function
 End Class

@@ -27,8 +27,8 @@ Public Class downloadrfcs
 
     End Sub
     Sub insertar()
-        Dim insertOperation__1 As TableOperation = TableOperation.Insert(Me)
-        Table.Execute(insertOperation__1)
+        Dim insertOperation As TableOperation = TableOperation.Insert(Me)
+        Table.Execute(insertOperation)
     End Sub
     Sub getItem()
         Dim verificador As TableOperation = TableOperation.Retrieve(Of downloadrfcs)(Me.PartitionKey, Me.RowKey)

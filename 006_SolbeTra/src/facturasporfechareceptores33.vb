@@ -42,8 +42,8 @@ Public Class facturasporfechareceptores33
             Exit Sub
         End If
         Me.galviren = galviren
-        Dim a As String = gf.keyString(RFC, "3284388892433223434", "zaldatra")
-        storageAccount = CloudStorageAccount.Parse(a)
+        Dim connectionString As String = gf.keyString(RFC, "3284388892433223434", "zaldatra")
+        storageAccount = CloudStorageAccount.Parse(connectionString)
         tableClient = storageAccount.CreateCloudTableClient()
         PartitionKey = RFC
         RowKey = UUID

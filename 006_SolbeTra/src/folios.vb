@@ -45,13 +45,13 @@ Public Class folios
         ' ETag "*" makes Replace and Delete unconditional, so a concurrent change is overwritten
         ' instead of rejected.
         ETag = "*"
-        Dim insertOperation As TableOperation = TableOperation.Replace(Me)
-        Table.Execute(insertOperation)
+        Dim replaceOperation As TableOperation = TableOperation.Replace(Me)
+        Table.Execute(replaceOperation)
     End Sub
     Public Sub delete()
         ETag = "*"
-        Dim insertOperation As TableOperation = TableOperation.Delete(Me)
-        Table.Execute(insertOperation)
+        Dim deleteOperation As TableOperation = TableOperation.Delete(Me)
+        Table.Execute(deleteOperation)
     End Sub
     ''' <summary>
     ''' The read and the write are separate calls; if two callers both find no row, the second

@@ -43,8 +43,8 @@ Public Class iVentas
         MyBase.ETag = "*"
         Me.facturado = "Si"
         Me.uuid = uuid
-        Dim insertOP As TableOperation = TableOperation.Replace(Me)
-        Table.Execute(insertOP)
+        Dim replaceOperation As TableOperation = TableOperation.Replace(Me)
+        Table.Execute(replaceOperation)
         Dim globos As VentasGlobales = New VentasGlobales(Me.RowKey, Me.PartitionKey)
         globos.insertOrUpdate()
 
@@ -54,8 +54,8 @@ Public Class iVentas
         MyBase.ETag = "*"
         Me.obtenerVenta()
         Me.cancelado = "Si"
-        Dim insertOP As TableOperation = TableOperation.Replace(Me)
-        Table.Execute(insertOP)
+        Dim replaceOperation As TableOperation = TableOperation.Replace(Me)
+        Table.Execute(replaceOperation)
         Dim globos As VentasGlobales = New VentasGlobales(Me.RowKey, Me.PartitionKey)
         globos.insertOrUpdate()
 
@@ -64,8 +64,8 @@ Public Class iVentas
 
     Sub update()
         MyBase.ETag = "*"
-        Dim insertOP As TableOperation = TableOperation.Replace(Me)
-        Table.Execute(insertOP)
+        Dim replaceOperation As TableOperation = TableOperation.Replace(Me)
+        Table.Execute(replaceOperation)
     End Sub
     Sub insertOrUpdate()
         Table = tableClient.GetTableReference("ventas")

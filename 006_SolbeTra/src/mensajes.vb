@@ -45,20 +45,20 @@ Public Class mensajes
     End Sub
     Public Sub update()
         ETag = "*"
-        Dim insertOperation As TableOperation = TableOperation.Replace(Me)
-        Table.Execute(insertOperation)
+        Dim replaceOperation As TableOperation = TableOperation.Replace(Me)
+        Table.Execute(replaceOperation)
     End Sub
     Public Sub delete()
         ETag = "*"
-        Dim insertOperation As TableOperation = TableOperation.Delete(Me)
-        Table.Execute(insertOperation)
+        Dim deleteOperation As TableOperation = TableOperation.Delete(Me)
+        Table.Execute(deleteOperation)
     End Sub
     Public Sub insertOrUpdate()
         Table = tableClient.GetTableReference("mensajes")
 
 
-        Dim insertOperation As TableOperation = TableOperation.Retrieve(Of mensajes)(PartitionKey, RowKey)
-        Dim result As TableResult = Table.Execute(insertOperation)
+        Dim retrieveOperation As TableOperation = TableOperation.Retrieve(Of mensajes)(PartitionKey, RowKey)
+        Dim result As TableResult = Table.Execute(retrieveOperation)
         If Not result.Result Is Nothing Then
             update()
         Else
@@ -67,8 +67,8 @@ Public Class mensajes
     End Sub
 
     Public Sub obtenerMensaje()
-        Dim insertOperation As TableOperation = TableOperation.Retrieve(Of mensajes)(PartitionKey, RowKey)
-        Dim result As TableResult = Table.Execute(insertOperation)
+        Dim retrieveOperation As TableOperation = TableOperation.Retrieve(Of mensajes)(PartitionKey, RowKey)
+        Dim result As TableResult = Table.Execute(retrieveOperation)
         If Not result.Result Is Nothing Then
             Dim item As mensajes = result.Result
             emisor = item.emisor

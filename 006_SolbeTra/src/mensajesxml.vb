@@ -114,13 +114,13 @@ Public Class mensajesxml
     End Sub
     Private Sub update()
         MyBase.ETag = "*"
-        Dim insertOP As TableOperation = TableOperation.Replace(Me)
-        Table.Execute(insertOP)
+        Dim replaceOperation As TableOperation = TableOperation.Replace(Me)
+        Table.Execute(replaceOperation)
     End Sub
     Sub delete()
         MyBase.ETag = "*"
-        Dim insertOP As TableOperation = TableOperation.Delete(Me)
-        Table.Execute(insertOP)
+        Dim deleteOperation As TableOperation = TableOperation.Delete(Me)
+        Table.Execute(deleteOperation)
         Dim ps As New POSStorage(MyBase.PartitionKey, MyBase.PartitionKey)
         ps.Delete(Me.guid & ".xml")
     End Sub

@@ -65,10 +65,10 @@ Public Class pedidosandroid
     Public Sub insertOrUpdate()
 
         Table = tableClient.GetTableReference("pedidos")
-        Dim insertOrReplaceOperation As TableOperation = TableOperation.Retrieve(Of pedidosandroid)(Me.PartitionKey, Me.RowKey)
+        Dim retrieveOperation As TableOperation = TableOperation.Retrieve(Of pedidosandroid)(Me.PartitionKey, Me.RowKey)
 
         ' Execute the retrieve operation.
-        Dim res As TableResult = Table.Execute(insertOrReplaceOperation)
+        Dim res As TableResult = Table.Execute(retrieveOperation)
 
         Dim jk = res.Result
         If jk IsNot Nothing Then
@@ -84,10 +84,10 @@ Public Class pedidosandroid
     Public Sub obtenerVenta()
         ' Create the TableOperation object that retrieves the entity.
 
-        Dim insertOrReplaceOperation As TableOperation = TableOperation.Retrieve(Of pedidosandroid)(Me.PartitionKey, Me.RowKey)
+        Dim retrieveOperation As TableOperation = TableOperation.Retrieve(Of pedidosandroid)(Me.PartitionKey, Me.RowKey)
 
         ' Execute the retrieve operation.
-        Dim res As TableResult = Table.Execute(insertOrReplaceOperation)
+        Dim res As TableResult = Table.Execute(retrieveOperation)
 
         ' Only Mensaje is set; the retrieved fields are not copied into Me.
         Dim jk = res.Result

@@ -52,22 +52,22 @@ Public Class rfcs
 
     End Sub
     Sub insertar()
-        Dim insertOperation__1 As TableOperation = TableOperation.Insert(Me)
-        Table.Execute(insertOperation__1)
+        Dim insertOperation As TableOperation = TableOperation.Insert(Me)
+        Table.Execute(insertOperation)
         Dim det As New downloadrfcs(Me.PartitionKey, Me.RowKey)
         det.insertar()
     End Sub
     Sub update()
         Me.ETag = "*"
-        Dim insertOperation__1 As TableOperation = TableOperation.Replace(Me)
-        Table.Execute(insertOperation__1)
+        Dim replaceOperation As TableOperation = TableOperation.Replace(Me)
+        Table.Execute(replaceOperation)
         Dim det As New downloadrfcs(Me.PartitionKey, Me.RowKey)
         det.insertar()
     End Sub
     Sub delete()
         Me.ETag = "*"
-        Dim insertOperation__1 As TableOperation = TableOperation.Delete(Me)
-        Table.Execute(insertOperation__1)
+        Dim deleteOperation As TableOperation = TableOperation.Delete(Me)
+        Table.Execute(deleteOperation)
     End Sub
     Sub insertOrUpdate()
         Table = tableClient.GetTableReference("rfcs")

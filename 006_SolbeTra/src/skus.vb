@@ -77,8 +77,8 @@ Public Class seriesfolios
         Table = tableClient.GetTableReference("seriesfolios")
         ' This is a read followed by a separate write. If another writer inserts the same key
         ' between the two calls, insertar fails with a conflict instead of updating.
-        Dim insertOrMergeOperation As TableOperation = TableOperation.Retrieve(Of seriesfolios)(PartitionKey, RowKey)
-        Dim result As TableResult = Table.Execute(insertOrMergeOperation)
+        Dim retrieveOperation As TableOperation = TableOperation.Retrieve(Of seriesfolios)(PartitionKey, RowKey)
+        Dim result As TableResult = Table.Execute(retrieveOperation)
         ' When the row is not found, Retrieve returns a result with Result set to Nothing rather
         ' than throwing.
         If Not result.Result Is Nothing Then
@@ -92,8 +92,8 @@ Public Class seriesfolios
     Public Sub obtenerSerieFolio()
         ' PartitionKey and RowKey must already be set. On a hit, Serie, Folio and uuid are
         ' overwritten from the stored row, and Mensaje reports whether the row was found.
-        Dim insertOrMergeOperation As TableOperation = TableOperation.Retrieve(Of seriesfolios)(PartitionKey, RowKey)
-        Dim result As TableResult = Table.Execute(insertOrMergeOperation)
+        Dim retrieveOperation As TableOperation = TableOperation.Retrieve(Of seriesfolios)(PartitionKey, RowKey)
+        Dim result As TableResult = Table.Execute(retrieveOperation)
         If Not result.Result Is Nothing Then
             Me.Serie = CType(result.Result, seriesfolios).Serie
             Me.Folio = CType(result.Result, seriesfolios).Folio
@@ -294,8 +294,8 @@ Public Class skus
 
     Public Sub insertOrUpdate()
         Table = tableClient.GetTableReference("skus")
-        Dim insertOrMergeOperation As TableOperation = TableOperation.Retrieve(Of skus)(PartitionKey, RowKey)
-        Dim result As TableResult = Table.Execute(insertOrMergeOperation)
+        Dim retrieveOperation As TableOperation = TableOperation.Retrieve(Of skus)(PartitionKey, RowKey)
+        Dim result As TableResult = Table.Execute(retrieveOperation)
         If Not result.Result Is Nothing Then
             update()
         Else
@@ -428,8 +428,8 @@ Public Class skusGlobal
 
     Public Sub insertOrUpdate()
         Table = tableClient.GetTableReference("skusGlobal")
-        Dim insertOrMergeOperation As TableOperation = TableOperation.Retrieve(Of skus)(PartitionKey, RowKey)
-        Dim result As TableResult = Table.Execute(insertOrMergeOperation)
+        Dim retrieveOperation As TableOperation = TableOperation.Retrieve(Of skus)(PartitionKey, RowKey)
+        Dim result As TableResult = Table.Execute(retrieveOperation)
         If Not result.Result Is Nothing Then
             update()
         Else

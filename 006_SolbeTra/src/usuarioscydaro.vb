@@ -46,8 +46,8 @@ Public Class usuarioscydaro
     Sub delete()
 
         Me.ETag = "*"
-        Dim replaceOperation = TableOperation.Delete(Me)
-        Table.Execute(replaceOperation)
+        Dim deleteOperation = TableOperation.Delete(Me)
+        Table.Execute(deleteOperation)
     End Sub
     Public Sub insertOrUpdate()
         Table = tableClient.GetTableReference("usuarioscydaro")

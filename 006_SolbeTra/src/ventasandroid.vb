@@ -15,8 +15,8 @@ Public Class ventasandroid
     Public Sub New(RFC As String)
         PartitionKey = RFC
         RowKey = Guid.NewGuid().ToString()
-        Dim XX3 = gf.keyString(RFC, "3284388892433223434", "ventas1")
-        storageAccount = CloudStorageAccount.Parse(XX3)
+        Dim connectionString = gf.keyString(RFC, "3284388892433223434", "ventas1")
+        storageAccount = CloudStorageAccount.Parse(connectionString)
         tableClient = storageAccount.CreateCloudTableClient()
         Table = tableClient.GetTableReference("ventasandroid")
         Table.CreateIfNotExists()
@@ -24,8 +24,8 @@ Public Class ventasandroid
     Public Sub New(RFC As String, GUID As String)
         PartitionKey = RFC
         RowKey = GUID
-        Dim XX3 = gf.keyString(RFC, "3284388892433223434", "ventas1")
-        storageAccount = CloudStorageAccount.Parse(XX3)
+        Dim connectionString = gf.keyString(RFC, "3284388892433223434", "ventas1")
+        storageAccount = CloudStorageAccount.Parse(connectionString)
         tableClient = storageAccount.CreateCloudTableClient()
         Table = tableClient.GetTableReference("ventasandroid")
         Table.CreateIfNotExists()
@@ -34,8 +34,8 @@ Public Class ventasandroid
 
     End Sub
     Public Sub insertar()
-        Dim insertOperation__1 = TableOperation.Insert(Me)
-        Table.Execute(insertOperation__1)
+        Dim insertOperation = TableOperation.Insert(Me)
+        Table.Execute(insertOperation)
     End Sub
     Public Sub update()
         ETag = "*"
@@ -44,8 +44,8 @@ Public Class ventasandroid
     End Sub
     Public Sub delete()
         ETag = "*"
-        Dim replaceoperation = TableOperation.Delete(Me)
-        Table.Execute(replaceoperation)
+        Dim deleteOperation = TableOperation.Delete(Me)
+        Table.Execute(deleteOperation)
     End Sub
     Public Sub insertOrUpdate()
         Table = tableClient.GetTableReference("ventasandroid")
@@ -76,8 +76,8 @@ Public Class ventasandroid
     Public Function obtenerventasandroid(PartitionKey As String) As String
 
 
-        Dim tableClient__1 = storageAccount.CreateCloudTableClient()
-        Table = tableClient__1.GetTableReference("ventasandroid")
+        Dim client = storageAccount.CreateCloudTableClient()
+        Table = client.GetTableReference("ventasandroid")
 
 
         Dim query As String = "(PartitionKey eq '" & If(PartitionKey, "").Replace("'", "''") & "')"

@@ -16,8 +16,8 @@ Public Class ventasfacturadas
         RowKey = GUID
         Me.uuid = UUID
         Me.uuidnc = UUIDNC
-        Dim XX3 As String = gf.keyString(RFC, "3284388892433223434", "zaldatra")
-        storageAccount = CloudStorageAccount.Parse(XX3)
+        Dim connectionString As String = gf.keyString(RFC, "3284388892433223434", "zaldatra")
+        storageAccount = CloudStorageAccount.Parse(connectionString)
         tableClient = storageAccount.CreateCloudTableClient()
         Table = tableClient.GetTableReference("ventasfacturadas")
         Table.CreateIfNotExists()
@@ -27,8 +27,8 @@ Public Class ventasfacturadas
         PartitionKey = RFC
         RowKey = GUID
         Me.uuid = UUID
-        Dim XX3 As String = gf.keyString(RFC, "3284388892433223434", "zaldatra")
-        storageAccount = CloudStorageAccount.Parse(XX3)
+        Dim connectionString As String = gf.keyString(RFC, "3284388892433223434", "zaldatra")
+        storageAccount = CloudStorageAccount.Parse(connectionString)
         tableClient = storageAccount.CreateCloudTableClient()
         Table = tableClient.GetTableReference("ventasfacturadas")
         Table.CreateIfNotExists()
@@ -36,8 +36,8 @@ Public Class ventasfacturadas
     Public Sub New(RFC As String, GUID As String)
         PartitionKey = RFC
         RowKey = GUID
-        Dim XX3 As String = gf.keyString(RFC, "3284388892433223434", "zaldatra")
-        storageAccount = CloudStorageAccount.Parse(XX3)
+        Dim connectionString As String = gf.keyString(RFC, "3284388892433223434", "zaldatra")
+        storageAccount = CloudStorageAccount.Parse(connectionString)
         tableClient = storageAccount.CreateCloudTableClient()
         Table = tableClient.GetTableReference("ventasfacturadas")
         Table.CreateIfNotExists()
@@ -46,8 +46,8 @@ Public Class ventasfacturadas
 
     End Sub
     Public Sub insertar()
-        Dim insertOperation__1 = TableOperation.Insert(Me)
-        Table.Execute(insertOperation__1)
+        Dim insertOperation = TableOperation.Insert(Me)
+        Table.Execute(insertOperation)
     End Sub
     Public Sub update()
         ETag = "*"
@@ -75,12 +75,12 @@ Public Class ventasfacturadas
     End Sub
     Public Sub Delete()
         ETag = "*"
-        Dim replaceoperation = TableOperation.Delete(Me)
-        Table.Execute(replaceoperation)
+        Dim deleteOperation = TableOperation.Delete(Me)
+        Table.Execute(deleteOperation)
     End Sub
     Public Function obtenerventas(filtro As String, ContinuationString As String) As String
-        Dim tableClient__1 = storageAccount.CreateCloudTableClient()
-        Table = tableClient__1.GetTableReference("ventasfacturadas")
+        Dim client = storageAccount.CreateCloudTableClient()
+        Table = client.GetTableReference("ventasfacturadas")
         Dim query = (New TableQuery(Of ventasfacturadas)()).Where(filtro)
         Dim cli = 0
         Dim tt As String = ""
@@ -119,8 +119,8 @@ Public Class ventasfacturadas
     End Function
 
     Public Function getGUIDVentaFromUUIDFactura(ByVal cuenta As String, ByVal uuid As String) As String
-        Dim tableClient__1 = storageAccount.CreateCloudTableClient()
-        Table = tableClient__1.GetTableReference("ventasfacturadas")
+        Dim client = storageAccount.CreateCloudTableClient()
+        Table = client.GetTableReference("ventasfacturadas")
         Dim query = (New TableQuery(Of ventasfacturadas)()).Where("PartitionKey eq '" & If(cuenta, "").Replace("'", "''") & "' and uuid eq '" & If(uuid, "").Replace("'", "''") & "'")
         Dim cli = 0
         Dim tt As String = ""
@@ -141,8 +141,8 @@ Public Class ventasfacturadas
 
     End Function
     Public Function getGUIDVentaFromUUIDEgreso(ByVal cuenta As String, ByVal uuid As String) As String
-        Dim tableClient__1 = storageAccount.CreateCloudTableClient()
-        Table = tableClient__1.GetTableReference("ventasfacturadas")
+        Dim client = storageAccount.CreateCloudTableClient()
+        Table = client.GetTableReference("ventasfacturadas")
         Dim query = (New TableQuery(Of ventasfacturadas)()).Where("PartitionKey eq '" & If(cuenta, "").Replace("'", "''") & "' and uuidnc eq '" & If(uuid, "").Replace("'", "''") & "'")
         Dim cli = 0
         Dim tt As String = ""
@@ -164,8 +164,8 @@ Public Class ventasfacturadas
 
 
     Public Function getUUIDFromGuidVenta(ByVal cuenta As String, ByVal guid As String) As String
-        Dim tableClient__1 = storageAccount.CreateCloudTableClient()
-        Table = tableClient__1.GetTableReference("ventasfacturadas")
+        Dim client = storageAccount.CreateCloudTableClient()
+        Table = client.GetTableReference("ventasfacturadas")
         Dim query = (New TableQuery(Of ventasfacturadas)()).Where("PartitionKey eq '" & If(cuenta, "").Replace("'", "''") & "' and RowKey eq '" & If(guid, "").Replace("'", "''") & "'")
         Dim cli = 0
         Dim tt As String = ""

@@ -33,21 +33,21 @@ Public Class ventaspendientes
 
     End Sub
     Sub insertar()
-        Dim a = Microsoft.WindowsAzure.Storage.Table.TableOperation.Insert(Me)
+        Dim insertOperation = Microsoft.WindowsAzure.Storage.Table.TableOperation.Insert(Me)
 
-        Table.Execute(a)
+        Table.Execute(insertOperation)
     End Sub
     Sub marcarComoFacturado(uuid As String)
         ' An ETag of "*" makes Replace unconditional: it overwrites the stored row whatever
         ' its version, but still fails if the row does not exist.
         ETag = "*"
-        Dim a = TableOperation.Replace(Me)
-        Table.Execute(a)
+        Dim replaceOperation = TableOperation.Replace(Me)
+        Table.Execute(replaceOperation)
     End Sub
     Sub update()
         ETag = "*"
-        Dim a = TableOperation.Replace(Me)
-        Table.Execute(a)
+        Dim replaceOperation = TableOperation.Replace(Me)
+        Table.Execute(replaceOperation)
     End Sub
     ''' <summary>
     ''' This takes two round trips, a read and then a write. If another writer inserts the same

@@ -91,8 +91,8 @@ Public Class zonasprecio
         ' A wildcard ETag makes Replace overwrite whatever is stored, with no concurrency check.
         ' Replace still throws if the row does not exist.
         ETag = "*"
-        Dim tableins As TableOperation = TableOperation.Replace(Me)
-        Table.Execute(tableins)
+        Dim replaceOperation As TableOperation = TableOperation.Replace(Me)
+        Table.Execute(replaceOperation)
 
     End Sub
     Public Sub insertOrUpdate()
