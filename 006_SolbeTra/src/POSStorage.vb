@@ -64,8 +64,8 @@ Public Class POSStorage
         End Select
 
 
-        Dim tableClient As CloudBlobClient = storageAccount.CreateCloudBlobClient()
-        Blob = tableClient.GetContainerReference(ContainerName)
+        Dim blobClient As CloudBlobClient = storageAccount.CreateCloudBlobClient()
+        Blob = blobClient.GetContainerReference(ContainerName)
 
 
         ' Every new instance makes these two storage calls and resets the container to private.

@@ -39,8 +39,8 @@ Partial Public Class SolbeTra
             ' Blob-level public access lets a blob be read by its URL without the container being
             ' listable.
             storageAccount = CloudStorageAccount.Parse(My.MySettings.Default.ventas1)
-            Dim account As CloudBlobClient = storageAccount.CreateCloudBlobClient()
-            Blob = account.GetContainerReference(ContainerName.ToLower)
+            Dim blobClient As CloudBlobClient = storageAccount.CreateCloudBlobClient()
+            Blob = blobClient.GetContainerReference(ContainerName.ToLower)
             Blob.CreateIfNotExists()
             Dim permissions As BlobContainerPermissions = New BlobContainerPermissions()
             permissions.PublicAccess = BlobContainerPublicAccessType.Blob
@@ -52,25 +52,25 @@ Partial Public Class SolbeTra
         ''' default UTF-8 detection.
         ''' </summary>
         Public Sub upload(fileName As String, Data As String)
-            Dim sFileName As CloudBlockBlob = Blob.GetBlockBlobReference(fileName)
+            Dim blockBlob As CloudBlockBlob = Blob.GetBlockBlobReference(fileName)
             Dim memoryStream As New MemoryStream(System.Text.Encoding.UTF8.GetBytes(Data))
-            sFileName.UploadFromStream(memoryStream)
+            blockBlob.UploadFromStream(memoryStream)
         End Sub
 
         Public Sub uploadSpecifyType(fileName As String, Data As String, ContentType As String)
-            Dim sFileName As CloudBlockBlob = Blob.GetBlockBlobReference(fileName)
-            sFileName.Properties.ContentType = ContentType
-            sFileName.SetProperties()
+            Dim blockBlob As CloudBlockBlob = Blob.GetBlockBlobReference(fileName)
+            blockBlob.Properties.ContentType = ContentType
+            blockBlob.SetProperties()
             ' Nothing is uploaded as an empty blob.
             Dim memoryStream As New MemoryStream(System.Text.Encoding.UTF8.GetBytes(If(Data, "")))
-            sFileName.UploadFromStream(memoryStream)
+            blockBlob.UploadFromStream(memoryStream)
 
         End Sub
 
         Public Function downloadString(fileName As String) As String
-            Dim sFileName As CloudBlockBlob = Blob.GetBlockBlobReference(fileName)
+            Dim blockBlob As CloudBlockBlob = Blob.GetBlockBlobReference(fileName)
             Dim memoryStream As New MemoryStream()
-            sFileName.DownloadToStream(memoryStream)
+            blockBlob.DownloadToStream(memoryStream)
             memoryStream.Position = 0                                       ' Resetting Stream Position is REALLY important here. If you leave this out, it’s possible that you won’t actually read the data you uploaded at all.
             Dim reader As New StreamReader(memoryStream)                    ' Convert Stream to readable Data
             Return reader.ReadToEnd
@@ -80,8 +80,8 @@ Partial Public Class SolbeTra
         ''' </summary>
         Public Function delete(fileName As String) As String
             Try
-                Dim sFileName As CloudBlockBlob = Blob.GetBlockBlobReference(fileName)
-                sFileName.Delete()
+                Dim blockBlob As CloudBlockBlob = Blob.GetBlockBlobReference(fileName)
+                blockBlob.Delete()
                 Return "Ok."
             Catch ex As Exception
                 Return "Error:" + ex.ToString
@@ -90,9 +90,9 @@ Partial Public Class SolbeTra
         End Function
 
         Function download(fileName As String) As Byte()
-            Dim sFileName As CloudBlockBlob = Blob.GetBlockBlobReference(fileName)
+            Dim blockBlob As CloudBlockBlob = Blob.GetBlockBlobReference(fileName)
             Dim memoryStream As New MemoryStream()
-            sFileName.DownloadToStream(memoryStream)
+            blockBlob.DownloadToStream(memoryStream)
             memoryStream.Position = 0                                       ' Resetting Stream Position is REALLY important here. If you leave this out, it’s possible that you won’t actually read the data you uploaded at all.
             Dim reader As New StreamReader(memoryStream)                    ' Convert Stream to readable Data
             ' ToArray returns the whole buffer whatever the Position is.

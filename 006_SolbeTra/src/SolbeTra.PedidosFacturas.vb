@@ -458,19 +458,19 @@ Partial Public Class SolbeTra
 
     Function insertPOSString(guid As String, xmlVenta As String) As String
         Dim objPOS As New POS()
-        Return objPOS.insertarPOSString("ventas-" & getaccount.Trim.ToLower, getaccount.Trim.Replace("&", "0-0") & "-" & guid.ToString.Trim.ToLower & "33.xml", xmlVenta)
+        Return objPOS.insertarPOSString("ventas-" & getaccount.Trim.ToLower, getaccount.Trim.Replace("&", "0-0") & "-" & guid.Trim.ToLower & "33.xml", xmlVenta)
     End Function
     Function getPOSString(guid As String) As String
         If AccessGranted = False Then
             Return "No se ha activado la session de GalviRen por favor use antes GalviRen.StartGalviRen"
         End If
         Dim objPOS As New POS()
-        Return objPOS.obtienePOSString("ventas-" & getaccount.Trim.ToLower, getaccount.ToLower.Trim.Replace("&", "0-0") & "-" & guid.ToString.Trim.ToLower & "33.xml")
+        Return objPOS.obtienePOSString("ventas-" & getaccount.Trim.ToLower, getaccount.ToLower.Trim.Replace("&", "0-0") & "-" & guid.Trim.ToLower & "33.xml")
     End Function
 
     Function getGlobalPOSString(account As String, guid As String) As String
         Dim objPOS As New POS()
-        Return objPOS.obtienePOSString("ventas-" & account.Trim.ToLower, account.ToLower.Trim.Replace("&", "0-0") & "-" & guid.ToString.Trim.ToLower & "33.xml")
+        Return objPOS.obtienePOSString("ventas-" & account.Trim.ToLower, account.ToLower.Trim.Replace("&", "0-0") & "-" & guid.Trim.ToLower & "33.xml")
     End Function
 
 

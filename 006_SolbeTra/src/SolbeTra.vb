@@ -514,7 +514,7 @@ Imports System.Runtime.InteropServices
         Dim cp As GalviRenToolsV20
         cp = New GalviRenToolsV20
         Dim s As String = "'" & Formato & "' '" & Uid & "' '" & Estacion & "' '" & AppPath & "' '" & "' '" + cp.SQLNetConnection(ConnectionString) + "'"
-        s = s.Replace("'", Chr(34))
+        s = s.Replace("'", ControlChars.Quote)
 
 
         Dim RunWith As ProcessStartInfo = New ProcessStartInfo
@@ -632,10 +632,10 @@ Imports System.Runtime.InteropServices
         End If
 
 
-        Dim airlineCodes As String = "'" & vbscript & "' '" & Referencias & "' '" & parameter + "'"
+        Dim argumentos As String = "'" & vbscript & "' '" & Referencias & "' '" & parameter + "'"
 
-        airlineCodes = airlineCodes.Replace("'", Chr(34))
-        Console.WriteLine(airlineCodes)
+        argumentos = argumentos.Replace("'", ControlChars.Quote)
+        Console.WriteLine(argumentos)
 
         Dim proc As New Process()
         With proc.StartInfo
@@ -646,7 +646,7 @@ Imports System.Runtime.InteropServices
             .WindowStyle = ProcessWindowStyle.Hidden
             .UseShellExecute = False
             .CreateNoWindow = False
-            .Arguments = airlineCodes
+            .Arguments = argumentos
             .CreateNoWindow = True
         End With
         proc.Start()
@@ -671,10 +671,10 @@ Imports System.Runtime.InteropServices
         End If
 
 
-        Dim airlineCodes As String = "'" & vbscript & "' '" & Referencias & "' '" & parameter + "' '" + ConnectionString + "' '" + AppPath + "'"
+        Dim argumentos As String = "'" & vbscript & "' '" & Referencias & "' '" & parameter + "' '" + ConnectionString + "' '" + AppPath + "'"
 
-        airlineCodes = airlineCodes.Replace("'", Chr(34))
-        Console.WriteLine(airlineCodes)
+        argumentos = argumentos.Replace("'", ControlChars.Quote)
+        Console.WriteLine(argumentos)
 
         Dim proc As New Process()
         With proc.StartInfo
@@ -685,7 +685,7 @@ Imports System.Runtime.InteropServices
             .WindowStyle = ProcessWindowStyle.Hidden
             .UseShellExecute = False
             .CreateNoWindow = False
-            .Arguments = airlineCodes
+            .Arguments = argumentos
             .CreateNoWindow = True
         End With
         proc.Start()

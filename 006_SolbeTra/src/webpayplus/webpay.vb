@@ -204,26 +204,26 @@ Namespace webpayplus
                     myAes.BlockSize = 128
                     myAes.FeedbackSize = 128
                     Dim sPass As Byte() = New Byte() {}
-                    Dim sIV As Byte() = New Byte() {}
+                    Dim cipherBytes As Byte() = New Byte() {}
                     Dim sDecrip As String = ""
                     Dim sKey As String = strKey
                     sPass = StringToByteArray(sKey)
-                    Dim bytesIV As Byte() = Convert.FromBase64String(strToDecrypt)
+                    Dim payload As Byte() = Convert.FromBase64String(strToDecrypt)
                     Dim IV_tmp As Byte() = New Byte(15) {} 'los primeros 16 bytes son el IV
                     ' The first 16 bytes of the decoded input are the IV. Input shorter than 16
                     ' bytes throws here, and decrypt then returns "".
-                    Array.Copy(bytesIV, 0, IV_tmp, 0, 16)
+                    Array.Copy(payload, 0, IV_tmp, 0, 16)
                     myAes.IV = IV_tmp
 
-                    bytesIV = Convert.FromBase64String(strToDecrypt)
-                    sIV = New Byte(bytesIV.Length - 16 - 1) {}
+                    payload = Convert.FromBase64String(strToDecrypt)
+                    cipherBytes = New Byte(payload.Length - 16 - 1) {}
                     ' The bytes after the IV are the ciphertext, so a 48-byte input leaves 32
                     ' bytes.
-                    Array.Copy(bytesIV, 16, sIV, 0, bytesIV.Length - 16)
+                    Array.Copy(payload, 16, cipherBytes, 0, payload.Length - 16)
 
 
                     myAes.Key = sPass
-                    sDecrip = DecryptStringFromBytes_Aes128(sIV, myAes.Key, myAes.IV)
+                    sDecrip = DecryptStringFromBytes_Aes128(cipherBytes, myAes.Key, myAes.IV)
 
                     Return sDecrip
                 End Using
