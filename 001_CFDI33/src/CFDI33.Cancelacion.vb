@@ -59,9 +59,9 @@ Partial Public Class CFDI33
         Dim myapp As Object = Nothing, him As Object = Nothing
 
         Try
-            Dim Instancia = Results.CompiledAssembly
+            Dim ensamblado = Results.CompiledAssembly
             'obteniendo la clase del ensamblado compilado
-            myapp = Instancia.CreateInstance("ZaldaTra")
+            myapp = ensamblado.CreateInstance("ZaldaTra")
 
             '---------------
             '> Passar la instancia de la clase:
@@ -141,12 +141,6 @@ Partial Public Class CFDI33
         Dim _cer As New Xml.XmlDocument
 
         Dim _rsa As System.Security.Cryptography.RSACryptoServiceProvider
-        Dim archivoAcceso2 As String = ""
-        Dim archivoAcceso4 As String = ""
-        Dim archivoAcceso6 As String = ""
-        archivoAcceso2 = LlavePrivada
-        archivoAcceso4 = ClaveLlavePrivada
-        archivoAcceso6 = Certificado
         '--------------
 
         folios.UUID = folio
@@ -155,9 +149,9 @@ Partial Public Class CFDI33
         Cancelaobj.Folios = New satCancelaFactura.CancelacionFolios() {folios}
         saveCancelObject(DirectorioDeTrabajo & folio & "cancel.xml", Cancelaobj)
         _doc.Load(DirectorioDeTrabajo & folio & "cancel.xml")
-        _rsa = open_RsaDerPemFile(archivoAcceso2, archivoAcceso4)
+        _rsa = open_RsaDerPemFile(LlavePrivada, ClaveLlavePrivada)
         'Firma el documento
-        SignXml2(_doc, _rsa, archivoAcceso6)
+        SignXml2(_doc, _rsa, Certificado)
         ' Guarda el documento en formato UTF-8 sin los bytes de codificación 
         SaveAsUTF8(DirectorioDeTrabajo & folio & "cancel.xml", _doc.InnerXml)
         Cancelaobj = restoreCancelObject(DirectorioDeTrabajo & folio & "cancel.xml")

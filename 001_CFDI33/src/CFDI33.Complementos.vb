@@ -232,8 +232,7 @@ Partial Public Class CFDI33
 
     Public Function generaGUID() As String
         ' Returns a new random GUID in its hyphenated 36-character form on every call.
-        Dim result As String = Guid.NewGuid().ToString()
-        Return result
+        Return Guid.NewGuid().ToString()
     End Function
 
     ''' <summary>
@@ -242,89 +241,65 @@ Partial Public Class CFDI33
     ''' </summary>
     Public Function insertaPOSString(ByVal container As String, ByVal file As String, ByVal Data As String)
         Dim serv As New net.solberix.poscloud.pos
-        Dim mensaje As String
-        mensaje = serv.insertarPOSString(container, file, Data)
-        Return mensaje
+        Return serv.insertarPOSString(container, file, Data)
     End Function
 
     Public Function obtienePOSString(ByVal container As String, ByVal file As String)
-        Dim strData As String
         Dim serv As New net.solberix.poscloud.pos
-        strData = serv.obtienePOSString(container, file)
-        obtienePOSString = strData
+        Return serv.obtienePOSString(container, file)
     End Function
 
     Public Function insertaString(ByVal container As String, ByVal file As String, ByVal Data As String)
         Dim serv As New net.solberix.poscloud.pos
-        Dim mensaje As String
-        mensaje = serv.insertarString(container, file, Data)
-        Return mensaje
+        Return serv.insertarString(container, file, Data)
     End Function
 
     Public Function obtieneString(ByVal container As String, ByVal file As String)
-        Dim strData As String
         Dim serv As New net.solberix.poscloud.pos
-        strData = serv.obtieneString(container, file)
-        obtieneString = strData
+        Return serv.obtieneString(container, file)
     End Function
 
     ''' <summary>
     ''' Sends the RFC, user and password to the service and returns its reply as is.
     ''' </summary>
     Public Function validaUsuario(ByVal rfc As String, ByVal Usuario As String, ByVal Password As String)
-        Dim strData As String
         Dim serv As New net.solberix.poscloud.pos
-        strData = serv.consultaUsuario(rfc, Usuario, Password)
-        validaUsuario = strData
+        Return serv.consultaUsuario(rfc, Usuario, Password)
     End Function
 
     Public Function insertaMensajes(ByVal rfc As String, ByVal emisor As String, ByVal receptor As String, ByVal xmlMensaje As String) As String
-        Dim strData As String
         Dim serv As New net.solberix.poscloud.pos
-        strData = serv.insertaMensajes(rfc, emisor, receptor, xmlMensaje)
-        Return strData
+        Return serv.insertaMensajes(rfc, emisor, receptor, xmlMensaje)
     End Function
 
     Public Function obtieneMensajes(ByVal rfc As String, ByVal receptor As String) As String
-        Dim strData As String
         Dim serv As New net.solberix.poscloud.pos
-        strData = serv.obtieneMensajes(rfc, receptor)
-        Return strData
+        Return serv.obtieneMensajes(rfc, receptor)
     End Function
 
     Public Function obtieneMensaje(ByVal rfc As String, ByVal guidMensaje As String) As String
-        Dim strData As String
         Dim serv As New net.solberix.poscloud.pos
-        strData = serv.obtieneMensaje(rfc, guidMensaje)
-        Return strData
+        Return serv.obtieneMensaje(rfc, guidMensaje)
     End Function
 
     Public Function entendidoMensaje(ByVal rfc As String, ByVal guidMensaje As String) As String
-        Dim strData As String
         Dim serv As New net.solberix.poscloud.pos
-        strData = serv.entendidoMensaje(rfc, guidMensaje)
-        Return strData
+        Return serv.entendidoMensaje(rfc, guidMensaje)
     End Function
 
     Public Function insertaDispositivo(ByVal rfc As String, ByVal Concentrador As String, ByVal Nombre As String, ByVal Tipo As String, ByVal almacen As String, ByVal Descuento As String, ByVal SQlString As String) As String
-        Dim strData As String
         Dim serv As New net.solberix.poscloud.pos
-        strData = serv.insertaDispositivos(rfc, Concentrador, Nombre, Tipo, almacen, Descuento, SQlString)
-        Return strData
+        Return serv.insertaDispositivos(rfc, Concentrador, Nombre, Tipo, almacen, Descuento, SQlString)
     End Function
 
     Public Function obtieneVentas(ByVal rfc As String, ByVal filtro As String, ByVal limit As Integer) As String
-        Dim strData As String
         Dim serv As New net.solberix.poscloud.pos
-        strData = serv.obtieneVentas(rfc, filtro, limit)
-        Return strData
+        Return serv.obtieneVentas(rfc, filtro, limit)
     End Function
 
     Public Function obtenerDispositivo(ByVal rfc As String, ByVal guidDispositivo As String) As String
-        Dim strData As String
         Dim serv As New net.solberix.poscloud.pos
-        strData = serv.obtenerDispositivo(rfc, guidDispositivo)
-        Return strData
+        Return serv.obtenerDispositivo(rfc, guidDispositivo)
     End Function
 
     ''' <summary>
@@ -430,15 +405,15 @@ Partial Public Class CFDI33
             ' held in Enajenantes stay there and come back on the next co-ownership call.
             notariospublicos.DatosEnajenante.CoproSocConyugalE = NotariosPublicosDatosEnajenanteCoproSocConyugalE.No
             notariospublicos.DatosEnajenante.Item = New NotariosPublicosDatosEnajenanteDatosUnEnajenante
-            Dim DatosEnajenantesCopSCDatosEnajenanteCopSC As New NotariosPublicosDatosEnajenanteDatosUnEnajenante
+            Dim unEnajenante As New NotariosPublicosDatosEnajenanteDatosUnEnajenante
 
-            DatosEnajenantesCopSCDatosEnajenanteCopSC.Nombre = nombre
-            If Not String.IsNullOrEmpty(apaterno) Then DatosEnajenantesCopSCDatosEnajenanteCopSC.ApellidoPaterno = apaterno
-            If Not String.IsNullOrEmpty(amaterno) Then DatosEnajenantesCopSCDatosEnajenanteCopSC.ApellidoMaterno = amaterno
-            DatosEnajenantesCopSCDatosEnajenanteCopSC.RFC = rfc
-            If Not String.IsNullOrEmpty(curp) Then DatosEnajenantesCopSCDatosEnajenanteCopSC.CURP = curp
+            unEnajenante.Nombre = nombre
+            If Not String.IsNullOrEmpty(apaterno) Then unEnajenante.ApellidoPaterno = apaterno
+            If Not String.IsNullOrEmpty(amaterno) Then unEnajenante.ApellidoMaterno = amaterno
+            unEnajenante.RFC = rfc
+            If Not String.IsNullOrEmpty(curp) Then unEnajenante.CURP = curp
 
-            notariospublicos.DatosEnajenante.Item = DatosEnajenantesCopSCDatosEnajenanteCopSC
+            notariospublicos.DatosEnajenante.Item = unEnajenante
         End If
     End Sub
 
@@ -478,15 +453,15 @@ Partial Public Class CFDI33
         Else
             notariospublicos.DatosAdquiriente.CoproSocConyugalE = NotariosPublicosDatosAdquirienteCoproSocConyugalE.No
             notariospublicos.DatosAdquiriente.Item = New NotariosPublicosDatosAdquirienteDatosUnAdquiriente
-            Dim DatosAdquirientesCopSCDatosAdquirienteCopSC As New NotariosPublicosDatosAdquirienteDatosUnAdquiriente
+            Dim unAdquiriente As New NotariosPublicosDatosAdquirienteDatosUnAdquiriente
 
-            DatosAdquirientesCopSCDatosAdquirienteCopSC.Nombre = nombre
-            If Not String.IsNullOrEmpty(apaterno) Then DatosAdquirientesCopSCDatosAdquirienteCopSC.ApellidoPaterno = apaterno
-            If Not String.IsNullOrEmpty(amaterno) Then DatosAdquirientesCopSCDatosAdquirienteCopSC.ApellidoMaterno = amaterno
-            DatosAdquirientesCopSCDatosAdquirienteCopSC.RFC = rfc
-            If Not String.IsNullOrEmpty(curp) Then DatosAdquirientesCopSCDatosAdquirienteCopSC.CURP = curp
+            unAdquiriente.Nombre = nombre
+            If Not String.IsNullOrEmpty(apaterno) Then unAdquiriente.ApellidoPaterno = apaterno
+            If Not String.IsNullOrEmpty(amaterno) Then unAdquiriente.ApellidoMaterno = amaterno
+            unAdquiriente.RFC = rfc
+            If Not String.IsNullOrEmpty(curp) Then unAdquiriente.CURP = curp
 
-            notariospublicos.DatosAdquiriente.Item = DatosAdquirientesCopSCDatosAdquirienteCopSC
+            notariospublicos.DatosAdquiriente.Item = unAdquiriente
         End If
     End Sub
 
@@ -580,9 +555,7 @@ Partial Public Class CFDI33
     ''' </summary>
     Public Function ColoniasDeCodigoPOSTAL(ByVal codigopostal As String) As String
         Dim serv As New net.solberix.poscloud.pos
-        Dim strData As String
-        strData = serv.ColoniasDeCodigoPOSTAL(codigopostal)
-        ColoniasDeCodigoPOSTAL = strData
+        Return serv.ColoniasDeCodigoPOSTAL(codigopostal)
     End Function
 
     ''' <summary>
@@ -590,9 +563,7 @@ Partial Public Class CFDI33
     ''' </summary>
     Public Function latitudLongitud(ByVal codigopostal As String, ByVal SubLocality As String) As String
         Dim serv As New net.solberix.poscloud.pos
-        Dim strData As String
-        strData = serv.latitudLongitud(codigopostal, SubLocality)
-        latitudLongitud = strData
+        Return serv.latitudLongitud(codigopostal, SubLocality)
     End Function
     ''' <summary>
     ''' Envia un mensaje por la red
@@ -656,9 +627,7 @@ Partial Public Class CFDI33
     ''' </summary>
     Public Function uuidSerieFolio(rfc As String, Serie As String, Folio As String) As String
         Dim pos As New net.solberix.poscloud.pos
-        Dim strData As String
-        strData = pos.uuidSerieFolio(rfc, Serie, Folio)
-        uuidSerieFolio = strData
+        Return pos.uuidSerieFolio(rfc, Serie, Folio)
     End Function
 
 End Class

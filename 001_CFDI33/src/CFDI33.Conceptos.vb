@@ -142,7 +142,7 @@ Partial Public Class CFDI33
 
         TasaP = Convert.ToDecimal(tasa)
 
-        DescuentoP = Convert.ToDecimal(descuento)
+        DescuentoP = descuento
 
         If nomina Is Nothing Then
             ' Outside payroll, descuento is a percentage of price times quantity. For example, 10

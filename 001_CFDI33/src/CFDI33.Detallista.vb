@@ -107,7 +107,7 @@ Partial Public Class CFDI33
     <WebMethod()>
     Public Sub creaAcreditacionIEPS10(ByRef Concepto As ComprobanteConcepto, TAR As Integer)
         Dim lenXML As Integer = 0
-        Dim xmlComplementoPago As String = ""
+        Dim xmlAcreditamiento As String = ""
         Dim XmlDoc As New XmlDocument()
         Dim writer As New StringWriter()
         Dim ns As New XmlSerializerNamespaces()
@@ -295,9 +295,9 @@ Partial Public Class CFDI33
         ' "aieps:" prefix, which salvaComprobante declares on the root. The search text must
         ' match the serializer's output exactly. If quoting or spacing differs, the declaration
         ' stays in.
-        xmlComplementoPago = writer.ToString().Replace("xmlns:aieps=""http://www.sat.gob.mx/acreditamiento""", "")
+        xmlAcreditamiento = writer.ToString().Replace("xmlns:aieps=""http://www.sat.gob.mx/acreditamiento""", "")
 
-        Dim sr As StringReader = New StringReader(xmlComplementoPago)
+        Dim sr As StringReader = New StringReader(xmlAcreditamiento)
         Dim reader As XmlTextReader = New XmlTextReader(sr)
         ' Namespace processing is off so the loader accepts the now undeclared prefix. With it on,
         ' Load throws. The loaded element treats the prefixed name as a plain name and has no

@@ -437,8 +437,8 @@ Partial Public Class CFDI33
         Dim xslt As New XslCompiledTransform()
         ' The chain file sits next to the XML. For example, DirectorioDeTrabajo "C:\w\", Rfc
         ' "ABC", Serie "A" and Folio "15" give "C:\w\CFDI-ABC-A-15.txt".
-        Dim _StringCadenaOriginal As String = String.Format("{0}{1}-{2}-{3}.txt", DirectorioDeTrabajo, "CFDI-" & Comprobante.Emisor.Rfc, Comprobante.Serie, Comprobante.Folio)
-        ArchivoCadenaOriginal = _StringCadenaOriginal
+        Dim rutaCadenaOriginal As String = String.Format("{0}{1}-{2}-{3}.txt", DirectorioDeTrabajo, "CFDI-" & Comprobante.Emisor.Rfc, Comprobante.Serie, Comprobante.Folio)
+        ArchivoCadenaOriginal = rutaCadenaOriginal
         ' When no XML path is set, the in-memory comprobante is saved first so the stylesheet
         ' reads current data. This uses the same name as the path built after stamping,
         ' differing only in extension case, which Windows treats as the same file.
@@ -518,7 +518,7 @@ Partial Public Class CFDI33
         ' With no resolver, external DTDs and entities referenced by the XML are not fetched.
         readerConfig.XmlResolver = Nothing
         Dim xmlReader As XmlReader = XmlReader.Create(xmlMain, readerConfig)
-        Dim writer As New XmlTextWriter(_StringCadenaOriginal, System.Text.Encoding.UTF8)
+        Dim writer As New XmlTextWriter(rutaCadenaOriginal, System.Text.Encoding.UTF8)
         If Comprobante.Version = "3.3" Then
             xslt.Load(xsltDirectory & "cadenaoriginal_3_3.xslt")
         End If
@@ -527,7 +527,7 @@ Partial Public Class CFDI33
         writer.Close()
         ' The XmlTextWriter escapes the text the stylesheet emits ("&amp;", "&lt;", "&gt;").
         ' They are turned back here so the chain holds the literal characters.
-        StringCadenaOriginal = (IO.File.ReadAllText(_StringCadenaOriginal, Encoding.UTF8)).Replace("&lt;", "<").Replace("&gt;", ">").Replace("&amp;", "&")
+        StringCadenaOriginal = (IO.File.ReadAllText(rutaCadenaOriginal, Encoding.UTF8)).Replace("&lt;", "<").Replace("&gt;", ">").Replace("&amp;", "&")
         Return StringCadenaOriginal
     End Function
 

@@ -113,10 +113,9 @@ Partial Public Class CFDI33
         Dim vDocXML As XmlDocument = New XmlDocument
         vDocXML.Load(xmlcfdi)
         Dim serv As New Global.CFDI33.ConsultaSAT.ConsultaCFDIService
-        Dim uuid As String = ""
+        Dim expresionImpresa As String = ""
         Dim rfcE As String = ""
         Dim rfcR As String = ""
-        Dim uuidfecha As String = ""
 
         Dim Tot As Decimal = 0
 
@@ -124,11 +123,10 @@ Partial Public Class CFDI33
         rfcE = Comprobante.Emisor.Rfc
         rfcR = Comprobante.Receptor.Rfc
         Tot = Comprobante.Total
-        uuidfecha = Me.UUID
 
-        uuid = "?re=" & rfcE & "&rr=" & rfcR & "&tt=" & Tot & "&id=" & uuidfecha
+        expresionImpresa = "?re=" & rfcE & "&rr=" & rfcR & "&tt=" & Tot & "&id=" & Me.UUID
 
-        Return serv.Consulta(uuid).CodigoEstatus + " " + serv.Consulta(uuid).Estado
+        Return serv.Consulta(expresionImpresa).CodigoEstatus + " " + serv.Consulta(expresionImpresa).Estado
     End Function
     Public Function validaXML(xmlcfdi As String) As String
         Dim resultado As String = restauraComprobante(xmlcfdi)

@@ -471,13 +471,13 @@ Partial Public Class CFDI33
     Public Sub ConceptoParte(ByVal Concepto As ComprobanteConcepto, ByVal ClaveProdServ As String, ByVal NoIdentificacion As String, ByVal Cantidad As Decimal,
          ByVal Unidad As String, ByVal Descripcion As String, ValorUnitarioSpec As Boolean, ByVal ValorUnitario As Decimal,
          ImporteSpec As Boolean, ByVal Importe As Decimal, ByVal InformacionAduanera As String)
-        Dim nConceptos As Integer = 0
+        Dim nPartes As Integer = 0
         Dim xmlDom As New Xml.XmlDocument
 
         If Concepto.Parte Is Nothing Then
-            nConceptos = 0
+            nPartes = 0
         Else
-            nConceptos = Concepto.Parte.Count
+            nPartes = Concepto.Parte.Count
         End If
         Dim Parte As New ComprobanteConceptoParte
         Parte.ClaveProdServ = ClaveProdServ
@@ -502,8 +502,8 @@ Partial Public Class CFDI33
             Parte.InformacionAduanera = ayInformacionAduanera
         End If
 
-        ReDim Preserve Concepto.Parte(nConceptos)
-        Concepto.Parte(nConceptos) = Parte
+        ReDim Preserve Concepto.Parte(nPartes)
+        Concepto.Parte(nPartes) = Parte
     End Sub
     ''' <summary>
     ''' Appends one customs entry to the concept itself, not to a part.

@@ -75,7 +75,7 @@ Public Class SQLiteBuilder
     End Function
 
     Private Function FormatoDecimal(ByVal uValue As Double) As String
-        Dim lcValor, lcSep, lcRet As String
+        Dim lcValor, lcResultado, lcCaracter As String
         Dim Lenght As Long
         Dim i As Long
         Dim DecimalSeparator As String
@@ -85,19 +85,19 @@ Public Class SQLiteBuilder
 
         DecimalSeparator = SeparadorDecimal()
 
-        lcRet = ""
-        lcSep = ""
+        lcCaracter = ""
+        lcResultado = ""
 
         For i = 1 To Lenght
-            lcRet = Mid(lcValor, i, 1)
-            If lcRet = DecimalSeparator Then
-                lcSep = lcSep & "."
+            lcCaracter = Mid(lcValor, i, 1)
+            If lcCaracter = DecimalSeparator Then
+                lcResultado = lcResultado & "."
             Else
-                lcSep = lcSep & lcRet
+                lcResultado = lcResultado & lcCaracter
             End If
         Next i
 
-        Return lcSep
+        Return lcResultado
     End Function
 
     Private Function SeparadorDecimal() As String

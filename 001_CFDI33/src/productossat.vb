@@ -15,22 +15,20 @@ Public Class productossat
         clientWeb.Headers.Add("Accept: application/json")
         clientWeb.Headers.Add("api-key: YOUR_SEARCH_API_KEY")
 
-        Dim rs As String = clientWeb.DownloadString(My.MySettings.Default.CFDI33_productossat_index & "/docs?" & "api-version=2016-09-01" & "&search=" & ToSearch)
-
-        Return rs
+        Return clientWeb.DownloadString(My.MySettings.Default.CFDI33_productossat_index & "/docs?" & "api-version=2016-09-01" & "&search=" & ToSearch)
 
     End Function
 
     Public Function SearchProductAsDataTable(ToSearch As String) As DataTable
-        Dim stringxml As String
+        Dim stringJson As String
         Dim clientWeb As New System.Net.WebClient
 
         clientWeb.Headers.Add("Accept: application/json")
         clientWeb.Headers.Add("api-key: YOUR_SEARCH_API_KEY")
 
-        stringxml = clientWeb.DownloadString(My.MySettings.Default.CFDI33_productossat_index & "/docs?" & "api-version=2016-09-01" & "&search=" & ToSearch)
+        stringJson = clientWeb.DownloadString(My.MySettings.Default.CFDI33_productossat_index & "/docs?" & "api-version=2016-09-01" & "&search=" & ToSearch)
 
-        Dim reader As JsonTextReader = New JsonTextReader(New System.IO.StringReader(stringxml))
+        Dim reader As JsonTextReader = New JsonTextReader(New System.IO.StringReader(stringJson))
 
         Dim Table As DataTable = New DataTable
 
