@@ -27,14 +27,14 @@ namespace netscript
             }
             else
             {
-                string XMLCloudDLL = "";
+                string Referencias = "";
                 // Each optional argument is positional, in SolbeTra.netscript2's order: references,
                 // parameters, connection string and folder.
                 if (comando_linea.Count() > 2)
-                    XMLCloudDLL = comando_linea[2];
+                    Referencias = comando_linea[2];
                 else
                 {
-                    XMLCloudDLL = "SolbeTra.dll";
+                    Referencias = "SolbeTra.dll";
                 }
 
                 string Parametros = "";
@@ -57,7 +57,7 @@ namespace netscript
                                                "", // Declaracion
                                                "", // Objeto
                                                DateAndTime.Now,
-                                               XMLCloudDLL,
+                                               Referencias,
                                                "",
                                                "", //Seleccion
                                                ln_directorio,
