@@ -566,45 +566,45 @@ Partial Public Class FenriBexComm
     ''' </summary>
     Public Function computerInfo() As DataSet
 
-        Dim _cpu As New DataTable
+        Dim info As New DataTable
 
-        _cpu.Columns.Add("name")
-        _cpu.Columns.Add("info")
+        info.Columns.Add("name")
+        info.Columns.Add("info")
 
-        _cpu.Rows.Add("Memoria", My.Computer.Info.TotalPhysicalMemory)
-        _cpu.Rows.Add("MemoriaVirtual", My.Computer.Info.TotalVirtualMemory)
-        _cpu.Rows.Add("MemoriaDisponible", My.Computer.Info.AvailablePhysicalMemory)
-        _cpu.Rows.Add("MemoriaVirtualDisponible", My.Computer.Info.AvailableVirtualMemory)
-        _cpu.Rows.Add("Lenguaje", My.Computer.Info.InstalledUICulture.DisplayName)
-        _cpu.Rows.Add("SistemaOperativo", My.Computer.Info.OSFullName)
-        _cpu.Rows.Add("Plataforma", My.Computer.Info.OSPlatform)
-        _cpu.Rows.Add("OSVersion", My.Computer.Info.OSVersion)
-        _cpu.Rows.Add("Name", My.Computer.Name)
+        info.Rows.Add("Memoria", My.Computer.Info.TotalPhysicalMemory)
+        info.Rows.Add("MemoriaVirtual", My.Computer.Info.TotalVirtualMemory)
+        info.Rows.Add("MemoriaDisponible", My.Computer.Info.AvailablePhysicalMemory)
+        info.Rows.Add("MemoriaVirtualDisponible", My.Computer.Info.AvailableVirtualMemory)
+        info.Rows.Add("Lenguaje", My.Computer.Info.InstalledUICulture.DisplayName)
+        info.Rows.Add("SistemaOperativo", My.Computer.Info.OSFullName)
+        info.Rows.Add("Plataforma", My.Computer.Info.OSPlatform)
+        info.Rows.Add("OSVersion", My.Computer.Info.OSVersion)
+        info.Rows.Add("Name", My.Computer.Name)
 
         ' Display all the logical drives in the file system.
         For Each drive As System.IO.DriveInfo In My.Computer.FileSystem.Drives
             ' Drive rows are keyed by the drive name, which ends in a backslash, giving keys such
             ' as "Disco C:\ Label" and "Disco C:\ Tipo".
-            _cpu.Rows.Add("Disco " + drive.Name, drive.Name)
-            _cpu.Rows.Add("Disco " + drive.Name + " Label", drive.VolumeLabel)
-            _cpu.Rows.Add("Disco " + drive.Name + " Total de espacio", drive.TotalSize)
-            _cpu.Rows.Add("Disco " + drive.Name + " Total de espacio disponible", drive.TotalFreeSpace)
+            info.Rows.Add("Disco " + drive.Name, drive.Name)
+            info.Rows.Add("Disco " + drive.Name + " Label", drive.VolumeLabel)
+            info.Rows.Add("Disco " + drive.Name + " Total de espacio", drive.TotalSize)
+            info.Rows.Add("Disco " + drive.Name + " Total de espacio disponible", drive.TotalFreeSpace)
 
             ' Only six DriveType values are mapped, so a drive of type NoRootDirectory gets no
             ' "Tipo" row.
-            If drive.DriveType = IO.DriveType.Fixed Then _cpu.Rows.Add("Disco " + drive.Name + " Tipo", "Fijo")
-            If drive.DriveType = IO.DriveType.CDRom Then _cpu.Rows.Add("Disco " + drive.Name + " Tipo", "CD ROM")
-            If drive.DriveType = IO.DriveType.Network Then _cpu.Rows.Add("Disco " + drive.Name + " Tipo", "Red")
-            If drive.DriveType = IO.DriveType.Removable Then _cpu.Rows.Add("Disco " + drive.Name + " Tipo", "Removible")
-            If drive.DriveType = IO.DriveType.Ram Then _cpu.Rows.Add("Disco " + drive.Name + " Tipo", "Ram")
+            If drive.DriveType = IO.DriveType.Fixed Then info.Rows.Add("Disco " + drive.Name + " Tipo", "Fijo")
+            If drive.DriveType = IO.DriveType.CDRom Then info.Rows.Add("Disco " + drive.Name + " Tipo", "CD ROM")
+            If drive.DriveType = IO.DriveType.Network Then info.Rows.Add("Disco " + drive.Name + " Tipo", "Red")
+            If drive.DriveType = IO.DriveType.Removable Then info.Rows.Add("Disco " + drive.Name + " Tipo", "Removible")
+            If drive.DriveType = IO.DriveType.Ram Then info.Rows.Add("Disco " + drive.Name + " Tipo", "Ram")
 
-            If drive.DriveType = IO.DriveType.Unknown Then _cpu.Rows.Add("Disco " + drive.Name + " Tipo", "Desconocido")
+            If drive.DriveType = IO.DriveType.Unknown Then info.Rows.Add("Disco " + drive.Name + " Tipo", "Desconocido")
 
         Next
 
         Dim ds As New DataSet
 
-        ds.Tables.Add(_cpu)
+        ds.Tables.Add(info)
 
         Return ds
     End Function
