@@ -6,10 +6,10 @@ Imports System.Drawing
 <Microsoft.VisualBasic.ComClass("bbc08546-4cae-41a6-a3e7-687ac7fd1cad", "0080cba3-86c0-4fbe-b347-71a666dddc0b", "0b43e2c4-ce8b-42ae-8c97-dbeddd59a420")>
 Public Class MyCODIInterop
 
-    ' 2. Definir el InterfaceID (GUID) que no cambiará.
+    ' Definir el InterfaceID (GUID) que no cambiará.
     Public Const InterfaceId As String = "0080cba3-86c0-4fbe-b347-71a666dddc0b"
 
-    ' 3. Definir el EventsID (GUID) que se podrá usar para el manejo de sucesos.
+    ' Definir el EventsID (GUID) que se podrá usar para el manejo de sucesos.
     Public Const EventsId As String = "0b43e2c4-ce8b-42ae-8c97-dbeddd59a420"
 
     ' These methods and properties will be exposed to COM.
@@ -45,9 +45,7 @@ Public Class MyCODIInterop
 
             Dim pWS As New MyCODI.MyCODI
 
-            Dim sResult As String = pWS.createMessage(cuentaBeneficiarioDos, u_id, numeroDeReferenciaUno, CDec(monto), myJson, "YOUR_SERVICE_KEY")
-
-            Return sResult
+            Return pWS.createMessage(cuentaBeneficiarioDos, u_id, numeroDeReferenciaUno, CDec(monto), myJson, "YOUR_SERVICE_KEY")
 
         Catch ex As Exception
 
@@ -85,10 +83,7 @@ Public Class MyCODIInterop
 
             Dim pWS As New MyCODI.MyCODI
 
-            Dim sResult As String = pWS.createQRMessage(numeroCelular, sGuid, numeroDeReferenciaUno & numeroDeReferenciaDos & numeroDeReferenciaTres, myJson, "YOUR_SERVICE_KEY")
-
-
-            Return sResult
+            Return pWS.createQRMessage(numeroCelular, sGuid, numeroDeReferenciaUno & numeroDeReferenciaDos & numeroDeReferenciaTres, myJson, "YOUR_SERVICE_KEY")
 
         Catch ex As Exception
             Return "Error: " & ex.ToString
@@ -121,9 +116,7 @@ Public Class MyCODIInterop
 
             sjSon = myJson
 
-            Dim sResult As String = pWS.createQRMessage22(cuentaBeneficiarioDos, u_id, numeroDeReferencia, myJson, "YOUR_SERVICE_KEY")
-
-            Return sResult
+            Return pWS.createQRMessage22(cuentaBeneficiarioDos, u_id, numeroDeReferencia, myJson, "YOUR_SERVICE_KEY")
 
         Catch ex As Exception
 
