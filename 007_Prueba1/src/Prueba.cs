@@ -35,9 +35,7 @@ namespace Prueba1 {
                 // The signature covers these exact UTF-8 bytes; changing any character, separator
                 // or decimal format in the chain produces a different seal.
                 byte[] selloBytesCFDi33 = rsaLlave.SignData(Encoding.UTF8.GetBytes("||3.3|CSD|1|2020-06-08T14:25:15|01|00001000000503079119|Contado|172.5|MXN|172.50|I|PUE|55247|AAA010101AAA|JUAN PEREZ LOPEZ|601|PELJ800101AB1|JUAN PEREZ LOPEZ|D10|51142002|7501318673205|1|H87|CAJA|ASPIRINA PROTECT 100MG 84 TABLETAS|172.5|172.500000|172.500000|002|Tasa|0.000000|0.000000|1.0|MARIA|PELJ800101HDFRPN01|Secundaria|123456789|PELJ800101AB1|002|Tasa|0.000000|0|0.00||"), sha);
-                string sello = Convert.ToBase64String(selloBytesCFDi33);
-
-                return sello;
+                return Convert.ToBase64String(selloBytesCFDi33);
             } catch (Exception ex) {
                 // Rethrowing with "throw ex" resets the stack trace to this line.
                 throw ex;
