@@ -18,7 +18,6 @@ Public Class frmConsultaMovimientos
     End Sub
 
     Private Sub ConsultaMovimientos_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Dim saldo As String = ""
 
         'Buscamos primero si existe algun numero de serie guardado en el pc
         BuscaIDPOS()
@@ -34,8 +33,7 @@ Public Class frmConsultaMovimientos
             ' The timeout is 5000 ms. On failure the balance box stays empty and the form stays
             ' open.
             t.Timeout = 5000
-            saldo = t.ConsultaSaldo(IDPOS, Pin)
-            txtSaldo.Text = FormatCurrency(saldo)
+            txtSaldo.Text = FormatCurrency(t.ConsultaSaldo(IDPOS, Pin))
 
         Catch ex As Exception
             MyMessage("No es posible acceder al servicio, intente mas tarde o vefique su conexion a internet.", TipoMensaje.Error, "Error en conexión")

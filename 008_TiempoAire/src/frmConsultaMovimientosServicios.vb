@@ -26,7 +26,6 @@ Public Class frmConsultaMovimientosServicios
     End Sub
 
     Private Sub ConsultaMovimientos_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim saldo As String = ""
         BuscaIDPOS()
         If IDPOS = "" Then
             ParentObject.Respuesta = "No puede hacer uso de esta funcionalidad, su punto de venta debe estar registrado"
@@ -36,8 +35,7 @@ Public Class frmConsultaMovimientosServicios
 
         Try
             PagosWS.Timeout = 5000
-            saldo = PagosWS.SaldosServicios(IDPOS, Pin)
-            txtSaldo.Text = FormatCurrency(saldo)
+            txtSaldo.Text = FormatCurrency(PagosWS.SaldosServicios(IDPOS, Pin))
         Catch ex As Exception
             Funciones.MyMessage("No es posible acceder al servicio, intente mas tarde o vefique su conexion a internet.", Funciones.TipoMensaje.Error, "Error en conexión")
         End Try

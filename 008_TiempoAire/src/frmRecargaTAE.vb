@@ -41,14 +41,11 @@ Public Class frmRecargaTAE
 
     End Sub
     Private Sub frmRecargaTAE_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
-        Dim Servicio As Tae.TiempoAire
-
         Try
-            Dim S As New Tae.TiempoAire
+            Dim Servicio As New Tae.TiempoAire
             ' This 5-second timeout covers only the message page. Any failure here is ignored, so
             ' the sale can go on without it.
-            S.Timeout = 5000
-            Servicio = S
+            Servicio.Timeout = 5000
             wbMensajes.ScriptErrorsSuppressed = True
             wbMensajes.Navigate(Servicio.URLdeServicio())
         Catch ex As Exception
