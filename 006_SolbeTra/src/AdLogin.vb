@@ -62,9 +62,9 @@ Public Class AdLogin
         Dim memberGroups As Task(Of IEnumerable(Of String)) = activeDirectoryClient.Me.GetMemberGroupsAsync(False)
         memberGroups.Wait()
         Dim lista As String = ""
-        For Each tokensd As String In memberGroups.Result
-            Dim group = GroupDetails(tokensd)
-            lista &= tokensd & "," + group.DisplayName + ";"
+        For Each idGrupo As String In memberGroups.Result
+            Dim group = GroupDetails(idGrupo)
+            lista &= idGrupo & "," + group.DisplayName + ";"
         Next
         Return lista
     End Function

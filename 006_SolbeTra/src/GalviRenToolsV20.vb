@@ -37,7 +37,7 @@ Public Class GalviRenToolsV20
         Dim AssemblyArray() As String
         Dim FileName As String
         Dim RuntimeDir As String
-        Dim waklyFile As String
+        Dim dllPath As String
 
         ReferencesArray = References.Split(";")
         AssemblyArray = args.Name.Split(",")
@@ -47,14 +47,14 @@ Public Class GalviRenToolsV20
             End If
         Next
         RuntimeDir = System.Runtime.InteropServices.RuntimeEnvironment.GetRuntimeDirectory
-        waklyFile = Path.Combine(AppPath, "SourceScript", AssemblyArray(0) & ".dll")
-        If IO.File.Exists(waklyFile) Then Return System.Reflection.Assembly.LoadFile(waklyFile)
-        waklyFile = Path.Combine(AppPath, "GalviRen", AssemblyArray(0) & ".dll")
-        If IO.File.Exists(waklyFile) Then Return System.Reflection.Assembly.LoadFile(waklyFile)
-        waklyFile = Path.Combine(AppPath, "plugins", AssemblyArray(0) & ".dll")
-        If IO.File.Exists(waklyFile) Then Return System.Reflection.Assembly.LoadFile(waklyFile)
-        waklyFile = Path.Combine(Path.GetDirectoryName(RuntimeDir), AssemblyArray(0) & ".dll")
-        If IO.File.Exists(waklyFile) Then Return System.Reflection.Assembly.LoadFile(waklyFile) Else Return Nothing
+        dllPath = Path.Combine(AppPath, "SourceScript", AssemblyArray(0) & ".dll")
+        If IO.File.Exists(dllPath) Then Return System.Reflection.Assembly.LoadFile(dllPath)
+        dllPath = Path.Combine(AppPath, "GalviRen", AssemblyArray(0) & ".dll")
+        If IO.File.Exists(dllPath) Then Return System.Reflection.Assembly.LoadFile(dllPath)
+        dllPath = Path.Combine(AppPath, "plugins", AssemblyArray(0) & ".dll")
+        If IO.File.Exists(dllPath) Then Return System.Reflection.Assembly.LoadFile(dllPath)
+        dllPath = Path.Combine(Path.GetDirectoryName(RuntimeDir), AssemblyArray(0) & ".dll")
+        If IO.File.Exists(dllPath) Then Return System.Reflection.Assembly.LoadFile(dllPath) Else Return Nothing
 
     End Function
 
@@ -682,7 +682,7 @@ Public Class GalviRenToolsV20
         Try
             Dim dllFile As FileInfo
             Dim assm As Assembly
-            Dim ssa As Type
+            Dim mainType As Type
 
             dllFile = New FileInfo(FileDll)
             If File.GetLastWriteTime(dllFile.FullName) < DateReference Then
@@ -692,8 +692,8 @@ Public Class GalviRenToolsV20
                 End If
             End If
             assm = System.Reflection.Assembly.Load(File.ReadAllBytes(FileDll))
-            ssa = assm.GetType("MainClass")
-            oExecInstance = Activator.CreateInstance(ssa)
+            mainType = assm.GetType("MainClass")
+            oExecInstance = Activator.CreateInstance(mainType)
             Return "Ok."
         Catch ex As Exception
             Return "Error: " & ex.ToString

@@ -129,9 +129,9 @@ Public Class GlobalFunctions
                     End If
                 End If
             End If
-        Catch generatedExceptionName As System.Security.SecurityException
+        Catch ex As System.Security.SecurityException
             'The user lacks appropriate permissions to read from the registry key.
-        Catch generatedExceptionName As UnauthorizedAccessException
+        Catch ex As UnauthorizedAccessException
             'The user lacks appropriate permissions to read from the registry key.
         End Try
 
@@ -177,9 +177,9 @@ Public Class GlobalFunctions
                     result = CType(Convert.ToInt32(value), BrowserEmulationVersion)
                 End If
             End If
-        Catch generatedExceptionName As System.Security.SecurityException
+        Catch ex As System.Security.SecurityException
             'The user lacks appropriate permissions to read from or write to the registry key.
-        Catch generatedExceptionName As UnauthorizedAccessException
+        Catch ex As UnauthorizedAccessException
             'The user lacks appropriate permissions to read from or write to the registry key.
         End Try
 
@@ -244,9 +244,9 @@ Public Class GlobalFunctions
 
                 result = True
             End If
-        Catch generatedExceptionName As System.Security.SecurityException
+        Catch ex As System.Security.SecurityException
             'The user lacks appropriate permissions to read from or write to the registry key.
-        Catch generatedExceptionName As UnauthorizedAccessException
+        Catch ex As UnauthorizedAccessException
             'The user lacks appropriate permissions to read from or write to the registry key.
         End Try
 

@@ -343,7 +343,7 @@ Public Class webmi
         Dim lTableCount As Long
         Dim stField As BFields
         Dim stTable As BTables
-        Dim stringVarible As Object
+        Dim tipoVariable As Object
         Dim strInsert As StringBuilder
         strInsert = New StringBuilder
         strInsert.Append("INSERT INTO ")
@@ -366,8 +366,8 @@ Public Class webmi
         For i = 1 To lFieldsCount
             stField = CType(FieldsCollection(i), BFields)
             With stField
-                stringVarible = VarType(.Value)
-                Select Case stringVarible
+                tipoVariable = VarType(.Value)
+                Select Case tipoVariable
                     Case VariantType.Empty, VariantType.Null
                         strInsert.Append("Null")
                     Case VariantType.Integer, VariantType.Long, VariantType.Byte
