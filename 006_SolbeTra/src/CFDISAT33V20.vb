@@ -206,8 +206,7 @@ Public Class CFDISAT33V20
     End Function
 
     Public Function pruebaPassword(sArchivoDeLlavePrivada As String, sPassword As String) As String
-        Dim sRet As String = fe.pruebaPassword(sArchivoDeLlavePrivada, sPassword)
-        Return sRet
+        Return fe.pruebaPassword(sArchivoDeLlavePrivada, sPassword)
     End Function
 
     ''' <summary>

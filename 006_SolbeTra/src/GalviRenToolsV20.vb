@@ -1012,8 +1012,7 @@ Public Class GalviRenToolsV20
         Try
             Dim miStorage As storageTool
             miStorage = New storageTool(container, container.ToLower)
-            Dim sReturnData As String = miStorage.downloadString(fileName)
-            Return sReturnData
+            Return miStorage.downloadString(fileName)
         Catch ex As Exception
             Return "Error:" & ex.ToString
         End Try

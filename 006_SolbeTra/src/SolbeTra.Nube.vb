@@ -232,8 +232,7 @@ Partial Public Class SolbeTra
     Public Function foliador(rfc As String, serie As String) As Integer
         Dim fol As New folios(rfc, serie)
         fol.obtenerFolio()
-        Dim myFolio As Integer = Val2(fol.folio) + 1
-        Return myFolio
+        Return Val2(fol.folio) + 1
     End Function
 
     Public Function insertaFacturaGlobal(rfc As String, uuid As String, serie As String, folio As Integer) As String

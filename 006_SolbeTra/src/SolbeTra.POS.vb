@@ -132,8 +132,7 @@ Partial Public Class SolbeTra
             Dim storageAccount = CloudStorageAccount.Parse("DefaultEndpointsProtocol=https;AccountName=" + AccountName + ";AccountKey=" + AccountKey)
             Dim blobClient As CloudBlobClient = storageAccount.CreateCloudBlobClient()
             Dim container As CloudBlobContainer = blobClient.GetContainerReference(ContainerName)
-            Dim Contenedor As IEnumerable(Of IListBlobItem) = container.ListBlobs()
-            Return Contenedor
+            Return container.ListBlobs()
         End Function
 
 

@@ -149,8 +149,7 @@ Partial Public Class SolbeTra
         Dim FiltroPrincipal As String = "PartitionKey eq '" & rfcFacturacion.Trim.ToUpper & "' and RowKey gt '" & literalOData(RowKey) & "'"
         Try
             Dim objFacturas As New descargaFactura(rfcFacturacion)
-            Dim ListFacturasPorFecha As List(Of descargaFactura) = objFacturas.obtenerFacturas32(FiltroPrincipal)
-            Return ListFacturasPorFecha
+            Return objFacturas.obtenerFacturas32(FiltroPrincipal)
         Catch ex As Exception
             MensajeError = "Error: " & ex.ToString
             Return Nothing
@@ -167,8 +166,7 @@ Partial Public Class SolbeTra
         Dim FiltroPrincipal As String = "Timestamp gt datetime'" & literalOData(timeStamp) & "'"
         Try
             Dim objFacturasPorFechareceptores As New Facturasporfecha33(Me)
-            Dim ListFacturasPorFecha As List(Of Facturasporfecha33) = objFacturasPorFechareceptores.obtenerFacturasPorFecha(FiltroPrincipal)
-            Return ListFacturasPorFecha
+            Return objFacturasPorFechareceptores.obtenerFacturasPorFecha(FiltroPrincipal)
         Catch ex As Exception
             MensajeError = "Error: " & ex.ToString
             Return Nothing
@@ -184,8 +182,7 @@ Partial Public Class SolbeTra
         Dim FiltroPrincipal As String = "PartitionKey eq '" & getAccount().Trim.ToLower & "' and RowKey gt '" & literalOData(RowKey) & "'"
         Try
             Dim objPedidos As New downloadPedidos(getAccount(), "")
-            Dim ListPedidos As List(Of downloadPedidos) = objPedidos.obtenerPedidos(FiltroPrincipal)
-            Return ListPedidos
+            Return objPedidos.obtenerPedidos(FiltroPrincipal)
         Catch ex As Exception
             MensajeError = "Error: " & ex.ToString
             Return Nothing
@@ -216,8 +213,7 @@ Partial Public Class SolbeTra
         Try
             Dim GuidPedido As String = RowKey
             Dim objPOSStorage As New POSStorage(getAccount(), "pedidos-" & getAccount.Trim.ToLower)
-            Dim xmlVenta As String = objPOSStorage.downloadString("pedido-" & GuidPedido.Trim.ToLower & ".xml")
-            Return xmlVenta
+            Return objPOSStorage.downloadString("pedido-" & GuidPedido.Trim.ToLower & ".xml")
         Catch ex As Exception
             MensajeError = "Error: " & ex.ToString
             Return MensajeError
@@ -407,8 +403,7 @@ Partial Public Class SolbeTra
         Dim FiltroPrincipal As String = "PartitionKey eq '" & getAccount.Trim.ToLower & "' and RowKey gt '" & literalOData(RowKey) & "'"
         Try
             Dim objPagos As New downloadPagos(getAccount(), "")
-            Dim ListPagos As List(Of downloadPagos) = objPagos.obtenerPagos(FiltroPrincipal)
-            Return ListPagos
+            Return objPagos.obtenerPagos(FiltroPrincipal)
         Catch ex As Exception
             MensajeError = "Error: " & ex.ToString
             Return Nothing

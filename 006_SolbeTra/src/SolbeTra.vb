@@ -651,8 +651,7 @@ Imports System.Runtime.InteropServices
         End With
         proc.Start()
 
-        Dim result As String = proc.StandardOutput.ReadToEnd
-        Return result
+        Return proc.StandardOutput.ReadToEnd
     End Function
     Function netscript2(vbscript As String, Referencias As String, parameter As String, ConnectionString As String, AppPath As String) As String
 
@@ -690,8 +689,7 @@ Imports System.Runtime.InteropServices
         End With
         proc.Start()
 
-        Dim result As String = proc.StandardOutput.ReadToEnd
-        Return result
+        Return proc.StandardOutput.ReadToEnd
     End Function
 
 

@@ -382,8 +382,7 @@ Public Class prodscloud
             blockBlob.DownloadToStream(stream)
             stream.Position = 0
             Dim SR As New System.IO.StreamReader(stream)
-            Dim texto As String = SR.ReadToEnd
-            Return texto
+            Return SR.ReadToEnd
 
         End Function
 
@@ -419,8 +418,7 @@ Public Class prodscloud
 
             Dim BlobContainer As CloudBlobContainer = BlobClient.GetContainerReference(ContainerName)
 
-            Dim blobs As IEnumerable(Of IListBlobItem) = BlobContainer.ListBlobs(Nothing, False, Nothing)
-            Return blobs
+            Return BlobContainer.ListBlobs(Nothing, False, Nothing)
 
 
         End Function

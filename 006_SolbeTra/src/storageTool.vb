@@ -60,8 +60,7 @@ Public Class storageTool
         ' Create a blob client for interacting with the blob service.
         Dim blobClient As CloudBlobClient = storageAccount.CreateCloudBlobClient()
         Dim container As CloudBlobContainer = blobClient.GetContainerReference(ContainerName)
-        Dim blobList As System.Collections.Generic.IEnumerable(Of Microsoft.WindowsAzure.Storage.Blob.IListBlobItem) = container.ListBlobs()
-        Return blobList
+        Return container.ListBlobs()
     End Function
 
 
