@@ -113,8 +113,7 @@ Partial Public Class CFDI33
             WSproxy.Url = Me.UrlWebService
         End If
         WSproxy.Timeout = 300000
-        Dim resp As String = WSproxy.ConsAutPendientes(RFC)
-        Return resp
+        Return WSproxy.ConsAutPendientes(RFC)
     End Function
     Public Function AutorizaCancelacion(ByVal RFC As String, ByVal UUID As String, ByVal Respuesta As String) As String
         Dim WSproxy As New ZaldaTraTimbrado.ZaldaTra
@@ -122,8 +121,7 @@ Partial Public Class CFDI33
             WSproxy.Url = Me.UrlWebService
         End If
         WSproxy.Timeout = 300000
-        Dim resp As String = WSproxy.AutorizaCancelacion(RFC, UUID, Respuesta)
-        Return resp
+        Return WSproxy.AutorizaCancelacion(RFC, UUID, Respuesta)
     End Function
     Public Function fileToBytes(ByVal fileName As String) As Byte()
 
