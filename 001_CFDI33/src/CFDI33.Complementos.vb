@@ -544,8 +544,9 @@ Partial Public Class CFDI33
             sqlresult = sqlite.ExecSQL(RFC, "usuario_sqlite", "<SQLITE_PASSWORD>", SQL.SQL)
             If sqlresult.IsOk = False Then
                 error_ = sqlresult.LastError
+            ElseIf error_ = "" Then
+                error_ = "Ok."
             End If
-            error_ = "Ok."
         Next
         Return error_
     End Function
@@ -572,11 +573,13 @@ Partial Public Class CFDI33
     ''' <param name="_port">Puerto del servidor</param>
     ''' <param name="message">Mensaje (texto)</param>
     Public Function tcpIpSendData(server As String, _port As Integer, message As String) As String
+        Dim client As TcpClient = Nothing
+        Dim stream As NetworkStream = Nothing
         Try
             Dim port As Integer = _port
-            Dim client As New TcpClient(server, port)
+            client = New TcpClient(server, port)
 
-            Dim stream As NetworkStream = client.GetStream()
+            stream = client.GetStream()
 
             ' If the stream cannot be written, nothing is sent, but the method still returns "Ok."
             If stream.CanWrite Then
@@ -597,6 +600,12 @@ Partial Public Class CFDI33
         Catch e As SocketException
             Console.WriteLine("SocketException: {0}", e)
             tcpIpSendData = e.Message
+        Catch e As IOException
+            Console.WriteLine("IOException: {0}", e)
+            tcpIpSendData = e.Message
+        Finally
+            If stream IsNot Nothing Then stream.Close()
+            If client IsNot Nothing Then client.Close()
         End Try
     End Function
 
