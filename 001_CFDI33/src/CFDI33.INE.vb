@@ -103,12 +103,14 @@ Partial Public Class CFDI33
                 Detallistas.TotalAllowanceCharge(cuantosTotalAllowanceCharge).specialServicesType = detallistaTotalAllowanceChargeSpecialServicesType.QD
         End Select
 
-        ' As with the services flag, Amount is serialized only when this is True, but the value is
-        ' converted either way.
+        ' As with the services flag, Amount is serialized only when this is True, and the value is
+        ' converted only then.
         Detallistas.TotalAllowanceCharge(cuantosTotalAllowanceCharge).AmountSpecified = AmountSpecified
         ' CDec parses using the current culture and throws on text it cannot read as a number,
         ' including an empty string.
-        Detallistas.TotalAllowanceCharge(cuantosTotalAllowanceCharge).Amount = CDec(Amount)
+        If AmountSpecified Then
+            Detallistas.TotalAllowanceCharge(cuantosTotalAllowanceCharge).Amount = CDec(Amount)
+        End If
     End Sub
 
     ''' <summary>
