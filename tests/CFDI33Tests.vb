@@ -49,6 +49,14 @@ Public Class CFDI33Tests
     End Sub
 
     <Fact>
+    Public Sub ElSubtotalSumaLosImportesConSuCuotaPorLitro()
+        Dim fe = Factura()
+        fe.ConceptoNuevo("15101514", 10, "GASOLINA", 0, "", "LTR", "LITRO", 20, "IVA", "Tasa", 0.160000D, 0, 0.5D)
+        Assert.Equal(205D, fe.Comprobante.Conceptos(1).Importe)
+        Assert.Equal(305D, fe.Comprobante.SubTotal)
+    End Sub
+
+    <Fact>
     Public Sub ElSelloSeVerificaConElCertificado()
         Dim fe = Factura()
         Dim sello = fe.generaSello()

@@ -155,8 +155,8 @@ Partial Public Class CFDI33
                 Me.Comprobante.SubTotal += Me.Comprobante.Conceptos(i).Importe
             Else
                 Me.Comprobante.Conceptos(i).DescuentoSpecified = False
-                ' This adds only rounded price times quantity, without the per-litre term.
-                Me.Comprobante.SubTotal += Round(valorUnitario * Me.Comprobante.Conceptos(i).Cantidad, Presicion)
+                ' This adds rounded price times quantity plus the per-litre term, as in Importe.
+                Me.Comprobante.SubTotal += Round(valorUnitario * Me.Comprobante.Conceptos(i).Cantidad + nIepsLitro * cantidad, Presicion)
             End If
         Else 'En caso de Nomina
             ' In payroll, descuento is taken as an amount, rounded to PresicionMoneda, and
@@ -209,9 +209,9 @@ Partial Public Class CFDI33
         Dim latemp As Double
         ' This product is computed in Double.
         latemp = ((Cantidad + (10 ^ (-Val2(Presicion))) / 2 - 0.000000000001) * (ValorUnitario + (10 ^ (-Val2(Presicion))) / 2 - 0.000000000001))
-        ' The result is rounded up to a multiple of 0.05 whatever Presicion is. For example, 2 x
-        ' 10 gives about 20.0600, so 401.2 is rounded up to 402 and the result is 20.10.
-        nValor = Math.Ceiling(latemp / 0.05) * 0.05
+        ' The result is rounded to Presicion decimals. For example, 2 x 10 gives about 20.0600,
+        ' which becomes 20.06.
+        nValor = Round(latemp, Presicion)
 
         Return nValor
     End Function
