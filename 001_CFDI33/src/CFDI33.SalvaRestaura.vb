@@ -326,13 +326,14 @@ Partial Public Class CFDI33
 
     Public Function salvaComprobante() As String
         Dim sResult As String
+        Dim MyStreamWriter As StreamWriter = Nothing
 
         Try
             ' No separator is inserted, so DirectorioDeTrabajo must end with one. An empty Serie
             ' gives a name such as CFDI-<Rfc>--15.xml.
             Dim xmlFile As String = String.Format("{0}CFDI-{1}-{2}-{3}.xml", DirectorioDeTrabajo, Me.Comprobante.Emisor.Rfc, Me.Comprobante.Serie, Me.Comprobante.Folio)
             ' Opening the writer creates or truncates the target file before any serialization.
-            Dim MyStreamWriter As New StreamWriter(xmlFile)
+            MyStreamWriter = New StreamWriter(xmlFile)
             Dim MySerielizer As New XmlSerializer(GetType(Comprobante))
 
             ' The cfdi prefix is added only when no namespace set exists. A namespace set that was
@@ -462,6 +463,8 @@ Partial Public Class CFDI33
             sResult = "Ok."
         Catch ex As Exception
             sResult = "Error: " + ex.ToString
+        Finally
+            If MyStreamWriter IsNot Nothing Then MyStreamWriter.Dispose()
         End Try
 
         Return sResult
@@ -469,6 +472,7 @@ Partial Public Class CFDI33
 
     Public Function salvaComprobante(utilizarXmlMainActual As Boolean) As String
         Dim sResult As String
+        Dim MyStreamWriter As StreamWriter = Nothing
 
         Try
             ' utilizarXmlMainActual indica si no debe generar un nuevo nombre de archivo para salvar el Main Xml.
@@ -478,7 +482,7 @@ Partial Public Class CFDI33
 
             ' Unlike the parameterless overload, this adds no complement namespaces and serializes
             ' the current xmlns as it stands.
-            Dim MyStreamWriter As New StreamWriter(Me.xmlMain)
+            MyStreamWriter = New StreamWriter(Me.xmlMain)
             Dim MySerielizer As New XmlSerializer(GetType(Comprobante))
 
             MySerielizer.Serialize(MyStreamWriter, Me.Comprobante)
@@ -489,6 +493,8 @@ Partial Public Class CFDI33
             sResult = "Ok."
         Catch ex As Exception
             sResult = "Error: " + ex.Message
+        Finally
+            If MyStreamWriter IsNot Nothing Then MyStreamWriter.Dispose()
         End Try
 
         Return sResult
@@ -516,13 +522,14 @@ Partial Public Class CFDI33
 
     Public Function salvaComprobante(sXmlFile As String) As String
         Dim sResult As String
+        Dim MyStreamWriter As StreamWriter = Nothing
 
         Try
             ' xmlMain is set before writing, so a later salvaComprobante(True) targets this path
             ' even if this write fails.
             Me.xmlMain = sXmlFile
 
-            Dim MyStreamWriter As New StreamWriter(Me.xmlMain)
+            MyStreamWriter = New StreamWriter(Me.xmlMain)
             Dim MySerielizer As New XmlSerializer(GetType(Comprobante))
 
             MySerielizer.Serialize(MyStreamWriter, Me.Comprobante)
@@ -533,6 +540,8 @@ Partial Public Class CFDI33
             sResult = "Ok."
         Catch ex As Exception
             sResult = "Error: " + ex.Message
+        Finally
+            If MyStreamWriter IsNot Nothing Then MyStreamWriter.Dispose()
         End Try
 
         Return sResult
