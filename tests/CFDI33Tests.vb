@@ -57,6 +57,11 @@ Public Class CFDI33Tests
     End Sub
 
     <Fact>
+    Public Sub ElTotalConLetraNombraLosMiles()
+        Assert.Equal("UN MILLON UN MIL PESOS 00/100 M.N.", Factura().PonLetra(1001000, "M.N.", True, "PESOS"))
+    End Sub
+
+    <Fact>
     Public Sub ElSelloSeVerificaConElCertificado()
         Dim fe = Factura()
         Dim sello = fe.generaSello()

@@ -179,14 +179,14 @@ Partial Public Class CFDI33
             lnCentenas = (((Numero / 10.0) - (Int(Numero / 10.0))) * 10)  'Equivalente a Numero MOD 10
             Numero = Int(Numero / 10.0)
         End If
-        ' nmiles and nmillones stay Double and may carry a tiny fraction. The recursive calls
+        ' nmiles and nmillones stay Double but are rounded to whole numbers. The recursive calls
         ' round them to two decimals first.
         If Numero >= 1.0 Then
-            nmiles = (((Numero / 1000.0) - (Int(Numero / 1000.0))) * 1000)  'Equivalente a Numero MOD 1000
+            nmiles = Math.Round((((Numero / 1000.0) - (Int(Numero / 1000.0))) * 1000))  'Equivalente a Numero MOD 1000
             Numero = Int(Numero / 1000.0)
         End If
         If Numero >= 1.0 Then
-            nmillones = (((Numero / 1000.0) - (Int(Numero / 1000.0))) * 1000)
+            nmillones = Math.Round((((Numero / 1000.0) - (Int(Numero / 1000.0))) * 1000))
             Numero = Int(Numero / 1000.0)
         End If
 
@@ -355,12 +355,13 @@ Partial Public Class CFDI33
         startInfo.CreateNoWindow = True
         startInfo.RedirectStandardOutput = True
         Try
-            Dim proc As System.Diagnostics.Process = System.Diagnostics.Process.Start(startInfo)
-            Dim standardOut As System.IO.StreamReader = proc.StandardOutput
+            Using proc As System.Diagnostics.Process = System.Diagnostics.Process.Start(startInfo)
+                Dim standardOut As System.IO.StreamReader = proc.StandardOutput
 
-            Dim output As String = standardOut.ReadToEnd()
-            standardOut.Close()
-            Ejecutar = "Ok." + output
+                Dim output As String = standardOut.ReadToEnd()
+                standardOut.Close()
+                Ejecutar = "Ok." + output
+            End Using
         Catch ex As Exception
             Ejecutar = "Error." + ex.Message
         End Try
@@ -541,7 +542,7 @@ Partial Public Class CFDI33
             ' If a later step fails, this empty complement stays on Concepto although nothing was
             ' appended.
             Concepto.ComplementoConcepto = New ComprobanteConceptoComplementoConcepto
-        Else
+        ElseIf Concepto.ComplementoConcepto.Any IsNot Nothing Then
             nCount = Concepto.ComplementoConcepto.Any.Count
         End If
         Try
