@@ -103,11 +103,13 @@ Public Class ReportesTests
         cfdi.fe.InsertaComplementosinNS("<tfd:TimbreFiscalDigital xmlns:tfd=""http://www.sat.gob.mx/TimbreFiscalDigital"" Version=""1.1"" UUID=""6F1C0A2E-6B1D-4E39-9A41-1D2F7C3B5E10"" FechaTimbrado=""2024-03-05T10:21:00"" RfcProvCertif=""SAT970701NN3"" SelloCFD=""abc"" NoCertificadoSAT=""20001000000300022323"" SelloSAT=""def""/>")
         Assert.Equal("Ok.", cfdi.fe.salvaComprobante(xml))
         Assert.Equal("Ok.", cfdi.AgregaAddenda(xml, "<pedido><numero>PO-991</numero></pedido>"))
+        Assert.Equal("Ok.", cfdi.AgregaAddenda(xml, "<entrega>E-7</entrega>"))
         Assert.Equal("Ok.", cfdi.xml2pdfWithoutAddenda(xml))
         Dim texto = TextoPdf(trabajo & "CFDI-AAA010101AAA-A-15.PDF")
         Assert.Contains("||1.1|6F1C0A2E-6B1D-4E39-9A41-1D2F7C3B5E10|2024-03-05T10:21:00|", texto)
         Assert.DoesNotContain("PO-991", texto)
         Assert.Contains("PO-991", File.ReadAllText(xml))
+        Assert.Contains("E-7", File.ReadAllText(xml))
         ' No printer here (no CUPS): the printout ends in the framework's refusal, returned as text.
         Assert.NotEqual("Ok.", cfdi.imprimeDirecto("NoHayImpresora", False))
     End Sub

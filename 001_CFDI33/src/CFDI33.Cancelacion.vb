@@ -47,7 +47,7 @@ Partial Public Class CFDI33
 
         'Compilando
         Dim Results As System.CodeDom.Compiler.CompilerResults = provider.CompileAssemblyFromSource(Params, v_Source)
-        If Results.Errors.Count Then
+        If Results.Errors.HasErrors Then
             Dim Mistakes As String = ""
             For Each er As System.CodeDom.Compiler.CompilerError In Results.Errors
                 Mistakes += $"Línea:{er.Line} Columna:{er.Column} -->{er.ErrorText}{vbNewLine}"
@@ -193,6 +193,8 @@ Partial Public Class CFDI33
             Return ObjEstructura
         Catch ex As Exception
             Return Nothing
+        Finally
+            sReader.Close()
         End Try
     End Function
     Public Sub DesigneON()
@@ -209,7 +211,7 @@ Partial Public Class CFDI33
         If resp <> "Ok." Then Return resp
         Try
             xmlDoc.LoadXml(sAddenda)
-            Me.Comprobante.Addenda = New ComprobanteAddenda
+            If Me.Comprobante.Addenda Is Nothing Then Me.Comprobante.Addenda = New ComprobanteAddenda
             If Me.Comprobante.Addenda.Any Is Nothing Then
                 ReDim Preserve Me.Comprobante.Addenda.Any(0)
             Else
