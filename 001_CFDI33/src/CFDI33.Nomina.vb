@@ -113,26 +113,25 @@ Partial Public Class CFDI33
         If TipoPercepcion.Trim.ToLower = "048" Then nomina.Percepciones.Percepcion(c).TipoPercepcion = c_TipoPercepcion.Item048
         If TipoPercepcion.Trim.ToLower = "049" Then nomina.Percepciones.Percepcion(c).TipoPercepcion = c_TipoPercepcion.Item049
 
-        ' This flag follows only the latest call. Adding a type other than 022, 023 or 025
-        ' afterwards clears it, but the amount already summed into TotalSeparacionIndemnizacion
-        ' stays.
+        ' Adding a type other than 022, 023 or 025 afterwards keeps the flag set while an amount
+        ' has already been summed into TotalSeparacionIndemnizacion.
         If TipoPercepcion.Trim.ToLower = "022" Or TipoPercepcion.Trim.ToLower = "023" Or TipoPercepcion.Trim.ToLower = "025" Then
 
             nomina.Percepciones.TotalSeparacionIndemnizacionSpecified = True
             ' Amounts add onto earlier calls; nothing here resets the total between receipts.
             nomina.Percepciones.TotalSeparacionIndemnizacion += TotalSeparacionIndemnizacion
         Else
-            nomina.Percepciones.TotalSeparacionIndemnizacionSpecified = False
+            nomina.Percepciones.TotalSeparacionIndemnizacionSpecified = (nomina.Percepciones.TotalSeparacionIndemnizacion <> 0)
         End If
 
-        ' Same rule as the severance flag: the latest percepción decides whether the retirement
-        ' total is emitted, while the sum keeps every 039 or 044 amount.
+        ' Same rule as the severance flag: the retirement total stays emitted once an amount has
+        ' been summed, and the sum keeps every 039 or 044 amount.
         If TipoPercepcion.Trim.ToLower = "039" Or TipoPercepcion.Trim.ToLower = "044" Then
 
             nomina.Percepciones.TotalJubilacionPensionRetiroSpecified = True
             nomina.Percepciones.TotalJubilacionPensionRetiro += TotalJubilacionPensionRetiro
         Else
-            nomina.Percepciones.TotalJubilacionPensionRetiroSpecified = False
+            nomina.Percepciones.TotalJubilacionPensionRetiroSpecified = (nomina.Percepciones.TotalJubilacionPensionRetiro <> 0)
         End If
 
         ' Each 039 or 044 builds a new JubilacionPensionRetiro. Only the last such percepción's
@@ -182,7 +181,7 @@ Partial Public Class CFDI33
             nomina.Percepciones.TotalSueldos = (nomina.Percepciones.TotalExento + nomina.Percepciones.TotalGravado) - nomina.Percepciones.TotalJubilacionPensionRetiro - nomina.Percepciones.TotalSeparacionIndemnizacion
         Else
             nomina.Percepciones.TotalSueldosSpecified = True
-            nomina.Percepciones.TotalSueldos = (nomina.Percepciones.TotalExento + nomina.Percepciones.TotalGravado)
+            nomina.Percepciones.TotalSueldos = (nomina.Percepciones.TotalExento + nomina.Percepciones.TotalGravado) - nomina.Percepciones.TotalJubilacionPensionRetiro - nomina.Percepciones.TotalSeparacionIndemnizacion
         End If
 
         Return nomina.Percepciones.Percepcion(c)
