@@ -36,14 +36,14 @@ Public Class SyntaxCreator
         Dim Lines() As String = code.Split(vbCrLf)
         Dim countblocks As Integer = 0
         Dim index As Integer = 0
-        Dim lastFinalLine As Integer = 0
+        Dim lastFinalLine As Integer = startLine - 1
         For index = startLine To Lines.Length - 1
             Dim Line As String = Lines(index)
             ' Runs of spaces or tabs become one space, so Split gives the keyword first and the
             ' name at elementName, e.g. "Imports    System.Text" gives {"Imports", "System.Text"}.
             ' A matching line with no name word raises IndexOutOfRangeException at
             ' LineOptions(elementName).
-            Line = System.Text.RegularExpressions.Regex.Replace(Line, "\s{2,}", " ").Trim
+            Line = System.Text.RegularExpressions.Regex.Replace(Line, "\s+", " ").Trim
             Dim LineOptions() As String = Line.Split(" ")
             If String.IsNullOrEmpty(sEnd) Then
                 'Si no se indica etiqueta final, se marcara el bloque parseando la linea con la etiqueta inicial
@@ -77,6 +77,9 @@ Public Class SyntaxCreator
                     Next
 
                     Dim pt As New codeParts(New String() {Line}, blockType, "", index, lastIndexBlock, LineOptions(elementName), countblocks)
+                    countblocks += 1
+
+                    Part.Add(pt)
 
 
                 End If
@@ -85,8 +88,8 @@ Public Class SyntaxCreator
 
         Next
 
-        ' This is the line after the last single-line block. With no match it is 1, whatever
-        ' startLine was.
+        ' This is the line after the last single-line block. With no match it is
+        ' startLine.
         Return lastFinalLine + 1
     End Function
 
