@@ -91,8 +91,10 @@ Public Class EditorTests
         f.Show()
         f.Controls.Find("txtUsuario", True)(0).Text = Guid.NewGuid().ToString("N") & "@correo.mx"
         f.Controls.Find("txtPassword", True)(0).Text = "clave"
+        CierraMensajes()
         Clic(f, "buttonAccept")
         Assert.True(f.Visible)
+        Assert.True(f.Controls.Find("buttonAccept", True)(0).Enabled)
         Assert.False(Directory.Exists(Path.Combine(app, "GalviRen")))
         f.Close()
     End Sub

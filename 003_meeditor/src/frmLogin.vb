@@ -53,18 +53,21 @@ Public Class frmLogin
         buttonAccept.Enabled = False
         galviRen.StartGalviRen(Me.txtUsuario.Text, Me.txtPassword.Text)
         If galviRen.authorizedAccess() = False Then
-            Console.WriteLine("No se pudo obtener acceso: " & galviRen.lastError)
+            MessageBox.Show("No se pudo obtener acceso: " & galviRen.lastError)
+            buttonAccept.Enabled = True
         Else
             ra = galviRenTool.gruposCydaRo(galviRen, galviRen.getAccount, Me.txtUsuario.Text)
             If ra.StartsWith("Ok.") = False Then
-                Console.WriteLine("No se pudieron obtener permisos para este usuario")
+                MessageBox.Show("No se pudieron obtener permisos para este usuario")
+                buttonAccept.Enabled = True
                 Exit Sub
             End If
             ' Removes the three characters of "Ok." so that position n of ra is permission n. For
             ' example, "Ok.1000…" becomes "1000…", and permission 0 is then "1".
             ra = ra.Substring(3)
             If permiso(PERMISION_GRUPOPROGRAMADORES, ra) = False Then
-                Console.WriteLine("No se pudieron obtener permisos para este usuario")
+                MessageBox.Show("No se pudieron obtener permisos para este usuario")
+                buttonAccept.Enabled = True
                 Exit Sub
             End If
 
