@@ -131,13 +131,15 @@ Public Class MyCODIInterop
         Try
             Dim qRCodeEncoder As New ThoughtWorks.QRCode.Codec.QRCodeEncoder()
 
-            qRCodeEncoder.QRCodeEncodeMode = ThoughtWorks.QRCode.Codec.QRCodeEncoder.ENCODE_MODE.ALPHA_NUMERIC
+            qRCodeEncoder.QRCodeEncodeMode = ThoughtWorks.QRCode.Codec.QRCodeEncoder.ENCODE_MODE.BYTE
             qRCodeEncoder.QRCodeScale = sData.Length
 
 
-            Dim image As Bitmap = qRCodeEncoder.Encode(sData, Encoding.UTF8)
+            Using image As Bitmap = qRCodeEncoder.Encode(sData, Encoding.UTF8)
 
-            image.Save(fileName, System.Drawing.Imaging.ImageFormat.Jpeg)
+                image.Save(fileName, System.Drawing.Imaging.ImageFormat.Jpeg)
+
+            End Using
 
             Return "Ok."
 

@@ -7,9 +7,9 @@ namespace ThoughtWorks.QRCode.Codec
 {
     public class QRCodeEncoder
     {
-        public enum ENCODE_MODE { ALPHA_NUMERIC }
+        public enum ENCODE_MODE { BYTE }
 
-        /// <summary>QRCoder picks alphanumeric mode itself when the text fits it, byte mode otherwise.</summary>
+        /// <summary>QRCoder picks the mode itself from the text; text outside the alphanumeric set goes in byte mode.</summary>
         public ENCODE_MODE QRCodeEncodeMode { get; set; }
 
         /// <summary>Pixels per module.</summary>
