@@ -71,7 +71,7 @@ Public Class asociaciones
 
     Public Function obtenerasociaciones(rfc As String) As String
         Dim tableClient As CloudTableClient = storageAccount.CreateCloudTableClient
-        Table = tableClient.GetTableReference("ChatWeb")
+        Table = tableClient.GetTableReference("asociaciones")
         Dim filtro As String = "(PartitionKey eq '" & Replace(rfc, "'", "''") & "')"
         Dim query = New TableQuery(Of asociaciones)().Where(filtro).Take(10000000)
         Dim resultados As Integer = 0
@@ -80,12 +80,12 @@ Public Class asociaciones
         For Each entity As asociaciones In Table.ExecuteQuery(query)
             resultados += 1
             datos &= "<asociacion"
-            datos &= " RFC='" & entity.PartitionKey & "'"
-            datos &= " guidasociacion='" & entity.RowKey & "'"
-            datos &= " TimeStamp='" & entity.Timestamp.ToString & "'"
-            datos &= " Device1='" & entity.guidDevice1 & "'"
-            datos &= " Device2='" & entity.guidDevice2 & "'"
-            datos &= " Nombre='" & entity.nombre & "'"
+            datos &= " RFC='" & System.Security.SecurityElement.Escape(entity.PartitionKey) & "'"
+            datos &= " guidasociacion='" & System.Security.SecurityElement.Escape(entity.RowKey) & "'"
+            datos &= " TimeStamp='" & System.Security.SecurityElement.Escape(entity.Timestamp.ToString) & "'"
+            datos &= " Device1='" & System.Security.SecurityElement.Escape(entity.guidDevice1) & "'"
+            datos &= " Device2='" & System.Security.SecurityElement.Escape(entity.guidDevice2) & "'"
+            datos &= " Nombre='" & System.Security.SecurityElement.Escape(entity.nombre) & "'"
             datos &= " />" & vbCrLf
         Next
         datos &= "</asociaciones>" & vbCrLf
