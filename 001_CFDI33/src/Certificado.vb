@@ -21,7 +21,7 @@ Public Class Certificado
         Dim sBytes As [Byte]() = Nothing
         ' Converting the Long length to Integer throws OverflowException for files over 2 GB.
         Dim t As Integer = Fix(fs.Length)
-        ReDim sBytes(t)
+        ReDim sBytes(t - 1)
 
         t = fs.Read(sBytes, 0, t)
         fs.Close()
