@@ -142,7 +142,7 @@ Public Class Facturas
         Dim continuationToken As TableContinuationToken = Nothing
 
         ' Query the table for all of the records.
-        Dim results As TableQuerySegment(Of Facturas) = facturasTable.ExecuteQuerySegmented(Of Facturas)(Nothing, continuationToken)
+        Dim results As TableQuerySegment(Of Facturas) = facturasTable.ExecuteQuerySegmented(Of Facturas)(New TableQuery(Of Facturas)(), continuationToken)
 
         ' Assign the new continuation token to tell the service where to
         ' continue on the next iteration (or null if it has reached the end).
@@ -154,17 +154,17 @@ Public Class Facturas
         ' Print out some of the metadata about the result.
         For Each factura As Facturas In results.Results
             resultados = resultados + "<factura"
-            resultados = resultados + " PartitionKey='" + factura.PartitionKey + "'"
-            resultados = resultados + " RowKey='" + factura.RowKey + "'"
+            resultados = resultados + " PartitionKey='" + System.Security.SecurityElement.Escape(factura.PartitionKey) + "'"
+            resultados = resultados + " RowKey='" + System.Security.SecurityElement.Escape(factura.RowKey) + "'"
             resultados = resultados + " Timestamp='" + factura.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") + "'"
-            resultados = resultados + " Correo='" + factura.Correo + "'"
-            resultados = resultados + " serie='" + factura.Serie + "'"
-            resultados = resultados + " folio='" + factura.Folio + "'"
-            resultados = resultados + " rfcReceptor='" + factura.rfcReceptor + "'"
-            resultados = resultados + " nombreReceptor='" + factura.NombreReceptor + "'"
-            resultados = resultados + " fechaTimbrado='" + factura.fechaTimbrado + "'"
-            resultados = resultados + " PAC='" + factura.PAC + "'"
-            resultados = resultados + " tipo='" + factura.tipo + "'"
+            resultados = resultados + " Correo='" + System.Security.SecurityElement.Escape(factura.Correo) + "'"
+            resultados = resultados + " serie='" + System.Security.SecurityElement.Escape(factura.Serie) + "'"
+            resultados = resultados + " folio='" + System.Security.SecurityElement.Escape(factura.Folio) + "'"
+            resultados = resultados + " rfcReceptor='" + System.Security.SecurityElement.Escape(factura.rfcReceptor) + "'"
+            resultados = resultados + " nombreReceptor='" + System.Security.SecurityElement.Escape(factura.NombreReceptor) + "'"
+            resultados = resultados + " fechaTimbrado='" + System.Security.SecurityElement.Escape(factura.fechaTimbrado) + "'"
+            resultados = resultados + " PAC='" + System.Security.SecurityElement.Escape(factura.PAC) + "'"
+            resultados = resultados + " tipo='" + System.Security.SecurityElement.Escape(factura.tipo) + "'"
             resultados = resultados + " />" + vbCrLf
 
         Next factura
@@ -197,7 +197,7 @@ Public Class Facturas
         ' Query the table for all of the records.
         Dim results As TableQuerySegment(Of Facturas)
         If String.IsNullOrEmpty(filtro) = True Then
-            results = Table.ExecuteQuerySegmented(Of Facturas)(Nothing, continuationToken)
+            results = Table.ExecuteQuerySegmented(Of Facturas)(New TableQuery(Of Facturas)(), continuationToken)
         Else
             results = Table.ExecuteQuerySegmented(Of Facturas)(query, continuationToken)
         End If
@@ -212,19 +212,19 @@ Public Class Facturas
             resultados = resultados & "<factura"
             ' The ampersand is replaced first so that the entities added by the later replacements
             ' are not escaped a second time.
-            resultados = resultados & " PartitionKey='" + If(factura.PartitionKey, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("\", "&quot;").Replace("'", "&apos;") & "'"
-            resultados = resultados & " RowKey='" & factura.RowKey & "'"
+            resultados = resultados & " PartitionKey='" + If(factura.PartitionKey, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
+            resultados = resultados & " RowKey='" & System.Security.SecurityElement.Escape(factura.RowKey) & "'"
             ' The service sets Timestamp in UTC. The format writes seven fractional digits
             ' followed by a literal Z.
             resultados = resultados & " Timestamp='" & factura.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "'"
-            resultados = resultados & " Correo='" + If(factura.Correo, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("\", "&quot;").Replace("'", "&apos;") & "'"
-            resultados = resultados & " serie='" + If(factura.Serie, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("\", "&quot;").Replace("'", "&apos;") & "'"
-            resultados = resultados & " folio='" + factura.Folio & "'"
-            resultados = resultados & " rfcReceptor='" + If(factura.rfcReceptor, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("\", "&quot;").Replace("'", "&apos;") & "'"
-            resultados = resultados & " nombreReceptor='" + If(factura.NombreReceptor, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("\", "&quot;").Replace("'", "&apos;") & "'"
-            resultados = resultados & " fechaTimbrado='" + If(factura.fechaTimbrado, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("\", "&quot;").Replace("'", "&apos;") & "'"
-            resultados = resultados & " PAC='" & factura.PAC & "'"
-            resultados = resultados & " tipo='" & factura.tipo & "'"
+            resultados = resultados & " Correo='" + If(factura.Correo, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
+            resultados = resultados & " serie='" + If(factura.Serie, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
+            resultados = resultados & " folio='" + If(factura.Folio, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
+            resultados = resultados & " rfcReceptor='" + If(factura.rfcReceptor, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
+            resultados = resultados & " nombreReceptor='" + If(factura.NombreReceptor, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
+            resultados = resultados & " fechaTimbrado='" + If(factura.fechaTimbrado, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
+            resultados = resultados & " PAC='" & If(factura.PAC, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
+            resultados = resultados & " tipo='" & If(factura.tipo, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
             resultados = resultados & " />" & vbCrLf
 
         Next factura
@@ -267,7 +267,7 @@ Public Class Facturas
         ' Query the table for all of the records.
         Dim results As TableQuerySegment(Of Facturas)
         If String.IsNullOrEmpty(filtro) = True Then
-            results = Table.ExecuteQuerySegmented(Of Facturas)(Nothing, continuationToken)
+            results = Table.ExecuteQuerySegmented(Of Facturas)(New TableQuery(Of Facturas)(), continuationToken)
         Else
             results = Table.ExecuteQuerySegmented(Of Facturas)(query, continuationToken)
         End If
@@ -280,8 +280,8 @@ Public Class Facturas
         For Each factura As Facturas In results.Results
 
             resultados = resultados & "<factura"
-            resultados = resultados & " PartitionKey='" & factura.PartitionKey & "'"
-            resultados = resultados & " RowKey='" & factura.RowKey & "'"
+            resultados = resultados & " PartitionKey='" & System.Security.SecurityElement.Escape(factura.PartitionKey) & "'"
+            resultados = resultados & " RowKey='" & System.Security.SecurityElement.Escape(factura.RowKey) & "'"
             resultados = resultados & " Timestamp='" & factura.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "'"
             resultados = resultados & " />" & vbCrLf
 
@@ -310,7 +310,7 @@ Public Class Facturas
 
 
         Dim tableClient As CloudTableClient = storageAccount.CreateCloudTableClient()
-        Table = tableClient.GetTableReference("CancelacionesNew")
+        Dim Table As CloudTable = tableClient.GetTableReference("CancelacionesNew")
         Dim query As TableQuery(Of Facturas) = New TableQuery(Of Facturas)().Where(filtro)
         Dim i As Integer = 0
         Dim resultados As String = ""
@@ -330,8 +330,8 @@ Public Class Facturas
         For Each factura As Facturas In results.Results
 
             resultados = resultados & "<cancelacion"
-            resultados = resultados & " PartitionKey='" & factura.PartitionKey & "'"
-            resultados = resultados & " RowKey='" & factura.RowKey & "'"
+            resultados = resultados & " PartitionKey='" & System.Security.SecurityElement.Escape(factura.PartitionKey) & "'"
+            resultados = resultados & " RowKey='" & System.Security.SecurityElement.Escape(factura.RowKey) & "'"
             resultados = resultados & " Timestamp='" & factura.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "'"
             resultados = resultados & " />" & vbCrLf
 
