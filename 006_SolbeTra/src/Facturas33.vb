@@ -141,7 +141,7 @@ Public Class Facturas33 : Inherits TableEntity
 
         Dim continuationToken As TableContinuationToken = Nothing
 
-        Dim queryResult = Table.ExecuteQuerySegmented(Of Facturas33)(Nothing, continuationToken)
+        Dim queryResult = Table.ExecuteQuerySegmented(Of Facturas33)(New TableQuery(Of Facturas33)(), continuationToken)
         continuationToken = queryResult.ContinuationToken
 
         If continuationToken IsNot Nothing Then
@@ -153,17 +153,17 @@ Public Class Facturas33 : Inherits TableEntity
         response += "<facturas>" + vbNewLine
         For Each cliente In queryResult
             response += "<factura"
-            response += " PartitionKey='" + cliente.PartitionKey + "'"
-            response += " RowKey='" + cliente.RowKey + "'"
+            response += " PartitionKey='" + System.Security.SecurityElement.Escape(cliente.PartitionKey) + "'"
+            response += " RowKey='" + System.Security.SecurityElement.Escape(cliente.RowKey) + "'"
             response += " Timestamp='" + cliente.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") + "'"
-            response += " Correo='" + cliente.Correo + "'"
-            response += " serie='" + cliente.Serie + "'"
-            response += " folio='" + cliente.Folio + "'"
-            response += " rfcReceptor='" + cliente.rfcReceptor + "'"
-            response += " nombreReceptor='" + cliente.NombreReceptor + "'"
-            response += " fechaTimbrado='" + cliente.fechaTimbrado + "'"
-            response += " PAC='" + cliente.PAC + "'"
-            response += " tipo='" + cliente.tipo + "'"
+            response += " Correo='" + System.Security.SecurityElement.Escape(cliente.Correo) + "'"
+            response += " serie='" + System.Security.SecurityElement.Escape(cliente.Serie) + "'"
+            response += " folio='" + System.Security.SecurityElement.Escape(cliente.Folio) + "'"
+            response += " rfcReceptor='" + System.Security.SecurityElement.Escape(cliente.rfcReceptor) + "'"
+            response += " nombreReceptor='" + System.Security.SecurityElement.Escape(cliente.NombreReceptor) + "'"
+            response += " fechaTimbrado='" + System.Security.SecurityElement.Escape(cliente.fechaTimbrado) + "'"
+            response += " PAC='" + System.Security.SecurityElement.Escape(cliente.PAC) + "'"
+            response += " tipo='" + System.Security.SecurityElement.Escape(cliente.tipo) + "'"
             response += " />" + vbNewLine
         Next
         response += "</facturas>" + vbNewLine
@@ -189,7 +189,7 @@ Public Class Facturas33 : Inherits TableEntity
         End If
         Dim queryResult As TableQuerySegment(Of Facturas33)
         If String.IsNullOrEmpty(filtro) Then
-            queryResult = Table.ExecuteQuerySegmented(Of Facturas33)(Nothing, continuationToken)
+            queryResult = Table.ExecuteQuerySegmented(Of Facturas33)(New TableQuery(Of Facturas33)(), continuationToken)
         Else
             queryResult = Table.ExecuteQuerySegmented(Of Facturas33)(query, continuationToken)
         End If
@@ -201,17 +201,17 @@ Public Class Facturas33 : Inherits TableEntity
             response += "<factura"
             ' & is replaced first so the entities added by later replacements are not escaped
             ' again. ?. turns a null property into Nothing, which concatenates as empty text.
-            response += " PartitionKey='" + cliente.PartitionKey?.Replace("&", "&amp;")?.Replace("<", "&lt;")?.Replace(">", "&gt;")?.Replace("\", "&quot;")?.Replace("'", "&apos;") + "'"
-            response += " RowKey='" + cliente.RowKey + "'"
+            response += " PartitionKey='" + cliente.PartitionKey?.Replace("&", "&amp;")?.Replace("<", "&lt;")?.Replace(">", "&gt;")?.Replace("""", "&quot;")?.Replace("'", "&apos;") + "'"
+            response += " RowKey='" + cliente.RowKey?.Replace("&", "&amp;")?.Replace("<", "&lt;")?.Replace(">", "&gt;")?.Replace("""", "&quot;")?.Replace("'", "&apos;") + "'"
             response += " Timestamp='" + cliente.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") + "'"
-            response += " Correo='" + cliente.Correo?.Replace("&", "&amp;")?.Replace("<", "&lt;")?.Replace(">", "&gt;")?.Replace("\", "&quot;")?.Replace("'", "&apos;") + "'"
-            response += " serie='" + cliente.Serie?.Replace("&", "&amp;")?.Replace("<", "&lt;")?.Replace(">", "&gt;")?.Replace("\", "&quot;")?.Replace("'", "&apos;") + "'"
-            response += " folio='" + cliente.Folio + "'"
-            response += " rfcReceptor='" + cliente.rfcReceptor?.Replace("&", "&amp;")?.Replace("<", "&lt;")?.Replace(">", "&gt;")?.Replace("\", "&quot;")?.Replace("'", "&apos;") + "'"
-            response += " nombreReceptor='" + cliente.NombreReceptor?.Replace("&", "&amp;")?.Replace("<", "&lt;")?.Replace(">", "&gt;")?.Replace("\", "&quot;")?.Replace("'", "&apos;") + "'"
-            response += " fechaTimbrado='" + cliente.fechaTimbrado?.Replace("&", "&amp;")?.Replace("<", "&lt;")?.Replace(">", "&gt;")?.Replace("\", "&quot;")?.Replace("'", "&apos;") + "'"
-            response += " PAC='" + cliente.PAC + "'"
-            response += " tipo='" + cliente.tipo + "'"
+            response += " Correo='" + cliente.Correo?.Replace("&", "&amp;")?.Replace("<", "&lt;")?.Replace(">", "&gt;")?.Replace("""", "&quot;")?.Replace("'", "&apos;") + "'"
+            response += " serie='" + cliente.Serie?.Replace("&", "&amp;")?.Replace("<", "&lt;")?.Replace(">", "&gt;")?.Replace("""", "&quot;")?.Replace("'", "&apos;") + "'"
+            response += " folio='" + cliente.Folio?.Replace("&", "&amp;")?.Replace("<", "&lt;")?.Replace(">", "&gt;")?.Replace("""", "&quot;")?.Replace("'", "&apos;") + "'"
+            response += " rfcReceptor='" + cliente.rfcReceptor?.Replace("&", "&amp;")?.Replace("<", "&lt;")?.Replace(">", "&gt;")?.Replace("""", "&quot;")?.Replace("'", "&apos;") + "'"
+            response += " nombreReceptor='" + cliente.NombreReceptor?.Replace("&", "&amp;")?.Replace("<", "&lt;")?.Replace(">", "&gt;")?.Replace("""", "&quot;")?.Replace("'", "&apos;") + "'"
+            response += " fechaTimbrado='" + cliente.fechaTimbrado?.Replace("&", "&amp;")?.Replace("<", "&lt;")?.Replace(">", "&gt;")?.Replace("""", "&quot;")?.Replace("'", "&apos;") + "'"
+            response += " PAC='" + cliente.PAC?.Replace("&", "&amp;")?.Replace("<", "&lt;")?.Replace(">", "&gt;")?.Replace("""", "&quot;")?.Replace("'", "&apos;") + "'"
+            response += " tipo='" + cliente.tipo?.Replace("&", "&amp;")?.Replace("<", "&lt;")?.Replace(">", "&gt;")?.Replace("""", "&quot;")?.Replace("'", "&apos;") + "'"
             response += " />" + vbNewLine
         Next
         ' The token is Base64, whose alphabet has no quotes or angle brackets, so it can sit
@@ -243,7 +243,7 @@ Public Class Facturas33 : Inherits TableEntity
         End If
         Dim queryResult As TableQuerySegment(Of Facturas33)
         If String.IsNullOrEmpty(filtro) Then
-            queryResult = Table.ExecuteQuerySegmented(Of Facturas33)(Nothing, continuationToken)
+            queryResult = Table.ExecuteQuerySegmented(Of Facturas33)(New TableQuery(Of Facturas33)(), continuationToken)
         Else
             queryResult = Table.ExecuteQuerySegmented(Of Facturas33)(query, continuationToken)
         End If
@@ -251,8 +251,8 @@ Public Class Facturas33 : Inherits TableEntity
         continuationToken = queryResult.ContinuationToken
         For Each cliente In queryResult
             response += "<factura"
-            response += " PartitionKey='" + cliente.PartitionKey + "'"
-            response += " RowKey='" + cliente.RowKey + "'"
+            response += " PartitionKey='" + System.Security.SecurityElement.Escape(cliente.PartitionKey) + "'"
+            response += " RowKey='" + System.Security.SecurityElement.Escape(cliente.RowKey) + "'"
             response += " Timestamp='" + cliente.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") + "'"
             response += " />" + vbNewLine
         Next
@@ -270,7 +270,7 @@ Public Class Facturas33 : Inherits TableEntity
     Public Function obtenerCancelaciones(filtro As String, ContinuationString As String) As String
         Dim tableClient = storageAccount.CreateCloudTableClient()
         ' This leaves Table pointing at CancelacionesNew for any later operation on this instance.
-        Table = tableClient.GetTableReference("CancelacionesNew")
+        Dim Table As CloudTable = tableClient.GetTableReference("CancelacionesNew")
         Dim query As TableQuery(Of Facturas33) = New TableQuery(Of Facturas33)().Where(filtro)
         Dim nClientes As Integer = 0
         Dim response As String = ""
@@ -288,8 +288,8 @@ Public Class Facturas33 : Inherits TableEntity
         continuationToken = queryResult.ContinuationToken
         For Each cliente In queryResult
             response += "<cancelacion"
-            response += " PartitionKey='" + cliente.PartitionKey + "'"
-            response += " RowKey='" + cliente.RowKey + "'"
+            response += " PartitionKey='" + System.Security.SecurityElement.Escape(cliente.PartitionKey) + "'"
+            response += " RowKey='" + System.Security.SecurityElement.Escape(cliente.RowKey) + "'"
             response += " Timestamp='" + cliente.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") + "'"
             response += " />" + vbNewLine
         Next
