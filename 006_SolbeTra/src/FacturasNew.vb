@@ -33,7 +33,7 @@ Public Class FacturasNew
     Public ContinuationTocken As TableContinuationToken = Nothing
     Public Sub New(ByVal RFC As String, ByVal UUID As String)
         Me.PartitionKey = RFC
-        Me.RowKey = Now.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & UUID
+        Me.RowKey = DateTime.UtcNow.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & UUID
         Me.RowKeyBase = Me.RowKey
         mUuid = UUID
         mRfc = RFC
@@ -165,7 +165,7 @@ Public Class FacturasNew
             NombreReceptor = myre.NombreReceptor
             fechaTimbrado = myre.fechaTimbrado
             Estado = myre.Estado
-            tipo = myre.Estado
+            tipo = myre.tipo
             importe = myre.importe
             impuesto = myre.impuesto
             total = myre.total
@@ -197,7 +197,7 @@ Public Class FacturasNew
             NombreReceptor = myre.NombreReceptor
             fechaTimbrado = myre.fechaTimbrado
             Estado = myre.Estado
-            tipo = myre.Estado
+            tipo = myre.tipo
             importe = myre.importe
             impuesto = myre.impuesto
             total = myre.total
@@ -218,7 +218,7 @@ Public Class FacturasNew
         Dim tableClient As CloudTableClient = storageAccount.CreateCloudTableClient()
         Dim tablaFacturas As CloudTable = tableClient.GetTableReference("FacturasNew")
         Dim continuationtocken As TableContinuationToken = Nothing
-        Dim resultSegment As TableQuerySegment(Of FacturasNew) = tablaFacturas.ExecuteQuerySegmented(Of FacturasNew)(Nothing, continuationtocken)
+        Dim resultSegment As TableQuerySegment(Of FacturasNew) = tablaFacturas.ExecuteQuerySegmented(Of FacturasNew)(New TableQuery(Of FacturasNew)(), continuationtocken)
         continuationtocken = resultSegment.ContinuationToken
         If Not continuationtocken Is Nothing Then
             Return Nothing
@@ -226,17 +226,17 @@ Public Class FacturasNew
         Dim myouput As String = "<facturas>" & vbCrLf
         For Each myrec As FacturasNew In resultSegment.Results
             myouput = myouput & "<factura"
-            myouput = myouput & " PartitionKey='" & myrec.PartitionKey & "'"
-            myouput = myouput & " RowKey='" & myrec.RowKey & "'"
+            myouput = myouput & " PartitionKey='" & System.Security.SecurityElement.Escape(myrec.PartitionKey) & "'"
+            myouput = myouput & " RowKey='" & System.Security.SecurityElement.Escape(myrec.RowKey) & "'"
             myouput = myouput & " Timestamp='" & myrec.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "'"
-            myouput = myouput & " Correo='" & myrec.Correo & "'"
-            myouput = myouput & " serie='" & myrec.Serie & "'"
-            myouput = myouput & " folio='" & myrec.Folio & "'"
-            myouput = myouput & " rfcReceptor='" & myrec.rfcReceptor & "'"
-            myouput = myouput & " nombreReceptor='" & myrec.NombreReceptor & "'"
-            myouput = myouput & " fechaTimbrado='" & myrec.fechaTimbrado & "'"
-            myouput = myouput & " PAC='" & myrec.PAC & "'"
-            myouput = myouput & " tipo='" & myrec.tipo & "'"
+            myouput = myouput & " Correo='" & System.Security.SecurityElement.Escape(myrec.Correo) & "'"
+            myouput = myouput & " serie='" & System.Security.SecurityElement.Escape(myrec.Serie) & "'"
+            myouput = myouput & " folio='" & System.Security.SecurityElement.Escape(myrec.Folio) & "'"
+            myouput = myouput & " rfcReceptor='" & System.Security.SecurityElement.Escape(myrec.rfcReceptor) & "'"
+            myouput = myouput & " nombreReceptor='" & System.Security.SecurityElement.Escape(myrec.NombreReceptor) & "'"
+            myouput = myouput & " fechaTimbrado='" & System.Security.SecurityElement.Escape(myrec.fechaTimbrado) & "'"
+            myouput = myouput & " PAC='" & System.Security.SecurityElement.Escape(myrec.PAC) & "'"
+            myouput = myouput & " tipo='" & System.Security.SecurityElement.Escape(myrec.tipo) & "'"
             myouput = myouput & " />" & vbCrLf
         Next
         myouput = myouput & "</facturas>" & vbCrLf
@@ -257,7 +257,7 @@ Public Class FacturasNew
 
         Dim resultSegment As TableQuerySegment(Of FacturasNew)
         If String.IsNullOrEmpty(filtro) Then
-            resultSegment = Table.ExecuteQuerySegmented(Of FacturasNew)(Nothing, continuationtocken)
+            resultSegment = Table.ExecuteQuerySegmented(Of FacturasNew)(New TableQuery(Of FacturasNew)(), continuationtocken)
         Else
             resultSegment = Table.ExecuteQuerySegmented(Of FacturasNew)(query1, continuationtocken)
         End If
@@ -265,16 +265,16 @@ Public Class FacturasNew
         For Each rec In resultSegment.Results
             myresult = myresult & "<factura"
             myresult = myresult & " PartitionKey='" & (If(rec.PartitionKey, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;")) & "'"
-            myresult = myresult & " RowKey='" & rec.RowKey & "'"
+            myresult = myresult & " RowKey='" & System.Security.SecurityElement.Escape(rec.RowKey) & "'"
             myresult = myresult & " Timestamp='" & rec.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "'"
             myresult = myresult & " Correo='" & (If(rec.Correo, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;")) & "'"
             myresult = myresult & " serie='" & (If(rec.Serie, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;")) & "'"
-            myresult = myresult & " folio='" & rec.Folio & "'"
+            myresult = myresult & " folio='" & (If(rec.Folio, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;")) & "'"
             myresult = myresult & " rfcReceptor='" & (If(rec.rfcReceptor, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;")) & "'"
             myresult = myresult & " nombreReceptor='" & (If(rec.NombreReceptor, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;")) & "'"
             myresult = myresult & " fechaTimbrado='" & (If(rec.fechaTimbrado, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;")) & "'"
-            myresult = myresult & " PAC='" & rec.PAC & "'"
-            myresult = myresult & " tipo='" & rec.tipo & "'"
+            myresult = myresult & " PAC='" & (If(rec.PAC, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;")) & "'"
+            myresult = myresult & " tipo='" & (If(rec.tipo, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;")) & "'"
             myresult = myresult & " />" & vbCrLf
         Next
         myresult += "<ContinuationString tocken='" & vbCrLf
@@ -308,15 +308,15 @@ Public Class FacturasNew
 
         Dim resultSegment As TableQuerySegment(Of FacturasNew)
         If String.IsNullOrEmpty(filtro) Then
-            resultSegment = Table.ExecuteQuerySegmented(Of FacturasNew)(Nothing, continuationtocken)
+            resultSegment = Table.ExecuteQuerySegmented(Of FacturasNew)(New TableQuery(Of FacturasNew)(), continuationtocken)
         Else
             resultSegment = Table.ExecuteQuerySegmented(Of FacturasNew)(query1, continuationtocken)
         End If
         continuationtocken = resultSegment.ContinuationToken
         For Each rec In resultSegment.Results
             myresult = myresult & "<factura"
-            myresult = myresult & " PartitionKey='" & rec.PartitionKey & "'"
-            myresult = myresult & " RowKey='" & rec.RowKey & "'"
+            myresult = myresult & " PartitionKey='" & System.Security.SecurityElement.Escape(rec.PartitionKey) & "'"
+            myresult = myresult & " RowKey='" & System.Security.SecurityElement.Escape(rec.RowKey) & "'"
             myresult = myresult & " Timestamp='" & rec.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "'"
             myresult = myresult & " />" & vbCrLf
         Next
@@ -337,7 +337,7 @@ Public Class FacturasNew
 
     Public Function obtenerCancelaciones(ByVal filtro As String, ByVal ContinuationString As String) As String
         Dim tableClient2 As CloudTableClient = storageAccount.CreateCloudTableClient()
-        Table = tableClient2.GetTableReference("CancelacionesNew")
+        Dim Table As CloudTable = tableClient2.GetTableReference("CancelacionesNew")
         Dim query1 As TableQuery(Of FacturasNew) = (New TableQuery(Of FacturasNew)()).Where(filtro)
 
         Dim totalRecords As Integer = 0
@@ -352,8 +352,8 @@ Public Class FacturasNew
         continuationtocken = resultSegment.ContinuationToken
         For Each rec In resultSegment.Results
             myresult = myresult & "<cancelacion"
-            myresult = myresult & " PartitionKey='" & rec.PartitionKey & "'"
-            myresult = myresult & " RowKey='" & rec.RowKey & "'"
+            myresult = myresult & " PartitionKey='" & System.Security.SecurityElement.Escape(rec.PartitionKey) & "'"
+            myresult = myresult & " RowKey='" & System.Security.SecurityElement.Escape(rec.RowKey) & "'"
             myresult = myresult & " Timestamp='" & rec.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "'"
             myresult = myresult & " />" & vbCrLf
         Next
