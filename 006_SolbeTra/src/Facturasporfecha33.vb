@@ -85,7 +85,7 @@ Public Class Facturasporfecha33
     Public Sub New()
     End Sub
     Public Sub insertar()
-        If Not galviren.authorizedAccess() Then
+        If galviren Is Nothing OrElse Not galviren.authorizedAccess() Then
             Mensaje = "Acceso no autorizado"
         Else
             Dim Operation As TableOperation = TableOperation.Insert(Me)
@@ -93,7 +93,7 @@ Public Class Facturasporfecha33
         End If
     End Sub
     Public Sub update()
-        If Not galviren.authorizedAccess() Then
+        If galviren Is Nothing OrElse Not galviren.authorizedAccess() Then
             Mensaje = "Acceso no autorizado"
         Else
             ' An ETag of "*" makes Replace unconditional. It overwrites the stored row whatever
@@ -108,7 +108,7 @@ Public Class Facturasporfecha33
     ''' exists, and Replace fails if it does not.
     ''' </summary>
     Public Sub insertOrUpdate()
-        If Not galviren.authorizedAccess() Then
+        If galviren Is Nothing OrElse Not galviren.authorizedAccess() Then
             Mensaje = "Acceso no autorizado"
         Else
             Table = tableClient.GetTableReference("facturasporfecha33")
@@ -126,7 +126,7 @@ Public Class Facturasporfecha33
     ''' and ETag and Timestamp are not copied.
     ''' </summary>
     Public Sub obtenerFactura()
-        If Not galviren.authorizedAccess() Then
+        If galviren Is Nothing OrElse Not galviren.authorizedAccess() Then
             Mensaje = "Acceso no autorizado"
         Else
             Dim retrieveOperation As TableOperation = TableOperation.Retrieve(Of Facturasporfecha33)(PartitionKey, RowKey)
@@ -169,7 +169,7 @@ Public Class Facturasporfecha33
     ''' inside filtro must therefore name the same RFC, or nothing matches.
     ''' </summary>
     Public Function obtenerFacturasPorFecha(filtro As String) As List(Of Facturasporfecha33)
-        If Not galviren.authorizedAccess() Then
+        If galviren Is Nothing OrElse Not galviren.authorizedAccess() Then
             Mensaje = "Acceso no autorizado"
             Return Nothing
         Else
@@ -202,7 +202,7 @@ Public Class Facturasporfecha33
         End If
     End Function
     Public Function obtenerFacturasPorFecha2(filtro As String) As List(Of Facturasporfecha33)
-        If Not galviren.authorizedAccess() Then
+        If galviren Is Nothing OrElse Not galviren.authorizedAccess() Then
             Mensaje = "Acceso no autorizado"
             Return Nothing
         Else
@@ -236,6 +236,9 @@ Public Class Facturasporfecha33
         ' receiver filter below runs only over the rows that segment returned.
         Dim folios As List(Of Facturasporfecha33) = obtenerFacturasPorFecha("RowKey ge '" & strFechaInicial.Replace("'", "''") & "-00000000-0000-0000-0000-000000000000' and RowKey le '" & strFechaFinal.Replace("'", "''") & "-zzzzzzzz-zzzz-zzzz-zzzz-zzzzzzzzzzzz'")
         Dim dt = ConvertirADataTable(Of Facturasporfecha33)(folios)
+        If dt.Columns.Count = 0 Then
+            Return dt
+        End If
         Dim filteredDataTable As DataTable = dt.Clone()
         Dim filterRows As DataRow() = dt.[Select](condicion)
         For Each row As DataRow In filterRows
