@@ -14,13 +14,13 @@ Public Class FenriBexCLOUD
     'Variables privadas
     Private b As Cassandra.Builder
     Private session As Cassandra.ISession
+    Private cluster As Cassandra.Cluster
     Public Message As String
     'Metodos y funciones
     Public Sub New(
             ByVal user As String, ByVal Password As String, ByVal keySpace As String, ByVal nodes As String())
         b = Cassandra.Cluster.Builder()
         Try
-            Dim cluster As Cassandra.Cluster
 
             For Each s As String In nodes
                 Console.WriteLine("2.-" & s)
@@ -34,12 +34,14 @@ Public Class FenriBexCLOUD
             Message = "Ok."
         Catch ex As Exception
             Message = "Error: " & ex.ToString
+            If cluster IsNot Nothing Then cluster.Dispose()
         End Try
     End Sub
 
     Public Sub Dispose()
         Try
             session.Dispose()
+            If cluster IsNot Nothing Then cluster.Dispose()
         Catch ex As Exception
 
         End Try
@@ -292,7 +294,7 @@ Public Class FenriBexCLOUD
                     Select Case vType
                         Case VariantType.Empty, VariantType.Null
                             cslQuery.Append("Null")
-                        Case VariantType.Integer, VariantType.Long, VariantType.Byte
+                        Case VariantType.Integer, VariantType.Long, VariantType.Byte, VariantType.Short
                             cslQuery.Append(.Value)
                         Case VariantType.Single, VariantType.Double, VariantType.Currency, VariantType.Decimal
                             cslQuery.Append(FormatoDecimal(.Value))
@@ -306,12 +308,14 @@ Public Class FenriBexCLOUD
                             cslQuery.Append("'")
                         Case VariantType.Boolean
                             If .Value = True Then
-                                cslQuery.Append(1)
+                                cslQuery.Append("true")
                             Else
-                                cslQuery.Append(0)
+                                cslQuery.Append("false")
                             End If
                         Case Else
-                            cslQuery.Append("''")
+                            cslQuery.Append("'")
+                            cslQuery.Append(Replace(Convert.ToString(.Value), "'", "''"))
+                            cslQuery.Append("'")
                     End Select
                 Else
                     cslQuery.Append(.Value)
@@ -361,7 +365,7 @@ Public Class FenriBexCLOUD
                             cslQuery.Append(" ")
                             cslQuery.Append(LCase(.FieldName))
                             cslQuery.Append(" = Null")
-                        Case VariantType.Integer, VariantType.Long, VariantType.Byte
+                        Case VariantType.Integer, VariantType.Long, VariantType.Byte, VariantType.Short
                             cslQuery.Append(" ")
                             cslQuery.Append(LCase(.FieldName))
                             cslQuery.Append(" = " & .Value)
@@ -384,9 +388,9 @@ Public Class FenriBexCLOUD
                             cslQuery.Append(" ")
                             cslQuery.Append(LCase(.FieldName))
                             If .Value = True Then
-                                cslQuery.Append(" = 1")
+                                cslQuery.Append(" = true")
                             Else
-                                cslQuery.Append(" = 0")
+                                cslQuery.Append(" = false")
                             End If
                         Case Else
                             cslQuery.Append(" ")
