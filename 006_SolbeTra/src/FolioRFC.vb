@@ -32,8 +32,10 @@ Public Class FolioRFC
         Table.Execute(Operation)
     End Sub
     Public Sub update()
-        ' Unconditional replace: the last writer's Folio wins.
-        ETag = "*"
+        ' Replace conditioned on the ETag read by obtenerFolio; unconditional when none was read.
+        If String.IsNullOrEmpty(ETag) Then
+            ETag = "*"
+        End If
         Dim Operation As TableOperation = TableOperation.Replace(Me)
         Table.Execute(Operation)
     End Sub
@@ -45,7 +47,11 @@ Public Class FolioRFC
         If (Not IsNothing(retrievedResult.Result)) Then
             update()
         Else
-            insertar()
+            Try
+                insertar()
+            Catch ex As StorageException When ex.RequestInformation IsNot Nothing AndAlso ex.RequestInformation.HttpStatusCode = 409
+                update()
+            End Try
         End If
     End Sub
     ''' <summary>
@@ -60,6 +66,7 @@ Public Class FolioRFC
         Dim retrievedResult As TableResult = Table.Execute(retrieveOperation)
         If (Not IsNothing(retrievedResult.Result)) Then
             Me.Folio = DirectCast(retrievedResult.Result, FolioRFC).Folio
+            Me.ETag = DirectCast(retrievedResult.Result, FolioRFC).ETag
             Mensaje = "Ok"
         Else
             Mensaje = "Error al recuperar el folio"
