@@ -107,9 +107,18 @@ Public Class ScriptTests
     End Sub
 
     <Fact>
-    Public Sub RunFromDatabase2CorreUnScriptCSharp()
+    Public Sub RunFromDatabase2CorreUnScriptCSharpYLuegoUnoVB()
         Dim t = BaseConScript(Script("CSharp"), 1)
-        Assert.Equal("u1:p1", New SolbeTra.GalviRenToolsV20().RunFromDatabase2("Cierre", t.ConnectionString(), "p1", "u1", "caja1", Carpeta()))
+        Dim g As New SolbeTra.GalviRenToolsV20
+        Assert.Equal("u1:p1", g.RunFromDatabase2("Cierre", t.ConnectionString(), "p1", "u1", "caja1", Carpeta()))
+        t.Reset()
+        t.CreateInsert("formatosdelta")
+        t.AddField("formato", "Otro")
+        t.AddField("codigo", Script("VisualBasic"))
+        t.AddField("referencias", "")
+        t.AddField("csharp", 0)
+        Assert.Equal("Ok.", t.Exec())
+        Assert.Equal("u1:p2", g.RunFromDatabase2("Otro", t.ConnectionString(), "p2", "u1", "caja1", Carpeta()))
     End Sub
 
     <Fact>

@@ -75,7 +75,7 @@ Public Class GalviRenToolsV20
         miSQLTool = New SQLServerToolsV20
         dt = miSQLTool.SQLTable("SELECT * FROM formatosdelta WHERE formato = '" & scriptName.Replace("'", "''") & "'", ConnectionString)
         If dt.Rows.Count = 0 Then Return "Error script no localizado"
-        If dt.Rows(0)("csharp") & "" = "1" Then Me.setLenguage("CSharp")
+        If dt.Rows(0)("csharp") & "" = "1" Then Me.setLenguage("CSharp") Else Me.setLenguage("VisualBasic")
 
         Result = RunAssembly2(dt.Rows(0)("codigo"), scriptName, Now, System.Text.RegularExpressions.Regex.Replace(dt.Rows(0)("referencias").ToString, "(?i)\{app\}", Function(m) AppPath), Uid, Estacion, AppPath, ConnectionString, True, parameters)
         If Result.ToLower.IndexOf("error") >= 0 Then
@@ -108,7 +108,7 @@ Public Class GalviRenToolsV20
             If System.IO.File.Exists(FileDll) Then
                 ''Cargando el Assembly que esta compilado en DLL
                 Dim fechaDLL As DateTime
-                fechaDLL = System.IO.File.GetCreationTime(FileDll)
+                fechaDLL = System.IO.File.GetLastWriteTime(FileDll)
                 'Si el fichero no requiere actualizacion se carga
                 If fechaDLL >= DateReference Then
                     Dim ExeAssembly2 As System.Reflection.Assembly
@@ -178,7 +178,7 @@ Public Class GalviRenToolsV20
             Try
                 ReturnValue = oExecInstance.ReturnValue
             Catch ex As Exception
-
+                ReturnValue = ""
             End Try
             oExecInstance = Nothing
         Catch ex As Exception
@@ -481,7 +481,7 @@ Public Class GalviRenToolsV20
                 Errors += String.Format("Línea:{0} Columna:{1} -->{2}{3}", x.Line, x.Column, x.ErrorText, vbCrLf)
             Next
             cr.TempFiles.Delete()
-            Return Errors
+            Return "Error: " & Errors
         Else
             Try
                 cr.TempFiles.Delete()
@@ -606,7 +606,7 @@ Public Class GalviRenToolsV20
                 Errors += String.Format("Línea:{0} Columna:{1} -->{2}{3}", x.Line, x.Column, x.ErrorText, vbCrLf)
             Next
             cr.TempFiles.Delete()
-            Return Errors
+            Return "Error: " & Errors
         Else
             oExecInstance = cr.CompiledAssembly.CreateInstance("MainClass")
             Return "Ok."
@@ -661,7 +661,7 @@ Public Class GalviRenToolsV20
                 Errors += String.Format("Línea:{0} Columna:{1} -->{2}{3}", x.Line, x.Column, x.ErrorText, vbCrLf)
             Next
             cr.TempFiles.Delete()
-            Return Errors
+            Return "Error: " & Errors
         Else
             oExecInstance = cr.CompiledAssembly.CreateInstance("MainClass")
             Return "Ok."
@@ -719,7 +719,7 @@ Public Class GalviRenToolsV20
         Try
             Dim dllFile As FileInfo
             dllFile = New FileInfo(FileDll)
-            If dllFile.CreationTime < DateReference Then
+            If dllFile.LastWriteTime < dateTimeLimite Then
                 Result = CompileScriptToDll2(Codigo, AssemblyName, references, Uid, Estacion, AppPath, ConnectionString, False)
                 If Result <> "Ok." Then
                     Return Result
@@ -921,12 +921,17 @@ Public Class GalviRenToolsV20
                 postStream.Close()
             End If
             hwresponse = DirectCast(hwrequest.GetResponse(), System.Net.HttpWebResponse)
-
-            If hwresponse.StatusCode = System.Net.HttpStatusCode.OK Then
-                Dim responseStream As System.IO.StreamReader = New System.IO.StreamReader(hwresponse.GetResponseStream())
-                responseData = responseStream.ReadToEnd()
-            End If
-            hwresponse.Close()
+            Try
+                If hwresponse.StatusCode = System.Net.HttpStatusCode.OK Then
+                    Dim responseStream As System.IO.StreamReader = New System.IO.StreamReader(hwresponse.GetResponseStream())
+                    responseData = responseStream.ReadToEnd()
+                End If
+            Finally
+                hwresponse.Close()
+            End Try
+        Catch e As System.Net.WebException
+            If e.Response IsNot Nothing Then e.Response.Close()
+            responseData = "Error: " & e.Message
         Catch e As Exception
             responseData = "Error: " & e.Message
         End Try
