@@ -37,16 +37,18 @@ Public Class GlobalFunctions
     ''' </summary>
     Public Function ExecSQL(SQL As String, ConnectionString As String) As String
         Try
-            Dim sqlConnection = New SqlClient.SqlConnection
-            sqlConnection.ConnectionString = ConnectionString
-            sqlConnection.Open()
-            Dim sqlCommand As SqlClient.SqlCommand = sqlConnection.CreateCommand()
-            sqlCommand.CommandText = SQL
-            sqlCommand.ExecuteNonQuery()
-            sqlCommand.Dispose()
-            sqlConnection.Close()
-            sqlConnection.Dispose()
-            Return "Ok."
+            Using sqlConnection = New SqlClient.SqlConnection
+                sqlConnection.ConnectionString = ConnectionString
+                sqlConnection.Open()
+                Using sqlCommand As SqlClient.SqlCommand = sqlConnection.CreateCommand()
+                    sqlCommand.CommandText = SQL
+                    sqlCommand.ExecuteNonQuery()
+                    sqlCommand.Dispose()
+                    sqlConnection.Close()
+                    sqlConnection.Dispose()
+                    Return "Ok."
+                End Using
+            End Using
         Catch ex As Exception
             Return ex.Message
         End Try
@@ -107,28 +109,30 @@ Public Class GlobalFunctions
             Dim ieKey As RegistryKey
 
             ieKey = Registry.LocalMachine.OpenSubKey(InternetExplorerRootKey)
+            Using ieKey
 
-            If ieKey IsNot Nothing Then
-                Dim version As Object
+                If ieKey IsNot Nothing Then
+                    Dim version As Object
 
-                ' svcVersion is read first because for IE 10 and later the Version value holds a
-                ' 9.x string.
-                version = If(ieKey.GetValue("svcVersion", Nothing), ieKey.GetValue("Version", Nothing))
+                    ' svcVersion is read first because for IE 10 and later the Version value holds a
+                    ' 9.x string.
+                    version = If(ieKey.GetValue("svcVersion", Nothing), ieKey.GetValue("Version", Nothing))
 
-                If version IsNot Nothing Then
-                    Dim versionString As String
-                    Dim separatorIndex As Integer
+                    If version IsNot Nothing Then
+                        Dim versionString As String
+                        Dim separatorIndex As Integer
 
-                    versionString = version.ToString()
-                    separatorIndex = versionString.IndexOf("."c)
+                        versionString = version.ToString()
+                        separatorIndex = versionString.IndexOf("."c)
 
-                    If separatorIndex <> -1 Then
-                        ' Only the text before the first dot counts: "11.0.9600" gives 11. With no
-                        ' dot, 0 is returned.
-                        Integer.TryParse(versionString.Substring(0, separatorIndex), result)
+                        If separatorIndex <> -1 Then
+                            ' Only the text before the first dot counts: "11.0.9600" gives 11. With no
+                            ' dot, 0 is returned.
+                            Integer.TryParse(versionString.Substring(0, separatorIndex), result)
+                        End If
                     End If
                 End If
-            End If
+            End Using
         Catch ex As System.Security.SecurityException
             'The user lacks appropriate permissions to read from the registry key.
         Catch ex As UnauthorizedAccessException
@@ -162,21 +166,23 @@ Public Class GlobalFunctions
 
             ' If the key does not exist this returns Nothing and the result stays Default.
             key = Registry.CurrentUser.OpenSubKey(BrowserEmulationKey, True)
+            Using key
 
-            If key IsNot Nothing Then
-                Dim programName As String
-                Dim value As Object
+                If key IsNot Nothing Then
+                    Dim programName As String
+                    Dim value As Object
 
-                ' The value name is the executable's file name, so the setting follows the exe
-                ' name, not its path.
-                programName = IO.Path.GetFileName(Environment.GetCommandLineArgs()(0))
-                value = key.GetValue(programName, Nothing)
+                    ' The value name is the executable's file name, so the setting follows the exe
+                    ' name, not its path.
+                    programName = IO.Path.GetFileName(Environment.GetCommandLineArgs()(0))
+                    value = key.GetValue(programName, Nothing)
 
-                If value IsNot Nothing Then
-                    ' Any stored number converts, even one not in the enum.
-                    result = CType(Convert.ToInt32(value), BrowserEmulationVersion)
+                    If value IsNot Nothing Then
+                        ' Any stored number converts, even one not in the enum.
+                        result = CType(Convert.ToInt32(value), BrowserEmulationVersion)
+                    End If
                 End If
-            End If
+            End Using
         Catch ex As System.Security.SecurityException
             'The user lacks appropriate permissions to read from or write to the registry key.
         Catch ex As UnauthorizedAccessException
@@ -223,27 +229,28 @@ Public Class GlobalFunctions
         Try
             Dim key As RegistryKey
 
-            ' OpenSubKey never creates the key, so when it is absent the result is False and
-            ' nothing is written.
-            key = Registry.CurrentUser.OpenSubKey(BrowserEmulationKey, True)
+            ' CreateSubKey creates the key when it is absent and opens it for writing.
+            key = Registry.CurrentUser.CreateSubKey(BrowserEmulationKey)
+            Using key
 
-            If key IsNot Nothing Then
-                Dim programName As String
+                If key IsNot Nothing Then
+                    Dim programName As String
 
-                programName = IO.Path.GetFileName(Environment.GetCommandLineArgs()(0))
+                    programName = IO.Path.GetFileName(Environment.GetCommandLineArgs()(0))
 
-                ' Default is stored as no value at all. DeleteValue with False does not throw when
-                ' the value is already gone.
-                If browserEmulationVersion__1 <> BrowserEmulationVersion.[Default] Then
-                    'If it"s a valid value, update or create the value
-                    key.SetValue(programName, CInt(browserEmulationVersion__1), RegistryValueKind.DWord)
-                Else
-                    'Otherwise, delete the value
-                    key.DeleteValue(programName, False)
+                    ' Default is stored as no value at all. DeleteValue with False does not throw when
+                    ' the value is already gone.
+                    If browserEmulationVersion__1 <> BrowserEmulationVersion.[Default] Then
+                        'If it"s a valid value, update or create the value
+                        key.SetValue(programName, CInt(browserEmulationVersion__1), RegistryValueKind.DWord)
+                    Else
+                        'Otherwise, delete the value
+                        key.DeleteValue(programName, False)
+                    End If
+
+                    result = True
                 End If
-
-                result = True
-            End If
+            End Using
         Catch ex As System.Security.SecurityException
             'The user lacks appropriate permissions to read from or write to the registry key.
         Catch ex As UnauthorizedAccessException
