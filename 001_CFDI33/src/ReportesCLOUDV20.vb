@@ -22,13 +22,20 @@ Public Class ReportesCLOUDV20
     Private m_report As New StiReport
     Private m_data As DataSet
     Private m_reportname As String
+    Private Shared s_resolveLock As New Object
+    Private Shared s_resolveHooked As Boolean
 
     Public Sub New()
         MyBase.New()
         Debug.Print("New()")
         ' Under a COM host, probing starts in the host executable's folder, so Stimulsoft
         ' assemblies are loaded from this assembly's folder instead.
-        AddHandler AppDomain.CurrentDomain.AssemblyResolve, AddressOf CurrentDomain_AssemblyResolve
+        SyncLock s_resolveLock
+            If Not s_resolveHooked Then
+                AddHandler AppDomain.CurrentDomain.AssemblyResolve, AddressOf CurrentDomain_AssemblyResolve
+                s_resolveHooked = True
+            End If
+        End SyncLock
         ' These engine options are shared by all instances: collect garbage every 5 processed
         ' pages and keep 10 pages in quick access.
         StiOptions.Engine.ReportCache.AmountOfProcessedPagesForStartGCCollect = 5
@@ -144,10 +151,11 @@ Public Class ReportesCLOUDV20
             StiOptions.Engine.HideMessages = True
             m_report.Render()
             m_report.ExportDocument(StiExportFormat.Pdf, sFile)
-            StiOptions.Engine.HideMessages = False
             ExportToPDF = "Ok."
         Catch ex As Exception
             ExportToPDF = ex.Message
+        Finally
+            StiOptions.Engine.HideMessages = False
         End Try
     End Function
 
