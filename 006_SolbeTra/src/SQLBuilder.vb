@@ -222,7 +222,7 @@ Public Class SQLBuilder
 
                     Case VariantType.Empty, VariantType.Null
                         strInsert.Append("Null")
-                    Case VariantType.Integer, VariantType.Long, VariantType.Byte
+                    Case VariantType.Integer, VariantType.Long, VariantType.Byte, VariantType.Short
                         strInsert.Append(.Value)
                     Case VariantType.Single, VariantType.Double, VariantType.Currency, VariantType.Decimal
                         strInsert.Append(FormatoDecimal(.Value))
@@ -243,7 +243,13 @@ Public Class SQLBuilder
                             strInsert.Append(0)
                         End If
                     Case Else
-                        strInsert.Append("''")
+                        If .Value Is Nothing Then
+                            strInsert.Append("Null")
+                        Else
+                            strInsert.Append("'")
+                            strInsert.Append(Replace(.Value.ToString, "'", "''"))
+                            strInsert.Append("'")
+                        End If
                 End Select
             End With
 
@@ -323,9 +329,13 @@ Public Class SQLBuilder
 
                         strUpdate.Append(" ")
                         strUpdate.Append(LCase(.FieldName))
-                        strUpdate.Append(" = '")
-                        strUpdate.Append(Replace(.Value.ToString, "'", "''"))
-                        strUpdate.Append("'")
+                        If .Value Is Nothing Then
+                            strUpdate.Append(" = Null")
+                        Else
+                            strUpdate.Append(" = '")
+                            strUpdate.Append(Replace(.Value.ToString, "'", "''"))
+                            strUpdate.Append("'")
+                        End If
 
                 End Select
             End With
