@@ -25,16 +25,17 @@ Public Class SQLServerToolsV20
 
     Public Function Execute(ByVal sSQL As String) As String
         Try
-            Dim oCnn As New SqlConnection
-            oCnn.ConnectionString = ConnectionString()
-            oCnn.Open()
-            Dim oCmd As SqlCommand
-            oCmd = oCnn.CreateCommand
-            oCmd.CommandText = sSQL
-            oCmd.ExecuteNonQuery()
-            oCmd.Dispose()
-            oCnn.Close()
-            oCnn.Dispose()
+            Using oCnn As New SqlConnection
+                oCnn.ConnectionString = ConnectionString()
+                oCnn.Open()
+                Using oCmd As SqlCommand = oCnn.CreateCommand
+                    oCmd.CommandText = sSQL
+                    oCmd.ExecuteNonQuery()
+                    oCmd.Dispose()
+                End Using
+                oCnn.Close()
+                oCnn.Dispose()
+            End Using
             Return "Ok."
         Catch ex As Exception
             Return ex.Message
@@ -213,16 +214,17 @@ Public Class SQLServerToolsV20
 
     Public Function SQLExec(ByVal sSQL As String) As String
         Try
-            Dim oCnn As New SqlConnection
-            oCnn.ConnectionString = ConnectionString()
-            oCnn.Open()
-            Dim oCmd As SqlCommand
-            oCmd = oCnn.CreateCommand
-            oCmd.CommandText = sSQL
-            oCmd.ExecuteNonQuery()
-            oCmd.Dispose()
-            oCnn.Close()
-            oCnn.Dispose()
+            Using oCnn As New SqlConnection
+                oCnn.ConnectionString = ConnectionString()
+                oCnn.Open()
+                Using oCmd As SqlCommand = oCnn.CreateCommand
+                    oCmd.CommandText = sSQL
+                    oCmd.ExecuteNonQuery()
+                    oCmd.Dispose()
+                End Using
+                oCnn.Close()
+                oCnn.Dispose()
+            End Using
             Return "Ok."
         Catch ex As Exception
             Return "Error:" & ex.ToString
