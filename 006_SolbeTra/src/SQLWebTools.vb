@@ -44,7 +44,7 @@ Public Class SQLWebTools
 
     Public Function SQLTable(ByVal SQL As String, ByVal sConnection As String) As System.Data.DataTable
         Dim rt As SQLWebConnection.SQLResult
-        rt = sqlweb.SelectSQL(SQL, ConnectionString)
+        rt = sqlweb.SelectSQL(SQL, sConnection)
         If rt.IsOk Then Return rt.Table Else Throw New Exception(rt.LastError)
     End Function
 
