@@ -237,7 +237,7 @@ Public Class SQLiteBuilder
                     Case vbEmpty, vbNull
                         sb.Append("Null")
 
-                    Case vbInteger, vbLong, vbByte
+                    Case vbInteger, vbLong, vbByte, VariantType.Short
                         sb.Append(.Value)
                     Case vbSingle, vbDouble, vbCurrency, vbDecimal
                         sb.Append(FormatoDecimal(.Value))
@@ -247,7 +247,7 @@ Public Class SQLiteBuilder
                         sb.Append(Format(.Value, "yyyy-MM-dd"))
                         sb.Append("'")
 
-                    Case vbString
+                    Case vbString, VariantType.Char
                         sb.Append("'")
                         sb.Append(Replace(.Value, "'", "''"))
                         sb.Append("'")
@@ -259,7 +259,11 @@ Public Class SQLiteBuilder
                             sb.Append(0)
                         End If
                     Case Else
-                        sb.Append("''")
+                        If TypeOf .Value Is Guid Then
+                            sb.Append("'" & .Value.ToString() & "'")
+                        Else
+                            sb.Append("''")
+                        End If
 
                 End Select
             End With
@@ -301,7 +305,7 @@ Public Class SQLiteBuilder
                         sb.Append(" ")
                         sb.Append(LCase(.FieldName))
                         sb.Append(" = Null")
-                    Case vbInteger, vbLong, vbByte
+                    Case vbInteger, vbLong, vbByte, VariantType.Short
                         sb.Append(" ")
                         sb.Append(LCase(.FieldName))
                         sb.Append(" = " & .Value)
@@ -315,7 +319,7 @@ Public Class SQLiteBuilder
                         sb.Append(LCase(.FieldName) & " = '")
                         sb.Append(Format(.Value, "yyyy-MM-dd"))
                         sb.Append("'")
-                    Case vbString
+                    Case vbString, VariantType.Char
                         sb.Append(" ")
                         sb.Append(LCase(.FieldName))
                         sb.Append(" = '")
@@ -330,7 +334,13 @@ Public Class SQLiteBuilder
                             sb.Append(" = 0")
                         End If
                     Case Else
-                        MsgBox("Error de tipo desconocido")
+                        If TypeOf .Value Is Guid Then
+                            sb.Append(" ")
+                            sb.Append(LCase(.FieldName))
+                            sb.Append(" = '" & .Value.ToString() & "'")
+                        Else
+                            MsgBox("Error de tipo desconocido")
+                        End If
                 End Select
 
             End With
