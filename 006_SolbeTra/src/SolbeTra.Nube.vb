@@ -53,6 +53,9 @@ Partial Public Class SolbeTra
             If Not String.IsNullOrEmpty(Attach1) And String.IsNullOrEmpty(Attach2) Then
                 Return myweb.EnviaCorreoCuenta(m_rfc, fromAddressName, toAddress, toAddressName, Subject, body, "YOUR_MAIL_SERVICE_PASSWORD", IsHTML, System.IO.Path.GetFileName(Attach1), Convert.ToBase64String(System.IO.File.ReadAllBytes(Attach1)), "", "")
             End If
+            If String.IsNullOrEmpty(Attach1) And Not String.IsNullOrEmpty(Attach2) Then
+                Return myweb.EnviaCorreoCuenta(m_rfc, fromAddressName, toAddress, toAddressName, Subject, body, "YOUR_MAIL_SERVICE_PASSWORD", IsHTML, "", "", Path.GetFileName(Attach2), Convert.ToBase64String(System.IO.File.ReadAllBytes(Attach2)))
+            End If
             If String.IsNullOrEmpty(Attach1) And String.IsNullOrEmpty(Attach2) Then
                 Return myweb.EnviaCorreoCuenta(m_rfc, fromAddressName, toAddress, toAddressName, Subject, body, "YOUR_MAIL_SERVICE_PASSWORD", IsHTML, "", "", "", "")
             End If
