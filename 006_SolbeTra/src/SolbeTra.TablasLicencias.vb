@@ -361,7 +361,7 @@ Partial Public Class SolbeTra
             Catch ex As Exception
                 Return "Error en la estructura del XML -->" & ex.ToString
             End Try
-            If String.IsNullOrEmpty(xmlDoc.DocumentElement.Attributes("RFC").InnerText) Then
+            If xmlDoc.DocumentElement.Attributes("RFC") Is Nothing OrElse String.IsNullOrEmpty(xmlDoc.DocumentElement.Attributes("RFC").InnerText) Then
                 Return "Error en la estructura del XML --> Es necesario que indique el nombre de la cuenta en el nodo 'rfc'"
             End If
             Try
@@ -421,7 +421,7 @@ Partial Public Class SolbeTra
         End Function
         Public Function obtenerFacturaMedianteGUIDDeVenta(rfc As String, guid As String) As String
             Dim bVentas As New ventasfacturadas
-            Dim ResultadoVentas As String = bVentas.obtenerventas("PartitionKey eq '" & Replace(rfc, "'", "''") & "' and RowKey = '" & Replace(guid, "'", "''") & "'", "")
+            Dim ResultadoVentas As String = bVentas.obtenerventas("PartitionKey eq '" & Replace(rfc, "'", "''") & "' and RowKey eq '" & Replace(guid, "'", "''") & "'", "")
             If ResultadoVentas.IndexOf("Error:") >= 0 Then
                 Return ResultadoVentas
             End If
@@ -459,7 +459,7 @@ Partial Public Class SolbeTra
             End Try
         End Function
         Public Function getServerDate() As String
-            Dim x As Date = Now
+            Dim x As Date = Date.UtcNow
             x = x.AddHours(-5)
             Return x.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ")
         End Function
