@@ -202,9 +202,9 @@ Public Class Traspasos
         End If
         Console.WriteLine(galviren.getAccount)
         Console.WriteLine(sucursalOrigen + "=" + guid + "-" + puid)
-        ' The RowKey is origin branch, "=", transfer guid, "-", line puid. For example, "S1", "g7"
+        ' The RowKey is destination branch, "=", transfer guid, "-", line puid. For example, "S1", "g7"
         ' and "p3" give "S1=g7-p3".
-        Dim traspaso As Traspasos = New Traspasos(galviren, sucursalOrigen + "=" + guid + "-" + puid)
+        Dim traspaso As Traspasos = New Traspasos(galviren, sucursalDestino + "=" + guid + "-" + puid)
         Dim result = traspaso.obtenerTraspaso
         If result <> "Ok." Then
             Return result
@@ -225,7 +225,7 @@ Public Class Traspasos
             ' but an error text is returned.
             traspaso.update(galviren)
 
-            Dim download As downloadTraspasos = New downloadTraspasos(galviren, puid, sucursalOrigen + "=" + guid + "-" + puid, sucursalDestino)
+            Dim download As downloadTraspasos = New downloadTraspasos(galviren, puid, sucursalDestino + "=" + guid + "-" + puid, sucursalDestino)
             download.insertar(galviren)
 
             Return "Ok."
@@ -242,7 +242,7 @@ Public Class Traspasos
             ' Each line in the XML writes one row and one download record. An exception partway
             ' through leaves the earlier lines already written.
             For Each partida As traspasoxmlPartida In traspaso.partidas
-                ' This key uses the destination branch, unlike the origin-based key in
+                ' This key uses the destination branch, like the key in
                 ' confirmaTraspaso.
                 Dim tras As Traspasos = New Traspasos(galviren, traspaso.sucursalDestino + "=" + traspaso.guid + "-" + partida.puid)
                 ' The read loads any stored row first, so fields not reassigned below keep their
@@ -301,8 +301,8 @@ Public Class Traspasos
 
             For Each traspaso In traspasos
                 Excel.AppendLine("<traspaso")
-                Excel.AppendLine("traspasoRowKey='" + traspaso.traspasoRowKey + "'")
-                Excel.AppendLine("sucursal='" + traspaso.sucursal + "'")
+                Excel.AppendLine("traspasoRowKey='" + System.Security.SecurityElement.Escape(traspaso.traspasoRowKey) + "'")
+                Excel.AppendLine("sucursal='" + System.Security.SecurityElement.Escape(traspaso.sucursal) + "'")
                 Excel.AppendLine("/>")
             Next
 
