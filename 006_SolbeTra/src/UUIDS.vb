@@ -39,8 +39,9 @@ Public Class UUIDS
     Private Table As CloudTable
     Dim tableClient As CloudTableClient
     Sub New(ByVal UUID As String, ByVal RFC As String, ByVal correo As String, ByVal folio As String, ByVal serie As String, ByVal rfcReceptor As String, ByVal nombreReceptor As String, ByVal fechaTimbrado As String, ByVal PAC As String, ByVal estado As String, ByVal Total As String, ByVal Moneda As String, ByVal TipoDeCambio As String, ByVal tipo As String)
-        Me.PartitionKey = Now.ToString("yyyy-MM-dd")
-        Me.RowKey = Now.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & UUID
+        Dim ahora As DateTime = DateTime.UtcNow
+        Me.PartitionKey = ahora.ToString("yyyy-MM-dd")
+        Me.RowKey = ahora.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & UUID
         Me.rfc = RFC
         Me.Correo = correo
         Me.Folio = folio
@@ -148,7 +149,7 @@ Public Class UUIDS
         Dim Continuationiniciotoken As TableContinuationToken = Nothing
         Dim sResultadoInicio As TableQuerySegment(Of UUIDS)
 
-        sResultadoInicio = tblUUIDS.ExecuteQuerySegmented(Of UUIDS)(Nothing, Continuationiniciotoken, Nothing, Nothing)
+        sResultadoInicio = tblUUIDS.ExecuteQuerySegmented(Of UUIDS)(New TableQuery(Of UUIDS)(), Continuationiniciotoken, Nothing, Nothing)
         Continuationiniciotoken = sResultadoInicio.ContinuationToken
         If Continuationiniciotoken IsNot Nothing Then
             Return Nothing
@@ -157,17 +158,17 @@ Public Class UUIDS
         'obtenemos nuestras facturas.        
         For Each Entidad In sResultadoInicio.Results
             resultado += "<factura"
-            resultado += " PartitionKey='" & Entidad.PartitionKey & "'"
-            resultado += " RowKey='" & Entidad.RowKey & "'"
+            resultado += " PartitionKey='" & System.Security.SecurityElement.Escape(Entidad.PartitionKey) & "'"
+            resultado += " RowKey='" & System.Security.SecurityElement.Escape(Entidad.RowKey) & "'"
             resultado += " Timestamp='" & Entidad.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "'"
-            resultado += " Correo='" & Entidad.Correo & "'"
-            resultado += " serie='" & Entidad.Serie & "'"
-            resultado += " folio='" & Entidad.Folio & "'"
-            resultado += " rfcReceptor='" & Entidad.rfcReceptor & "'"
-            resultado += " nombreReceptor='" & Entidad.NombreReceptor & "'"
-            resultado += " fechaTimbrado='" & Entidad.fechaTimbrado & "'"
-            resultado += " PAC='" & Entidad.PAC & "'"
-            resultado += " tipo='" & Entidad.tipo & "'"
+            resultado += " Correo='" & System.Security.SecurityElement.Escape(Entidad.Correo) & "'"
+            resultado += " serie='" & System.Security.SecurityElement.Escape(Entidad.Serie) & "'"
+            resultado += " folio='" & System.Security.SecurityElement.Escape(Entidad.Folio) & "'"
+            resultado += " rfcReceptor='" & System.Security.SecurityElement.Escape(Entidad.rfcReceptor) & "'"
+            resultado += " nombreReceptor='" & System.Security.SecurityElement.Escape(Entidad.NombreReceptor) & "'"
+            resultado += " fechaTimbrado='" & System.Security.SecurityElement.Escape(Entidad.fechaTimbrado) & "'"
+            resultado += " PAC='" & System.Security.SecurityElement.Escape(Entidad.PAC) & "'"
+            resultado += " tipo='" & System.Security.SecurityElement.Escape(Entidad.tipo) & "'"
             resultado += " />" & vbCrLf
 
         Next
@@ -189,7 +190,7 @@ Public Class UUIDS
         Dim sResultadoTotal As TableQuerySegment(Of UUIDS)
 
         If String.IsNullOrEmpty(filtro) Then
-            sResultadoTotal = Table.ExecuteQuerySegmented(Of UUIDS)(Nothing, Continuationtoken, Nothing, Nothing)
+            sResultadoTotal = Table.ExecuteQuerySegmented(Of UUIDS)(New TableQuery(Of UUIDS)(), Continuationtoken, Nothing, Nothing)
         Else
             sResultadoTotal = Table.ExecuteQuerySegmented(query, Continuationtoken, Nothing, Nothing)
         End If
@@ -199,22 +200,22 @@ Public Class UUIDS
         'obtenemos nuestras facturas.        
         For Each Entidad In sResultadoTotal.Results
             resultado += "<factura"
-            resultado += " PartitionKey='" & If(Entidad.PartitionKey, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("\", "&quot;").Replace("'", "&apos;") & "'"
-            resultado += " RowKey='" & Entidad.RowKey & "'"
-            resultado += " rfc='" & If(Entidad.rfc, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("\", "&quot;").Replace("'", "&apos;") & "'"
+            resultado += " PartitionKey='" & If(Entidad.PartitionKey, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
+            resultado += " RowKey='" & System.Security.SecurityElement.Escape(Entidad.RowKey) & "'"
+            resultado += " rfc='" & If(Entidad.rfc, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
             resultado += " Timestamp='" & Entidad.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "'"
-            resultado += " Correo='" & If(Entidad.Correo, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("\", "&quot;").Replace("'", "&apos;") & "'"
-            resultado += " serie='" & If(Entidad.Serie, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("\", "&quot;").Replace("'", "&apos;") & "'"
-            resultado += " folio='" & Entidad.Folio & "'"
-            resultado += " rfcReceptor='" & If(Entidad.rfcReceptor, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("\", "&quot;").Replace("'", "&apos;") & "'"
-            resultado += " nombreReceptor='" & If(Entidad.NombreReceptor, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("\", "&quot;").Replace("'", "&apos;") & "'"
-            resultado += " fechaTimbrado='" & If(Entidad.fechaTimbrado, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("\", "&quot;").Replace("'", "&apos;") & "'"
-            resultado += " estado='" & If(Entidad.Estado, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("\", "&quot;").Replace("'", "&apos;") & "'"
-            resultado += " total='" & If(Entidad.Total, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("\", "&quot;").Replace("'", "&apos;") & "'"
-            resultado += " tipoDeCambio='" & If(Entidad.tipoDeCambio, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("\", "&quot;").Replace("'", "&apos;") & "'"
-            resultado += " moneda='" & If(Entidad.Moneda, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("\", "&quot;").Replace("'", "&apos;") & "'"
-            resultado += " PAC='" & Entidad.PAC & "'"
-            resultado += " tipo='" & Entidad.tipo & "'"
+            resultado += " Correo='" & If(Entidad.Correo, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
+            resultado += " serie='" & If(Entidad.Serie, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
+            resultado += " folio='" & If(Entidad.Folio, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
+            resultado += " rfcReceptor='" & If(Entidad.rfcReceptor, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
+            resultado += " nombreReceptor='" & If(Entidad.NombreReceptor, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
+            resultado += " fechaTimbrado='" & If(Entidad.fechaTimbrado, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
+            resultado += " estado='" & If(Entidad.Estado, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
+            resultado += " total='" & If(Entidad.Total, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
+            resultado += " tipoDeCambio='" & If(Entidad.tipoDeCambio, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
+            resultado += " moneda='" & If(Entidad.Moneda, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
+            resultado += " PAC='" & If(Entidad.PAC, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
+            resultado += " tipo='" & If(Entidad.tipo, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
             resultado += " />" & vbCrLf
 
         Next
@@ -245,7 +246,7 @@ Public Class UUIDS
         Dim sResultadoTotal As TableQuerySegment(Of UUIDS)
 
         If String.IsNullOrEmpty(filtro) Then
-            sResultadoTotal = Table.ExecuteQuerySegmented(Of UUIDS)(Nothing, Continuationtoken, Nothing, Nothing)
+            sResultadoTotal = Table.ExecuteQuerySegmented(Of UUIDS)(New TableQuery(Of UUIDS)(), Continuationtoken, Nothing, Nothing)
         Else
             sResultadoTotal = Table.ExecuteQuerySegmented(query, Continuationtoken, Nothing, Nothing)
         End If
@@ -255,8 +256,8 @@ Public Class UUIDS
         For Each Entidad In sResultadoTotal.Results
             resultado += "<factura"
 
-            resultado += " PartitionKey='" & Entidad.PartitionKey & "'"
-            resultado += " RowKey='" & Entidad.RowKey & "'"
+            resultado += " PartitionKey='" & System.Security.SecurityElement.Escape(Entidad.PartitionKey) & "'"
+            resultado += " RowKey='" & System.Security.SecurityElement.Escape(Entidad.RowKey) & "'"
             resultado += " Timestamp='" & Entidad.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "'"
             resultado += " />" & vbCrLf
 
@@ -276,7 +277,7 @@ Public Class UUIDS
 
     Public Function obtenerCancelaciones(ByVal filtro As String, ByVal ContinuationString As String) As String
         Dim tableClient As CloudTableClient = storageAccount.CreateCloudTableClient()
-        Table = tableClient.GetTableReference("Cancelaciones")
+        Dim Table As CloudTable = tableClient.GetTableReference("Cancelaciones")
         Dim query As TableQuery(Of UUIDS) = New TableQuery(Of UUIDS)().Where(filtro)
         Dim skip As Integer = 0
         Dim resultado As String = ""
@@ -296,8 +297,8 @@ Public Class UUIDS
         For Each Entidad In sResultadoTotal.Results
             resultado += "<cancelacion"
 
-            resultado += " PartitionKey='" & Entidad.PartitionKey & "'"
-            resultado += " RowKey='" & Entidad.RowKey & "'"
+            resultado += " PartitionKey='" & System.Security.SecurityElement.Escape(Entidad.PartitionKey) & "'"
+            resultado += " RowKey='" & System.Security.SecurityElement.Escape(Entidad.RowKey) & "'"
             resultado += " Timestamp='" & Entidad.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "'"
             resultado += " />" & vbCrLf
 
