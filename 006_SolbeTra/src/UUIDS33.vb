@@ -24,8 +24,9 @@ Public Class UUIDS33 : Inherits TableEntity
     Dim tableClient As CloudTableClient
 
     Public Sub New(ByVal UUID As String, ByVal RFC As String, ByVal correo As String, ByVal folio As String, ByVal serie As String, ByVal rfcReceptor As String, ByVal nombreReceptor As String, ByVal fechaTimbrado As String, ByVal PAC As String, ByVal estado As String, ByVal Total As String, ByVal Moneda As String, ByVal TipoDeCambio As String, ByVal tipo As String)
-        Me.PartitionKey = Now().ToString("yyyy-MM-dd")
-        Me.RowKey = Now().ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & UUID
+        Dim ahora As DateTime = DateTime.UtcNow
+        Me.PartitionKey = ahora.ToString("yyyy-MM-dd")
+        Me.RowKey = ahora.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & UUID
         Me.rfc = RFC
         Me.Correo = correo
         Me.Folio = folio
@@ -103,6 +104,11 @@ Public Class UUIDS33 : Inherits TableEntity
         Dim RegExiste As TableOperation = TableOperation.Retrieve(Of UUIDS33)(Me.PartitionKey, Me.RowKey)
         Dim SeEcncontro As TableResult = Table.Execute(RegExiste)
         If SeEcncontro.Result IsNot Nothing Then
+            Me.rfc = DirectCast(SeEcncontro.Result, UUIDS33).rfc
+            Me.PAC = DirectCast(SeEcncontro.Result, UUIDS33).PAC
+            Me.Total = DirectCast(SeEcncontro.Result, UUIDS33).Total
+            Me.Moneda = DirectCast(SeEcncontro.Result, UUIDS33).Moneda
+            Me.tipoDeCambio = DirectCast(SeEcncontro.Result, UUIDS33).tipoDeCambio
             Me.Correo = DirectCast(SeEcncontro.Result, UUIDS33).Correo
             Me.Folio = DirectCast(SeEcncontro.Result, UUIDS33).Folio
             Me.Serie = DirectCast(SeEcncontro.Result, UUIDS33).Serie
@@ -122,7 +128,7 @@ Public Class UUIDS33 : Inherits TableEntity
         Dim tableClient As CloudTableClient = storageAccount.CreateCloudTableClient()
         Dim cliente As CloudTable = tableClient.GetTableReference("UUIDS33")
         Dim tokenContinuacion As TableContinuationToken = Nothing
-        Dim ConsultaSegmentada As TableQuerySegment(Of UUIDS33) = cliente.ExecuteQuerySegmented(Of UUIDS33)(Nothing, tokenContinuacion)
+        Dim ConsultaSegmentada As TableQuerySegment(Of UUIDS33) = cliente.ExecuteQuerySegmented(Of UUIDS33)(New TableQuery(Of UUIDS33)(), tokenContinuacion)
         tokenContinuacion = ConsultaSegmentada.ContinuationToken
         If tokenContinuacion IsNot Nothing Then
             Return Nothing
@@ -130,17 +136,17 @@ Public Class UUIDS33 : Inherits TableEntity
         Dim xml As String = ""
         For Each item In ConsultaSegmentada.Results
             xml &= "<factura"
-            xml &= " PartitionKey='" & item.PartitionKey & "'"
-            xml &= " RowKey='" & item.RowKey & "'"
+            xml &= " PartitionKey='" & System.Security.SecurityElement.Escape(item.PartitionKey) & "'"
+            xml &= " RowKey='" & System.Security.SecurityElement.Escape(item.RowKey) & "'"
             xml &= " Timestamp='" & item.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "'"
-            xml &= " Correo='" & item.Correo & "'"
-            xml &= " serie='" & item.Serie & "'"
-            xml &= " folio='" & item.Folio & "'"
-            xml &= " rfcReceptor='" & item.rfcReceptor & "'"
-            xml &= " nombreReceptor='" & item.NombreReceptor & "'"
-            xml &= " fechaTimbrado='" & item.fechaTimbrado & "'"
-            xml &= " PAC='" & item.PAC & "'"
-            xml &= " tipo='" & item.tipo & "'"
+            xml &= " Correo='" & System.Security.SecurityElement.Escape(item.Correo) & "'"
+            xml &= " serie='" & System.Security.SecurityElement.Escape(item.Serie) & "'"
+            xml &= " folio='" & System.Security.SecurityElement.Escape(item.Folio) & "'"
+            xml &= " rfcReceptor='" & System.Security.SecurityElement.Escape(item.rfcReceptor) & "'"
+            xml &= " nombreReceptor='" & System.Security.SecurityElement.Escape(item.NombreReceptor) & "'"
+            xml &= " fechaTimbrado='" & System.Security.SecurityElement.Escape(item.fechaTimbrado) & "'"
+            xml &= " PAC='" & System.Security.SecurityElement.Escape(item.PAC) & "'"
+            xml &= " tipo='" & System.Security.SecurityElement.Escape(item.tipo) & "'"
             xml &= " />" & vbCrLf
         Next
         xml &= "</UUIDS>" & vbCrLf
@@ -156,7 +162,7 @@ Public Class UUIDS33 : Inherits TableEntity
         If Not ContinuationString = "" Then tokenContinuacion = DeserializeToken(ContinuationString)
         Dim ConsultaSegmentada As TableQuerySegment(Of UUIDS33)
         If String.IsNullOrEmpty(filtro) Then
-            ConsultaSegmentada = Table.ExecuteQuerySegmented(Of UUIDS33)(Nothing, tokenContinuacion)
+            ConsultaSegmentada = Table.ExecuteQuerySegmented(Of UUIDS33)(New TableQuery(Of UUIDS33)(), tokenContinuacion)
         Else
             ConsultaSegmentada = Table.ExecuteQuerySegmented(Of UUIDS33)(Query, tokenContinuacion)
         End If
@@ -164,22 +170,22 @@ Public Class UUIDS33 : Inherits TableEntity
         xml &= "<UUIDS>" & vbCrLf
         For Each item In ConsultaSegmentada.Results
             xml &= "<factura"
-            xml &= " PartitionKey='" & If(item.PartitionKey, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("\", "&quot;").Replace("'", "&apos;") & "'"
-            xml &= " RowKey='" & item.RowKey & "'"
-            xml &= " rfc='" & If(item.rfc, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("\", "&quot;").Replace("'", "&apos;") & "'"
+            xml &= " PartitionKey='" & If(item.PartitionKey, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
+            xml &= " RowKey='" & If(item.RowKey, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
+            xml &= " rfc='" & If(item.rfc, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
             xml &= " Timestamp='" & item.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "'"
-            xml &= " Correo='" & If(item.Correo, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("\", "&quot;").Replace("'", "&apos;") & "'"
-            xml &= " serie='" & If(item.Serie, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("\", "&quot;").Replace("'", "&apos;") & "'"
-            xml &= " folio='" & item.Folio & "'"
-            xml &= " rfcReceptor='" & If(item.rfcReceptor, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("\", "&quot;").Replace("'", "&apos;") & "'"
-            xml &= " nombreReceptor='" & If(item.NombreReceptor, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("\", "&quot;").Replace("'", "&apos;") & "'"
-            xml &= " fechaTimbrado='" & If(item.fechaTimbrado, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("\", "&quot;").Replace("'", "&apos;") & "'"
-            xml &= " estado='" & If(item.Estado, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("\", "&quot;").Replace("'", "&apos;") & "'"
-            xml &= " total='" & If(item.Total, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("\", "&quot;").Replace("'", "&apos;") & "'"
-            xml &= " tipoDeCambio='" & If(item.tipoDeCambio, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("\", "&quot;").Replace("'", "&apos;") & "'"
-            xml &= " moneda='" & If(item.Moneda, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("\", "&quot;").Replace("'", "&apos;") & "'"
-            xml &= " PAC='" & item.PAC & "'"
-            xml &= " tipo='" & item.tipo & "'"
+            xml &= " Correo='" & If(item.Correo, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
+            xml &= " serie='" & If(item.Serie, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
+            xml &= " folio='" & If(item.Folio, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
+            xml &= " rfcReceptor='" & If(item.rfcReceptor, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
+            xml &= " nombreReceptor='" & If(item.NombreReceptor, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
+            xml &= " fechaTimbrado='" & If(item.fechaTimbrado, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
+            xml &= " estado='" & If(item.Estado, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
+            xml &= " total='" & If(item.Total, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
+            xml &= " tipoDeCambio='" & If(item.tipoDeCambio, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
+            xml &= " moneda='" & If(item.Moneda, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
+            xml &= " PAC='" & If(item.PAC, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
+            xml &= " tipo='" & If(item.tipo, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
             xml &= " />" & vbCrLf
         Next
         xml &= "<ContinuationString tocken='" & vbCrLf
@@ -204,7 +210,7 @@ Public Class UUIDS33 : Inherits TableEntity
         If Not ContinuationString = "" Then tokenContinuacion = DeserializeToken(ContinuationString)
         Dim ConsultaSegmentada As TableQuerySegment(Of UUIDS33)
         If String.IsNullOrEmpty(filtro) Then
-            ConsultaSegmentada = Table.ExecuteQuerySegmented(Of UUIDS33)(Nothing, tokenContinuacion)
+            ConsultaSegmentada = Table.ExecuteQuerySegmented(Of UUIDS33)(New TableQuery(Of UUIDS33)(), tokenContinuacion)
         Else
             ConsultaSegmentada = Table.ExecuteQuerySegmented(Of UUIDS33)(Query, tokenContinuacion)
         End If
@@ -212,8 +218,8 @@ Public Class UUIDS33 : Inherits TableEntity
 
         For Each item In ConsultaSegmentada.Results
             xml &= "<factura"
-            xml &= " PartitionKey='" & item.PartitionKey & "'"
-            xml &= " RowKey='" & item.RowKey & "'"
+            xml &= " PartitionKey='" & System.Security.SecurityElement.Escape(item.PartitionKey) & "'"
+            xml &= " RowKey='" & System.Security.SecurityElement.Escape(item.RowKey) & "'"
             xml &= " Timestamp='" & item.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "'"
             xml &= " />" & vbCrLf
         Next
@@ -231,7 +237,7 @@ Public Class UUIDS33 : Inherits TableEntity
 
     Function obtenerCancelaciones(ByVal filtro As String, ContinuationString As String) As String
         Dim tableClient As CloudTableClient = storageAccount.CreateCloudTableClient()
-        Table = tableClient.GetTableReference("Cancelaciones")
+        Dim Table As CloudTable = tableClient.GetTableReference("Cancelaciones")
         Dim Query As TableQuery(Of UUIDS33) = New TableQuery(Of UUIDS33)().Where(filtro)
         Dim xml As String = ""
         xml &= "<cancelaciones>" & vbCrLf
@@ -241,8 +247,8 @@ Public Class UUIDS33 : Inherits TableEntity
         tokenContinuacion = ConsultaSegmentada.ContinuationToken
         For Each item In ConsultaSegmentada.Results
             xml &= "<cancelacion"
-            xml &= " PartitionKey='" & item.PartitionKey & "'"
-            xml &= " RowKey='" & item.RowKey & "'"
+            xml &= " PartitionKey='" & System.Security.SecurityElement.Escape(item.PartitionKey) & "'"
+            xml &= " RowKey='" & System.Security.SecurityElement.Escape(item.RowKey) & "'"
             xml &= " Timestamp='" & item.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "'"
             xml &= " />" & vbCrLf
         Next
