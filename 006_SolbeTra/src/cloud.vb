@@ -29,7 +29,7 @@ Public Class downloadClientes
             Exit Sub
         End If
         PartitionKey = galviren.getAccount()
-        RowKey = Now.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.Trim.ToUpper
+        RowKey = DateTime.UtcNow.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.Trim.ToUpper
 
         Table = tableClient.GetTableReference("downloadclientes")
         Table.CreateIfNotExists()
@@ -184,7 +184,7 @@ Public Class cobranza
     Private tableClient As CloudTableClient
     Sub New(ByVal RFC As String, ByVal GUID As String)
         PartitionKey = RFC.ToLower()
-        RowKey = Now.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.ToLower().Trim
+        RowKey = DateTime.UtcNow.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.ToLower().Trim
         Dim constring As String = gf.keyString(RFC.Trim().ToUpper(), "3284388892433223434", "ventas0")
         storageAccount = CloudStorageAccount.Parse(constring)
         tableClient = storageAccount.CreateCloudTableClient()
@@ -231,8 +231,8 @@ Public Class cobranza
         token = resQuery.ContinuationToken
         For Each emp As cobranza In resQuery.Results
             bloqueQ &= "<cobranza"
-            bloqueQ &= " " & "PartitionKey='" & emp.PartitionKey & "'"
-            bloqueQ &= " " & "RowKey='" & emp.RowKey & "'"
+            bloqueQ &= " " & "PartitionKey='" & System.Security.SecurityElement.Escape(emp.PartitionKey) & "'"
+            bloqueQ &= " " & "RowKey='" & System.Security.SecurityElement.Escape(emp.RowKey) & "'"
             bloqueQ &= " " & "Timestamp='" & emp.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "'"
             bloqueQ &= " />" & vbNewLine
         Next
@@ -287,7 +287,7 @@ Public Class ComprasCloud
 
     Sub New(ByVal RFC As String, ByVal UUID As String)
         PartitionKey = RFC
-        RowKey = Now.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & UUID
+        RowKey = DateTime.UtcNow.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & UUID
         Dim constring As String = gf.keyString(RFC, "3284388892433223434", "zaldatra")
         storageAccount = CloudStorageAccount.Parse(constring)
         tableClient = storageAccount.CreateCloudTableClient()
@@ -330,16 +330,16 @@ Public Class ComprasCloud
         End If
         Dim resQuery As TableQuerySegment(Of ComprasCloud)
         If String.IsNullOrEmpty(filtro) Then
-            resQuery = Table.ExecuteQuerySegmented(Of ComprasCloud)(Nothing, token)
+            resQuery = Table.ExecuteQuerySegmented(New TableQuery(Of ComprasCloud)(), token)
         Else
             resQuery = Table.ExecuteQuerySegmented(query, token)
         End If
         token = resQuery.ContinuationToken
         For Each emp As ComprasCloud In resQuery.Results
             bloqueQ &= "<compra"
-            bloqueQ &= " " & "PartitionKey='" & (emp.PartitionKey & "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("\", "&quot;").Replace("'", "&apos;") & "'"
+            bloqueQ &= " " & "PartitionKey='" & (emp.PartitionKey & "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;") & "'"
 
-            bloqueQ &= " " & "RowKey='" & emp.RowKey & "'"
+            bloqueQ &= " " & "RowKey='" & System.Security.SecurityElement.Escape(emp.RowKey) & "'"
             bloqueQ &= " " & "Timestamp='" & emp.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "'"
             bloqueQ &= " />" & vbNewLine
         Next
