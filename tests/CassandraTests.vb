@@ -52,6 +52,12 @@ Public Class CassandraTests
         d.searchResults = Nothing
         Assert.Equal("Ok.", d.search("searches", ks, "inox" & ks))
         Assert.Equal("SKU-1", d.searchResults.Rows(0)("datatofind"))
+        ' Two words that stand for each other end the search instead of recursing forever.
+        Assert.Equal("Ok.", d.insertEquivalence("a" & ks, "b" & ks))
+        Assert.Equal("Ok.", d.insertEquivalence("b" & ks, "a" & ks))
+        d.searchResults = Nothing
+        Assert.Equal("Ok.", d.search("searches", ks, "a" & ks))
+        Assert.Equal(0, d.searchResults.Rows.Count)
     End Sub
 
     <Fact>

@@ -146,6 +146,7 @@ Public Class detectPatternsInData
         frase = frase.Replace("é", "e")
         frase = frase.Replace("í", "i")
         frase = frase.Replace("ó", "o")
+        frase = frase.Replace("ú", "u")
         frase = frase.Replace("?", "")
         frase = frase.Replace("¿", "")
         frase = frase.Replace("!", "")
@@ -191,6 +192,7 @@ Public Class detectPatternsInData
     Public Function processTextData(ByVal textData As String) As String
         Try
             Dim textTokens() As String = textData.Split(".")
+            Dim allConvinations As New System.Collections.Generic.List(Of String)
 
             For Each myToken As String In textTokens
                 Dim textSubTokens() As String = myToken.Split(",")
@@ -198,9 +200,11 @@ Public Class detectPatternsInData
 
                 For Each mySubToken As String In textSubTokens
                     searchToolConvinations(mySubToken)
+                    allConvinations.AddRange(arrayOfSearchConvinations)
 
                 Next
             Next
+            arrayOfSearchConvinations = allConvinations.ToArray()
             Return "Ok."
         Catch ex As Exception
             Return ("Error: " & ex.ToString)
@@ -226,6 +230,8 @@ Public Class detectPatternsInData
 
     End Function
 
+    Private searchDepth As Integer = 0
+    Private visitedSearches As New System.Collections.Generic.HashSet(Of String)
     Public searchResults As DataTable
     ''' <summary>
     ''' Function for search in engine
@@ -236,8 +242,11 @@ Public Class detectPatternsInData
     ''' <returns></returns>
     Public Function search(tablename As String, searchtype As String, datatofind As String) As String
 
+        searchDepth = searchDepth + 1
         Try
             datatofind = PrepareText(datatofind).Replace(" ", ",")
+            If searchDepth = 1 Then visitedSearches.Clear()
+            If Not visitedSearches.Add(datatofind) Then Return "Ok."
 
             Dim result As String = webmi.Execute("SELECT * FROM " & tablename & " WHERE searchtype = '" & Replace(searchtype, "'", "''") & "' AND hashkey = '" & GetHash(datatofind) & "' LIMIT 200")
 
@@ -288,6 +297,8 @@ Public Class detectPatternsInData
             Return "Ok."
         Catch ex As Exception
             Return "Error search process: " & ex.Message
+        Finally
+            searchDepth = searchDepth - 1
         End Try
 
     End Function
@@ -374,6 +385,7 @@ Public Class detectPatternsInData
         Try
 
             Dim textTokens() As String = textData.Split(" ")
+            Dim allConvinations As New System.Collections.Generic.List(Of String)
             Dim currentN As Integer = 0
             Dim textToSearch As String = ""
             For Each myToken As String In textTokens
@@ -382,13 +394,16 @@ Public Class detectPatternsInData
                 textToSearch = textToSearch & myToken & " "
                 If currentN = nSearch Then
                     searchToolConvinations(textToSearch)
+                    allConvinations.AddRange(arrayOfSearchConvinations)
                     textToSearch = ""
                     currentN = 0
                 End If
             Next
             If Not String.IsNullOrEmpty(textToSearch) Then
                 searchToolConvinations(textToSearch)
+                allConvinations.AddRange(arrayOfSearchConvinations)
             End If
+            arrayOfSearchConvinations = allConvinations.ToArray()
 
 
             Return "Ok."
