@@ -120,6 +120,8 @@ Public Class dispositivo
             Me.zona = CType(Result.Result, dispositivo).zona
             Me.fechaActualizacion = CType(Result.Result, dispositivo).fechaActualizacion
             Me.fechaInicioFenriBex = CType(Result.Result, dispositivo).fechaInicioFenriBex
+            Me.latitud = CType(Result.Result, dispositivo).latitud
+            Me.longitud = CType(Result.Result, dispositivo).longitud
             mensaje = "Ok."
         Else
             mensaje = "No se encontro dispositivo"
