@@ -18,7 +18,7 @@ Public Class downloadPagos
 
     Public Sub New(ByVal RFC As String, ByVal GUID As String)
         Me.PartitionKey = RFC.ToLower
-        Me.RowKey = Now.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.ToLower.Trim
+        Me.RowKey = DateTime.UtcNow.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.ToLower.Trim
 
         Dim key As String = gf.keyString(RFC.Trim.ToUpper, "3284388892433223434", "ventas0")
         storageAccount = CloudStorageAccount.Parse(key)
