@@ -97,9 +97,7 @@ Public Class existencia
         Dim page As Integer = 0
         Dim conts As String = ""
         Dim results = Table.ExecuteQuerySegmented(query, ContinuationTocken)
-        If results.ContinuationToken IsNot Nothing Then
-            ContinuationTocken = results.ContinuationToken
-        End If
+        ContinuationTocken = results.ContinuationToken
         Dim cuentaActual As String = galviren.getAccount
         Return results.Results.FindAll(Function(item) item.PartitionKey = cuentaActual)
     End Function
