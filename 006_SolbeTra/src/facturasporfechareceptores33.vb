@@ -56,6 +56,9 @@ Public Class facturasporfechareceptores33
             Exit Sub
         End If
         Me.galviren = galviren
+        Dim connectionString As String = gf.keyString(galviren.rfcFacturacion, "3284388892433223434", "zaldatra")
+        storageAccount = CloudStorageAccount.Parse(connectionString)
+        tableClient = storageAccount.CreateCloudTableClient()
         Table = tableClient.GetTableReference("facturasporfechareceptores33")
         Table.CreateIfNotExists()
     End Sub
@@ -154,9 +157,14 @@ Public Class facturasporfechareceptores33
         Dim query = New TableQuery(Of facturasporfechareceptores33)().Where(filtro)
         Dim totalRecordCount As Integer = 0
         Dim queryString = ""
-        Dim asyncResult = Table.ExecuteQuerySegmented(query, ContinuationTocken)
-        ContinuationTocken = asyncResult.ContinuationToken
-        Return asyncResult.Results
+        Dim resultados As New List(Of facturasporfechareceptores33)
+        ContinuationTocken = Nothing
+        Do
+            Dim asyncResult = Table.ExecuteQuerySegmented(query, ContinuationTocken)
+            ContinuationTocken = asyncResult.ContinuationToken
+            resultados.AddRange(asyncResult.Results)
+        Loop While ContinuationTocken IsNot Nothing
+        Return resultados
     End Function
 
     Public Function ObtieneDataTableParaFacturas(ByVal galviren As SolbeTra, ByVal strFechaInicial As String, ByVal strFechaFinal As String) As DataTable
@@ -203,6 +211,9 @@ Public Class facturasporfechareceptores33
         Dim miDataTable As DataTable
         Dim listFacturas As List(Of facturasporfechareceptores33) = obtenerFacturasPorFecha("RowKey ge '" & ValorFiltro(strFechaInicial) & "-00000000-0000-0000-0000-000000000000' and RowKey le '" & ValorFiltro(strFechaFinal) & "-zzzzzzzz-zzzz-zzzz-zzzz-zzzzzzzzzzzz'")
         miDataTable = ConvertirADataTable(listFacturas)
+        If miDataTable.Rows.Count = 0 Then
+            Return miDataTable
+        End If
         Dim dtable As DataTable = miDataTable.Clone
         Dim drows As DataRow()
         drows = miDataTable.Select(condicion)
