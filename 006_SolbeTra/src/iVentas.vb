@@ -41,6 +41,7 @@ Public Class iVentas
     End Sub
     Sub marcarComoFacturado(uuid As String)
         MyBase.ETag = "*"
+        Me.obtenerVenta()
         Me.facturado = "Si"
         Me.uuid = uuid
         Dim replaceOperation As TableOperation = TableOperation.Replace(Me)
@@ -105,10 +106,10 @@ Public Class iVentas
         token = tableQueryResult.ContinuationToken
         For Each sEntity As iVentas In tableQueryResult.Results
             s &= "<venta"
-            s &= " PartitionKey='" & sEntity.PartitionKey & "'"
-            s &= " RowKey='" & sEntity.RowKey & "'"
+            s &= " PartitionKey='" & System.Security.SecurityElement.Escape(sEntity.PartitionKey) & "'"
+            s &= " RowKey='" & System.Security.SecurityElement.Escape(sEntity.RowKey) & "'"
             s &= " Timestamp='" & sEntity.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "'"
-            s &= " uuid='" & sEntity.uuid & "'"
+            s &= " uuid='" & System.Security.SecurityElement.Escape(sEntity.uuid) & "'"
             s &= " />" & vbCrLf
         Next
 
@@ -131,16 +132,18 @@ Public Class iVentas
             Dim query As TableQuery(Of iVentas) = New TableQuery(Of iVentas)().Where("PartitionKey gt ''")
             Dim i As Integer = 0
             Dim token As TableContinuationToken = New TableContinuationToken()
-            Dim tableQueryResult As TableQuerySegment(Of iVentas) = Table.ExecuteQuerySegmented(query, token)
-            token = tableQueryResult.ContinuationToken
-            For Each sEntity As iVentas In tableQueryResult.Results
-                Dim nueva As New iVentas(sEntity.PartitionKey, sEntity.RowKey)
-                nueva.cancelado = sEntity.cancelado
-                nueva.facturado = sEntity.facturado
-                nueva.uuid = sEntity.uuid
-                nueva.insertOrUpdate()
+            Do
+                Dim tableQueryResult As TableQuerySegment(Of iVentas) = Table.ExecuteQuerySegmented(query, token)
+                token = tableQueryResult.ContinuationToken
+                For Each sEntity As iVentas In tableQueryResult.Results
+                    Dim nueva As New iVentas(sEntity.PartitionKey, sEntity.RowKey)
+                    nueva.cancelado = sEntity.cancelado
+                    nueva.facturado = sEntity.facturado
+                    nueva.uuid = sEntity.uuid
+                    nueva.insertOrUpdate()
 
-            Next
+                Next
+            Loop While token IsNot Nothing
             Return "Ok."
         Catch ex As Exception
             Return ex.ToString
