@@ -195,6 +195,7 @@ Public Class indagandis
         frase = frase.Replace("é", "e")
         frase = frase.Replace("í", "i")
         frase = frase.Replace("ó", "o")
+        frase = frase.Replace("ú", "u")
         frase = frase.Replace("?", "")
         frase = frase.Replace("¿", "")
         frase = frase.Replace("!", "")
