@@ -101,13 +101,13 @@ Public Class mensajes
             Respuesta = Respuesta & "<mensajes>" & vbCrLf
             For Each msg As mensajes In Table.ExecuteQuery(Query)
                 Respuesta = Respuesta & "<mensaje"
-                Respuesta = Respuesta & " RFC='" & msg.PartitionKey & "'"
-                Respuesta = Respuesta & " guidMensaje='" & msg.RowKey & "'"
+                Respuesta = Respuesta & " RFC='" & System.Security.SecurityElement.Escape(msg.PartitionKey) & "'"
+                Respuesta = Respuesta & " guidMensaje='" & System.Security.SecurityElement.Escape(msg.RowKey) & "'"
                 Respuesta = Respuesta & " Timestamp='" & msg.Timestamp.ToString & "'"
-                Respuesta = Respuesta & " Emisor='" & msg.emisor & "'"
-                Respuesta = Respuesta & " Receptor='" & msg.receptor & "'"
-                Respuesta = Respuesta & " mensajecorto='" & msg.mensajeCorto & "'"
-                Respuesta = Respuesta & " tipo='" & msg.tipo & "'"
+                Respuesta = Respuesta & " Emisor='" & System.Security.SecurityElement.Escape(msg.emisor) & "'"
+                Respuesta = Respuesta & " Receptor='" & System.Security.SecurityElement.Escape(msg.receptor) & "'"
+                Respuesta = Respuesta & " mensajecorto='" & System.Security.SecurityElement.Escape(msg.mensajeCorto) & "'"
+                Respuesta = Respuesta & " tipo='" & System.Security.SecurityElement.Escape(msg.tipo) & "'"
 
                 Respuesta = Respuesta & " />" & vbCrLf
             Next
