@@ -101,7 +101,7 @@ Public Class mensajesxml
         End Select
         tableClient = storageAccount.CreateCloudTableClient()
         MyBase.PartitionKey = RFC
-        MyBase.RowKey = Now.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "->" & Me.guid
+        MyBase.RowKey = DateTime.UtcNow.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "->" & Me.guid
         Table = tableClient.GetTableReference("mensajesxml")
         Table.CreateIfNotExists()
 
@@ -121,7 +121,7 @@ Public Class mensajesxml
         MyBase.ETag = "*"
         Dim deleteOperation As TableOperation = TableOperation.Delete(Me)
         Table.Execute(deleteOperation)
-        Dim ps As New POSStorage(MyBase.PartitionKey, MyBase.PartitionKey)
+        Dim ps As New POSStorage(MyBase.PartitionKey, MyBase.PartitionKey & "-mensajesxml")
         ps.Delete(Me.guid & ".xml")
     End Sub
     Sub insertOrUpdate()
@@ -139,22 +139,22 @@ Public Class mensajesxml
 
     Sub obtenerMensaje()
 
-        Dim retrieveOP As TableOperation = TableOperation.Retrieve(Of mensajes)(MyBase.PartitionKey, MyBase.RowKey)
+        Dim retrieveOP As TableOperation = TableOperation.Retrieve(Of mensajesxml)(MyBase.PartitionKey, MyBase.RowKey)
         Dim resultado As TableResult = Table.Execute(retrieveOP)
         If resultado.Result IsNot Nothing Then
             Me.Mensaje = "Ok."
+            Dim ps As New POSStorage(MyBase.PartitionKey, MyBase.PartitionKey & "-mensajesxml")
+            Me.xmlData = ps.downloadString(Me.guid & ".xml")
         Else
             Me.Mensaje = "No se encontro emisor"
         End If
-        Dim ps As New POSStorage(MyBase.PartitionKey, MyBase.PartitionKey & "-mensajesxml")
-        Me.xmlData = ps.downloadString(Me.guid & ".xml")
     End Sub
 
     Function obtenerMensajes(filtro As String) As List(Of mensajesxml)
 
         Dim tableClient As CloudTableClient = storageAccount.CreateCloudTableClient()
         Dim query As TableQuery(Of mensajesxml) = New TableQuery(Of mensajesxml)().Where(filtro)
-        Table = tableClient.GetTableReference("flujoGlobo")
+        Table = tableClient.GetTableReference("mensajesxml")
         Dim i As Integer = 0
         Dim s As String = ""
 
