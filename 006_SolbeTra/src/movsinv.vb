@@ -69,7 +69,7 @@ Public Class movsinv
         ' The timestamp part is always 28 characters wide (seven fractional digits plus a literal
         ' Z), so RowKeys in one partition sort by creation time. The id is trimmed and lowercased,
         ' so ids differing only in case or spacing give the same suffix.
-        RowKey = Now.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & idGuid.Trim.ToLower
+        RowKey = DateTime.UtcNow.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & idGuid.Trim.ToLower
         Table = tableClient.GetTableReference("movsinv")
         Table.CreateIfNotExists()
     End Sub
