@@ -21,7 +21,7 @@ Public Class pedidosandroid
         Me.PartitionKey = RFC.ToLower
         ' Sorting by RowKey follows creation time. The lowercased, trimmed GUID suffix keeps two
         ' orders created in the same tick from colliding.
-        Me.RowKey = Now.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.ToLower.Trim
+        Me.RowKey = DateTime.UtcNow.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.ToLower.Trim
         Dim cadenacnxAzure As String = gf.keyString(RFC, "3284388892433223434", "ventas0")
         storageAccount = CloudStorageAccount.Parse(cadenacnxAzure)
         tableClient = storageAccount.CreateCloudTableClient
@@ -119,8 +119,8 @@ Public Class pedidosandroid
         contaux = segmenteResult.ContinuationToken
         For Each Entity As pedidosandroid In segmenteResult.Results
             xml += "<pedido"
-            xml += " PartitionKey='" & Entity.PartitionKey & "'"
-            xml += " RowKey='" & Entity.RowKey & "'"
+            xml += " PartitionKey='" & System.Security.SecurityElement.Escape(Entity.PartitionKey) & "'"
+            xml += " RowKey='" & System.Security.SecurityElement.Escape(Entity.RowKey) & "'"
             xml += " Timestamp='" & Entity.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "'"
             xml += " />" & vbCrLf
         Next
