@@ -121,8 +121,12 @@ Public Class prods
     Public Sub New()
 
     End Sub
+    Private Function accesoAutorizado() As Boolean
+        If galviren Is Nothing Then Return Table IsNot Nothing
+        Return galviren.authorizedAccess
+    End Function
     Public Sub insertar()
-        If Not galviren.authorizedAccess Then
+        If Not accesoAutorizado() Then
             Mensaje = "Sin acceso a CydaRo"
             Return
         End If
@@ -130,7 +134,7 @@ Public Class prods
         Table.Execute(insertOpration)
     End Sub
     Public Sub update()
-        If Not galviren.authorizedAccess Then
+        If Not accesoAutorizado() Then
             Mensaje = "Sin acceso a CydaRo"
             Return
         End If
@@ -139,12 +143,16 @@ Public Class prods
         Table.Execute(updateOperation)
     End Sub
     Public Sub delete()
+        If Not accesoAutorizado() Then
+            Mensaje = "Sin acceso a CydaRo"
+            Return
+        End If
         ETag = "*"
         Dim deleteOpration = TableOperation.Delete(Me)
         Table.Execute(deleteOpration)
     End Sub
     Public Sub insertOrUpdate()
-        If Not galviren.authorizedAccess Then
+        If Not accesoAutorizado() Then
             Mensaje = "Sin acceso a CydaRo"
             Return
         End If
