@@ -106,7 +106,7 @@ Public Class prodscloud
             If GalviRen.authorizedAccess() = False Then
                 Return "Error: You can not enter this application, you need to enter your cydaro credentials"
             End If
-            If Not (message = "Ok.") Then
+            If Not (message = "Ok.") AndAlso Not message.StartsWith("Error: The sku could not be inserted: ") Then
                 Return message
             End If
             sku = sku.Trim.ToUpper
@@ -136,7 +136,7 @@ Public Class prodscloud
             End If
 
 
-            p.descripcion = descripcion
+            p.descripcion = description
             p.lineaDescripcion = lineaDescripcion
             p.marcaDescripcion = marcaDescripcion
             p.precio1 = gf.FormatoDecimal(gf.Val2(precio))
@@ -157,7 +157,7 @@ Public Class prodscloud
             p.costo = gf.FormatoDecimal(gf.Val2(costo))
             p.costo_u = gf.FormatoDecimal(gf.Val2(costo_u))
             p.unidad = unidad
-            p.impuestos = impuestos
+            If Not String.IsNullOrEmpty(impuestos) Then p.impuestos = impuestos
             p.minimo = gf.FormatoDecimal(gf.Val2(minimo))
             p.maximo = gf.FormatoDecimal(gf.Val2(maximo))
             p.observ = observ
@@ -205,7 +205,7 @@ Public Class prodscloud
             p.guid = guid
             p.claveprodser = claveprodser
             p.claveunidad = claveunidad
-            p.WebPrice = WebPrice
+            p.WebPrice = precioWeb
             p.WebInfo = skuinfo
 
             If webenabled = True Then
@@ -268,10 +268,15 @@ Public Class prodscloud
     Public Function eliminaSku(sku As String) As String
 
         Try
-
+            If GalviRen.authorizedAccess() = False Then
+                Return "Error: You can not enter this application you need to enter your cydaro credentials"
+            End If
 
             Dim p As New prods(GalviRen, sku)
             p.getProd()
+            If Not (p.Mensaje = "Ok.") Then
+                Return "Error: Sku not found"
+            End If
             p.bloqueado = "1"
 
             p.insertOrUpdate()
@@ -299,7 +304,7 @@ Public Class prodscloud
         Private tableClient As CloudTableClient
         Public Sub New(cuenta As String, GUID As String)
             Me.PartitionKey = cuenta.Trim.ToUpper
-            Me.RowKey = DateAndTime.Now.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.Trim.ToUpper
+            Me.RowKey = DateTime.UtcNow.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.Trim.ToUpper
             Dim keyS As String = gf.keyString(cuenta, "3284388892433223434", "ventas1")
             storageAccount = CloudStorageAccount.Parse(keyS)
             tableClient = storageAccount.CreateCloudTableClient
