@@ -20,14 +20,15 @@ Public Class seriesfolios
     Private tableClient As CloudTableClient
 
     Sub New(ByVal UUID As String, ByVal RFC As String, ByVal correo As String, ByVal folio As String, ByVal serie As String, ByVal rfcReceptor As String, ByVal nombreReceptor As String, ByVal fechaTimbrado As String, ByVal PAC As String, ByVal estado As String, ByVal Total As String, ByVal Moneda As String, ByVal TipoDeCambio As String, ByVal tipo As String)
-        ' Now is local time. Rows are grouped by the local day, and the trailing Z in the RowKey
-        ' format is written as a literal character.
-        PartitionKey = Now.ToString("yyyy-MM-dd")
+        ' The clock is read once, in UTC, so the day and the RowKey's trailing Z both mean UTC.
+        Dim ahora As DateTime = DateTime.UtcNow
+        PartitionKey = ahora.ToString("yyyy-MM-dd")
         ' The RowKey is the timestamp text followed by the UUID, so within a day rows sort by
         ' creation time.
-        RowKey = Now.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & UUID 'fecha
+        RowKey = ahora.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & UUID 'fecha
 
 
+        Me.uuid = UUID
         Me.Folio = folio
         Me.Serie = serie
         Dim keys As String = gf.keyString(RFC, "3284388892433223434", "zaldatra")
@@ -44,6 +45,8 @@ Public Class seriesfolios
         ' give RowKey "A12".
         RowKey = serie.Trim + folio.Trim
         Me.uuid = uuid
+        Dim keys As String = gf.keyString(RFC, "3284388892433223434", "zaldatra")
+        storageAccount = CloudStorageAccount.Parse(keys)
 
         Dim tableClient As CloudTableClient = storageAccount.CreateCloudTableClient()
         Table = tableClient.GetTableReference("seriesfolios")
@@ -119,7 +122,7 @@ Public Class seriesfolios
 
         Dim r As TableQuerySegment(Of seriesfolios)
         If String.IsNullOrEmpty(filtro) Then
-            r = Table.ExecuteQuerySegmented(Of seriesfolios)(Nothing, token, Nothing, Nothing)
+            r = Table.ExecuteQuerySegmented(Of seriesfolios)(New TableQuery(Of seriesfolios)(), token, Nothing, Nothing)
         Else
             r = Table.ExecuteQuerySegmented(Of seriesfolios)(arch, token, Nothing, Nothing)
         End If
@@ -133,12 +136,12 @@ Public Class seriesfolios
 
 
             xml &= "<factura"
-            xml &= " PartitionKey='" & (i.PartitionKey) & "'"
-            xml &= " RowKey='" & (i.RowKey) & "'"
+            xml &= " PartitionKey='" & System.Security.SecurityElement.Escape(i.PartitionKey) & "'"
+            xml &= " RowKey='" & System.Security.SecurityElement.Escape(i.RowKey) & "'"
             xml &= " Timestamp='" & i.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "'"
-            xml &= " serie='" & (i.Serie) & "'"
-            xml &= " folio='" & (i.Folio) & "'"
-            xml &= " uuid='" & (i.uuid) & "'"
+            xml &= " serie='" & System.Security.SecurityElement.Escape(i.Serie) & "'"
+            xml &= " folio='" & System.Security.SecurityElement.Escape(i.Folio) & "'"
+            xml &= " uuid='" & System.Security.SecurityElement.Escape(i.uuid) & "'"
 
             xml &= " />" & vbNewLine
         Next
@@ -176,7 +179,7 @@ Public Class seriesfolios
 
         Dim r As TableQuerySegment(Of seriesfolios)
         If String.IsNullOrEmpty(filtro) Then
-            r = Table.ExecuteQuerySegmented(Of seriesfolios)(Nothing, token, Nothing, Nothing)
+            r = Table.ExecuteQuerySegmented(Of seriesfolios)(New TableQuery(Of seriesfolios)(), token, Nothing, Nothing)
         Else
             r = Table.ExecuteQuerySegmented(Of seriesfolios)(arch, token, Nothing, Nothing)
         End If
@@ -188,12 +191,12 @@ Public Class seriesfolios
 
 
             xml &= "<factura"
-            xml &= " PartitionKey='" & i.PartitionKey & "'"
-            xml &= " RowKey='" & i.RowKey & "'"
+            xml &= " PartitionKey='" & System.Security.SecurityElement.Escape(i.PartitionKey) & "'"
+            xml &= " RowKey='" & System.Security.SecurityElement.Escape(i.RowKey) & "'"
             xml &= " Timestamp='" & i.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "'"
-            xml &= " serie='" & i.Serie & "'"
-            xml &= " folio='" & i.Folio & "'"
-            xml &= " uuid='" & i.uuid & "'"
+            xml &= " serie='" & System.Security.SecurityElement.Escape(i.Serie) & "'"
+            xml &= " folio='" & System.Security.SecurityElement.Escape(i.Folio) & "'"
+            xml &= " uuid='" & System.Security.SecurityElement.Escape(i.uuid) & "'"
 
             xml &= " />" & vbNewLine
         Next
@@ -259,7 +262,7 @@ Public Class skus
         PartitionKey = RFC.ToLower
         ' The GUID is lowercased and trimmed after the timestamp, so the same GUID always yields
         ' the same suffix.
-        RowKey = Now.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.ToLower.Trim 'fecha
+        RowKey = DateTime.UtcNow.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.ToLower.Trim 'fecha
         Dim keys As String = gf.keyString(RFC, "3284388892433223434", "ventas0")
         storageAccount = CloudStorageAccount.Parse(keys)
 
@@ -270,9 +273,12 @@ Public Class skus
 
     Sub New(ByVal RFC As String, ByVal GUID As String, ByVal Zona As String)
         PartitionKey = RFC.ToLower
-        RowKey = Now.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.ToLower.Trim 'fecha
+        RowKey = DateTime.UtcNow.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.ToLower.Trim 'fecha
         Me.zona = Zona
+        Dim keys As String = gf.keyString(RFC, "3284388892433223434", "ventas0")
+        storageAccount = CloudStorageAccount.Parse(keys)
 
+        tableClient = storageAccount.CreateCloudTableClient()
         Table = tableClient.GetTableReference("skus")
         Table.CreateIfNotExists()
     End Sub
@@ -327,10 +333,10 @@ Public Class skus
 
 
             xml &= "<sku"
-            xml &= " PartitionKey='" & i.PartitionKey & "'"
-            xml &= " RowKey='" & i.RowKey & "'"
+            xml &= " PartitionKey='" & System.Security.SecurityElement.Escape(i.PartitionKey) & "'"
+            xml &= " RowKey='" & System.Security.SecurityElement.Escape(i.RowKey) & "'"
             xml &= " Timestamp='" & i.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "'"
-            xml &= " zona='" & i.zona & "'"
+            xml &= " zona='" & System.Security.SecurityElement.Escape(i.zona) & "'"
 
             xml &= " />" & vbNewLine
         Next
@@ -400,8 +406,9 @@ Public Class skusGlobal
     Sub New(ByVal GUID As String, ByVal rfc As String)
         ' Rows are partitioned by the local day and the taxpayer is only a property. A filter on
         ' rfc alone therefore has to read every partition.
-        PartitionKey = Now.ToString("yyyy-MM-dd")
-        RowKey = Now.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.ToLower.Trim 'fecha
+        Dim ahora As DateTime = DateTime.UtcNow
+        PartitionKey = ahora.ToString("yyyy-MM-dd")
+        RowKey = ahora.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.ToLower.Trim 'fecha
         Me.rfc = rfc
         Dim keys As String = gf.keyString(rfc, "3284388892433223434", "ventas0")
         storageAccount = CloudStorageAccount.Parse(keys)
@@ -461,10 +468,10 @@ Public Class skusGlobal
 
 
             xml &= "<sku"
-            xml &= " PartitionKey='" & i.PartitionKey & "'"
-            xml &= " RowKey='" & i.RowKey & "'"
+            xml &= " PartitionKey='" & System.Security.SecurityElement.Escape(i.PartitionKey) & "'"
+            xml &= " RowKey='" & System.Security.SecurityElement.Escape(i.RowKey) & "'"
             xml &= " Timestamp='" & i.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "'"
-            xml &= " rfc='" & i.rfc & "'"
+            xml &= " rfc='" & System.Security.SecurityElement.Escape(i.rfc) & "'"
 
             xml &= " />" & vbNewLine
         Next
