@@ -148,7 +148,7 @@ Public Class sucursales
         End If
 
         Dim filter As String = ""
-        If String.IsNullOrEmpty(filter) Then
+        If String.IsNullOrEmpty(timeStamp) Then
             filter = "PartitionKey eq '" & galviren.getAccount() & "'"
         Else
             filter = "PartitionKey eq '" & galviren.getAccount() & "' and Timestamp gt datetime'" & timeStamp & "'"
