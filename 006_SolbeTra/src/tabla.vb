@@ -78,10 +78,10 @@ Public Class tabla
         For Each reg In queryResults.Results
 
             res &= "<tabla"
-            res &= " PartitionKey='" & reg.PartitionKey & "'"
-            res &= " RowKey='" & reg.RowKey & "'"
+            res &= " PartitionKey='" & System.Security.SecurityElement.Escape(reg.PartitionKey) & "'"
+            res &= " RowKey='" & System.Security.SecurityElement.Escape(reg.RowKey) & "'"
             res &= " Timestamp='" & reg.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "'"
-            res &= " Tipo='" & reg.tipo & "'"
+            res &= " Tipo='" & System.Security.SecurityElement.Escape(reg.tipo) & "'"
 
             res &= " />" & vbCrLf
 
