@@ -15,8 +15,9 @@ Public Class tablaGlobal
     Dim tableClient As CloudTableClient
     Property tipo As String = ""
     Public Sub New(ByVal GUID As String)            'Constructor
-        Me.PartitionKey = Now.ToString("yyyy-MM-dd")
-        Me.RowKey = Now.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.ToLower.Trim
+        Dim ahora As DateTime = DateTime.UtcNow
+        Me.PartitionKey = ahora.ToString("yyyy-MM-dd")
+        Me.RowKey = ahora.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.ToLower.Trim
 
         Dim azureKey = keyString("", "3284388892433223434", "ventas0")
 
@@ -77,10 +78,10 @@ Public Class tablaGlobal
         For Each reg In queryResults.Results
 
             res &= "<tabla"
-            res &= " PartitionKey='" & reg.PartitionKey & "'"
-            res &= " RowKey='" & reg.RowKey & "'"
+            res &= " PartitionKey='" & System.Security.SecurityElement.Escape(reg.PartitionKey) & "'"
+            res &= " RowKey='" & System.Security.SecurityElement.Escape(reg.RowKey) & "'"
             res &= " Timestamp='" & reg.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "'"
-            res &= " tipo='" & reg.tipo & "'"
+            res &= " tipo='" & System.Security.SecurityElement.Escape(reg.tipo) & "'"
 
             res &= " />" & vbCrLf
 
