@@ -18,7 +18,7 @@ Public Class upgrades
 
         Me.fileName = fileName
         Me.PartitionKey = cuenta
-        Me.RowKey = Now.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") + Guid.NewGuid().ToString
+        Me.RowKey = DateTime.UtcNow.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") + Guid.NewGuid().ToString
         Dim skey As String = gf.keyString(cuenta, "3284388892433223434", "ventas0")
         storageAccount = CloudStorageAccount.Parse(skey)
         tableClient = storageAccount.CreateCloudTableClient()
@@ -84,17 +84,19 @@ Public Class upgrades
 
         xml += "<upgradess>" + vbNewLine
         Dim continuationTocken As TableContinuationToken = New TableContinuationToken()
-        Dim Result As TableQuerySegment(Of upgrades) = Table.ExecuteQuerySegmented(query, continuationTocken)
-        continuationTocken = Result.ContinuationToken
+        Do
+            Dim Result As TableQuerySegment(Of upgrades) = Table.ExecuteQuerySegmented(query, continuationTocken)
+            continuationTocken = Result.ContinuationToken
 
-        For Each item As upgrades In Result.Results
-            xml += "<upgrades"
-            xml += " PartitionKey='" + item.PartitionKey + "'"
-            xml += " RowKey='" + item.RowKey + "'"
-            xml += " Timestamp='" + item.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") + "'"
-            xml += " fileName='" + item.fileName + "'"
-            xml += " />" + vbNewLine
-        Next
+            For Each item As upgrades In Result.Results
+                xml += "<upgrades"
+                xml += " PartitionKey='" + System.Security.SecurityElement.Escape(item.PartitionKey) + "'"
+                xml += " RowKey='" + System.Security.SecurityElement.Escape(item.RowKey) + "'"
+                xml += " Timestamp='" + item.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") + "'"
+                xml += " fileName='" + System.Security.SecurityElement.Escape(item.fileName) + "'"
+                xml += " />" + vbNewLine
+            Next
+        Loop While continuationTocken IsNot Nothing
 
 
         xml += "</upgradess>" + vbNewLine
