@@ -147,6 +147,8 @@ Public Class StorageTests
         Dim lista = New SolbeTra.ventasfacturadas(cuenta, "").obtenerventas("PartitionKey eq '" & cuenta & "'", texto)
         Assert.Contains("RowKey='g2'", lista)
         Assert.DoesNotContain("RowKey='g1'", lista)
+        ' An empty filter lists the whole table.
+        Assert.Contains("RowKey='g1'", New SolbeTra.ventasfacturadas(cuenta, "").obtenerventas("", ""))
     End Sub
 
     <Fact>

@@ -91,7 +91,7 @@ Public Class ventasfacturadas
         End If
         Dim rr As TableQuerySegment(Of ventasfacturadas)
         If String.IsNullOrEmpty(filtro) Then
-            rr = Table.ExecuteQuerySegmented(Of ventasfacturadas)(Nothing, TokenResultados, Nothing, Nothing)
+            rr = Table.ExecuteQuerySegmented(Of ventasfacturadas)(New TableQuery(Of ventasfacturadas)(), TokenResultados, Nothing, Nothing)
         Else
             rr = Table.ExecuteQuerySegmented(Of ventasfacturadas)(query, TokenResultados, Nothing, Nothing)
         End If
@@ -99,9 +99,9 @@ Public Class ventasfacturadas
         TokenResultados = rr.ContinuationToken
         For Each registro As ventasfacturadas In rr.Results
             tt = tt & "<venta"
-            tt = tt & " PartitionKey='" & registro.PartitionKey & "'"
-            tt = tt & " RowKey='" & registro.RowKey & "'"
-            tt = tt & " UUID='" & registro.uuid & "'"
+            tt = tt & " PartitionKey='" & System.Security.SecurityElement.Escape(registro.PartitionKey) & "'"
+            tt = tt & " RowKey='" & System.Security.SecurityElement.Escape(registro.RowKey) & "'"
+            tt = tt & " UUID='" & System.Security.SecurityElement.Escape(registro.uuid) & "'"
             tt = tt & " Timestamp='" & registro.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "'"
             tt = tt & " />" & vbCrLf
         Next
@@ -130,13 +130,15 @@ Public Class ventasfacturadas
 
         Dim rr As TableQuerySegment(Of ventasfacturadas)
 
-        rr = Table.ExecuteQuerySegmented(Of ventasfacturadas)(query, TokenResultados, Nothing, Nothing)
+        Do
+            rr = Table.ExecuteQuerySegmented(Of ventasfacturadas)(query, TokenResultados, Nothing, Nothing)
 
 
-        TokenResultados = rr.ContinuationToken
-        For Each registro As ventasfacturadas In rr.Results
-            Return registro.RowKey
-        Next
+            TokenResultados = rr.ContinuationToken
+            For Each registro As ventasfacturadas In rr.Results
+                Return registro.RowKey
+            Next
+        Loop While TokenResultados IsNot Nothing
         Return ""
 
     End Function
@@ -152,13 +154,15 @@ Public Class ventasfacturadas
 
         Dim rr As TableQuerySegment(Of ventasfacturadas)
 
-        rr = Table.ExecuteQuerySegmented(Of ventasfacturadas)(query, TokenResultados, Nothing, Nothing)
+        Do
+            rr = Table.ExecuteQuerySegmented(Of ventasfacturadas)(query, TokenResultados, Nothing, Nothing)
 
 
-        TokenResultados = rr.ContinuationToken
-        For Each registro As ventasfacturadas In rr.Results
-            Return registro.RowKey
-        Next
+            TokenResultados = rr.ContinuationToken
+            For Each registro As ventasfacturadas In rr.Results
+                Return registro.RowKey
+            Next
+        Loop While TokenResultados IsNot Nothing
         Return ""
     End Function
 
