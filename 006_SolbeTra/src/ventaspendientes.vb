@@ -113,8 +113,8 @@ Public Class ventaspendientes
 
         For Each mov In DataSegment.Results
             Result += "<ventapendiente"
-            Result += " PartitionKey='" & mov.PartitionKey & "'"
-            Result += " RowKey='" & mov.RowKey & "'"
+            Result += " PartitionKey='" & System.Security.SecurityElement.Escape(mov.PartitionKey) & "'"
+            Result += " RowKey='" & System.Security.SecurityElement.Escape(mov.RowKey) & "'"
             Result += " Timestamp='" & mov.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "'"
             Result += " />" & vbCrLf
         Next
