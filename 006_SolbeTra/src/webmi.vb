@@ -57,6 +57,7 @@ Public Class webmi
                 Next
                 b.WithCredentials("cassandra", "YOUR_PASSWORD")
                 b.SocketOptions.SetKeepAlive(True)
+                If cl IsNot Nothing Then closeConnection()
                 cl = b.Build()
                 session = cl.Connect()
                 Return "Ok."
@@ -96,6 +97,7 @@ Public Class webmi
             Next
             b.WithCredentials("cassandra", "YOUR_PASSWORD")
             b.SocketOptions.SetKeepAlive(True)
+            If cl IsNot Nothing Then closeConnection()
             cl = b.Build()
             session = cl.Connect()
             Return "Ok."
@@ -370,7 +372,7 @@ Public Class webmi
                 Select Case tipoVariable
                     Case VariantType.Empty, VariantType.Null
                         strInsert.Append("Null")
-                    Case VariantType.Integer, VariantType.Long, VariantType.Byte
+                    Case VariantType.Integer, VariantType.Long, VariantType.Byte, VariantType.Short
                         strInsert.Append(.Value)
                     Case VariantType.Single, VariantType.Double, VariantType.Currency, VariantType.Decimal
                         strInsert.Append(FormatoDecimal(.Value))
@@ -390,9 +392,9 @@ Public Class webmi
                         End If
                     Case VariantType.Boolean
                         If .Value = True Then
-                            strInsert.Append(1)
+                            strInsert.Append("true")
                         Else
-                            strInsert.Append(0)
+                            strInsert.Append("false")
                         End If
                     Case Else
                         strInsert.Append("''")
@@ -430,7 +432,7 @@ Public Class webmi
                         strUpdate.Append(" ")
                         strUpdate.Append(LCase(.FieldName))
                         strUpdate.Append(" = Null")
-                    Case VariantType.Integer, VariantType.Long, VariantType.Byte
+                    Case VariantType.Integer, VariantType.Long, VariantType.Byte, VariantType.Short
                         strUpdate.Append(" ")
                         strUpdate.Append(LCase(.FieldName))
                         strUpdate.Append(" = " & .Value)
@@ -461,12 +463,12 @@ Public Class webmi
                         strUpdate.Append(" ")
                         strUpdate.Append(LCase(.FieldName))
                         If .Value = True Then
-                            strUpdate.Append(" = 1")
+                            strUpdate.Append(" = true")
                         Else
-                            strUpdate.Append(" = 0")
+                            strUpdate.Append(" = false")
                         End If
                     Case Else
-                        MsgBox("Error de tipo desconocido")
+                        Throw New InvalidOperationException("Error de tipo desconocido")
 
                 End Select
             End With
