@@ -160,7 +160,7 @@ Public Class zonasprecio
         Dim tableClient As CloudTableClient = storageAccount.CreateCloudTableClient()
         ' Doubling single quotes escapes them inside the OData string literal of the filter.
         Dim safeSkuZona As String = Replace(skuZona, "'", "''")
-        Dim filter As String = "PartitionKey eq '" & galviren.getAccount & "' and RowKey ge '" & safeSkuZona & "===' and RowKey lt '" & safeSkuZona & "===ZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZ'"
+        Dim filter As String = "PartitionKey eq '" & galviren.getAccount & "' and RowKey ge '" & safeSkuZona & "-' and RowKey lt '" & safeSkuZona & "-ZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZZ'"
         Dim query As TableQuery(Of zonasprecio) = New TableQuery(Of zonasprecio)().Where(filter)
         Table = tableClient.GetTableReference("zonasprecio")
         Dim page As Integer = 0
