@@ -35,8 +35,9 @@ Public Class frmDepositos
         If r.Height = 0 Or r.Width = 0 Then
             Exit Sub
         End If
-        Dim b As New Drawing2D.LinearGradientBrush(r, Color.DodgerBlue, Color.LightBlue, Drawing2D.LinearGradientMode.Vertical)
-        e.Graphics.FillRegion(b, New Region(r))
+        Using b As New Drawing2D.LinearGradientBrush(r, Color.DodgerBlue, Color.LightBlue, Drawing2D.LinearGradientMode.Vertical), rg As New Region(r)
+            e.Graphics.FillRegion(b, rg)
+        End Using
     End Sub
 
 
@@ -140,7 +141,7 @@ Public Class frmDepositos
     End Sub
 
     Private Sub BuscaIDPOS()
-        Dim str As StreamReader
+        Dim str As StreamReader = Nothing
         Dim i As Integer
         Dim query As String
         ' Any exception, including a missing file, skips the remaining lines and leaves the fields
@@ -168,6 +169,8 @@ Public Class frmDepositos
             str.Close()
         Catch ex As Exception
 
+        Finally
+            If str IsNot Nothing Then str.Close()
         End Try
 
         txtIdPOS.Text = sIdPOS
