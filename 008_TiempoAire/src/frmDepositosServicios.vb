@@ -37,8 +37,9 @@ Public Class frmDepositosServicios
         ' the form is minimized, so painting is skipped then.
         If rect.Height = 0 Or rect.Width = 0 Then
         Else
-            Dim brush As New System.Drawing.Drawing2D.LinearGradientBrush(rect, Color.DodgerBlue, Color.LightBlue, Drawing2D.LinearGradientMode.Vertical)
-            e.Graphics.FillRegion(brush, New Region(rect))
+            Using brush As New System.Drawing.Drawing2D.LinearGradientBrush(rect, Color.DodgerBlue, Color.LightBlue, Drawing2D.LinearGradientMode.Vertical), rgn As New Region(rect)
+                e.Graphics.FillRegion(brush, rgn)
+            End Using
         End If
     End Sub
 
