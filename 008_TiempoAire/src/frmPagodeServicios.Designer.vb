@@ -209,6 +209,7 @@ Partial Class frmPagodeServicios
         Me.txtConfirmacion.Name = "txtConfirmacion"
         Me.txtConfirmacion.Size = New System.Drawing.Size(350, 35)
         Me.txtConfirmacion.TabIndex = 4
+        Me.txtConfirmacion.UseSystemPasswordChar = True
         '
         'Label3
         '
