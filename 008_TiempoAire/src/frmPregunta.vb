@@ -25,11 +25,11 @@ Public Class frmPregunta
         ' Only 2 selects No; every other value selects Si.
         Select Case Boton
             Case 1
-                btnSi.Focus()
+                Me.ActiveControl = btnSi
             Case 2
-                btnNo.Focus()
+                Me.ActiveControl = btnNo
             Case Else
-                btnSi.Focus()
+                Me.ActiveControl = btnSi
         End Select
     End Sub
 
