@@ -15,8 +15,9 @@ Public Class frmRecargaTAE
         ' HACK: Exit while the form is minimized.
         If winRect.Height = 0 Or winRect.Width = 0 Then Exit Sub
 
-        Dim bckBrush As New System.Drawing.Drawing2D.LinearGradientBrush(winRect, Color.DodgerBlue, Color.LightBlue, Drawing2D.LinearGradientMode.Vertical)
-        e.Graphics.FillRegion(bckBrush, New Region(winRect))
+        Using bckBrush As New System.Drawing.Drawing2D.LinearGradientBrush(winRect, Color.DodgerBlue, Color.LightBlue, Drawing2D.LinearGradientMode.Vertical), rgn As New Region(winRect)
+            e.Graphics.FillRegion(bckBrush, rgn)
+        End Using
     End Sub
 
     Public Sub New(ByVal PO As Servicios, ByVal sArchivoDLL As String, ByVal ProveedorTiempoAire As String, ByVal Venta As Integer, ByVal Usuario As String)
@@ -163,7 +164,7 @@ Public Class frmRecargaTAE
         End If
 
         ' MaxLength is 10 on both boxes, so passing this check means exactly 10 characters.
-        If txtNumero.Text.Trim.Length < 10 Then
+        If txtNumero.Text.Trim.Length < 10 OrElse Not System.Text.RegularExpressions.Regex.IsMatch(txtNumero.Text, "^[0-9]+$") Then
             Funciones.MyMessage("El número debe ser de 10 digitos", MsgBoxStyle.Critical, "Error")
             txtNumero.Focus()
             Exit Function
