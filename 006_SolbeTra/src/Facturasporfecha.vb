@@ -115,7 +115,7 @@ Public Class Facturasporfecha
         Dim tableClient As CloudTableClient = storageAccount.CreateCloudTableClient()
         Dim table As CloudTable = tableClient.GetTableReference("facturasporfecha")
         Dim continuationToken As TableContinuationToken = Nothing
-        Dim results As TableQuerySegment(Of Facturasporfecha) = table.ExecuteQuerySegmented(Of Facturasporfecha)(Nothing, continuationToken)
+        Dim results As TableQuerySegment(Of Facturasporfecha) = table.ExecuteQuerySegmented(Of Facturasporfecha)(New TableQuery(Of Facturasporfecha)(), continuationToken)
         continuationToken = results.ContinuationToken
         If continuationToken IsNot Nothing Then
 
@@ -126,17 +126,17 @@ Public Class Facturasporfecha
 
             For Each f1 As Facturasporfecha In results.Results
                 xmlfact &= "<factura"
-                xmlfact &= " PartitionKey='" & f1.PartitionKey & "'"
-                xmlfact &= " RowKey='" & f1.RowKey & "'"
+                xmlfact &= " PartitionKey='" & System.Security.SecurityElement.Escape(f1.PartitionKey) & "'"
+                xmlfact &= " RowKey='" & System.Security.SecurityElement.Escape(f1.RowKey) & "'"
                 xmlfact &= " Timestamp='" & f1.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "'"
-                xmlfact &= " Correo='" & f1.Correo & "'"
-                xmlfact &= " serie='" & f1.Serie & "'"
-                xmlfact &= " folio='" & f1.Folio & "'"
-                xmlfact &= " rfcReceptor='" & f1.rfcReceptor & "'"
-                xmlfact &= " nombreReceptor='" & f1.NombreReceptor & "'"
-                xmlfact &= " fechaTimbrado='" & f1.fechaTimbrado & "'"
-                xmlfact &= " PAC='" & f1.PAC & "'"
-                xmlfact &= " tipo='" & f1.tipo & "'"
+                xmlfact &= " Correo='" & System.Security.SecurityElement.Escape(f1.Correo) & "'"
+                xmlfact &= " serie='" & System.Security.SecurityElement.Escape(f1.Serie) & "'"
+                xmlfact &= " folio='" & System.Security.SecurityElement.Escape(f1.Folio) & "'"
+                xmlfact &= " rfcReceptor='" & System.Security.SecurityElement.Escape(f1.rfcReceptor) & "'"
+                xmlfact &= " nombreReceptor='" & System.Security.SecurityElement.Escape(f1.NombreReceptor) & "'"
+                xmlfact &= " fechaTimbrado='" & System.Security.SecurityElement.Escape(f1.fechaTimbrado) & "'"
+                xmlfact &= " PAC='" & System.Security.SecurityElement.Escape(f1.PAC) & "'"
+                xmlfact &= " tipo='" & System.Security.SecurityElement.Escape(f1.tipo) & "'"
                 xmlfact &= " />" & vbCrLf
             Next
             xmlfact &= "</facturas>" & vbCrLf
@@ -168,7 +168,7 @@ Public Class Facturasporfecha
         Dim results As TableQuerySegment(Of Facturasporfecha)
 
         If String.IsNullOrEmpty(filtro) Then
-            results = Table.ExecuteQuerySegmented(Of Facturasporfecha)(Nothing, continuationToken)
+            results = Table.ExecuteQuerySegmented(Of Facturasporfecha)(New TableQuery(Of Facturasporfecha)(), continuationToken)
 
         Else
             results = Table.ExecuteQuerySegmented(Of Facturasporfecha)(query, continuationToken)
@@ -179,17 +179,17 @@ Public Class Facturasporfecha
 
         For Each f1 As Facturasporfecha In results.Results
             xmlfact &= "<factura"
-            xmlfact &= " PartitionKey='" & (If(f1.PartitionKey, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("\", "&quot;").Replace("'", "&apos;")) & "'"
-            xmlfact &= " RowKey='" & f1.RowKey & "'"
+            xmlfact &= " PartitionKey='" & (If(f1.PartitionKey, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;")) & "'"
+            xmlfact &= " RowKey='" & System.Security.SecurityElement.Escape(f1.RowKey) & "'"
             xmlfact &= " Timestamp='" & f1.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "'"
-            xmlfact &= " Correo='" & (If(f1.Correo, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("\", "&quot;").Replace("'", "&apos;")) & "'"
-            xmlfact &= " serie='" & (If(f1.Serie, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("\", "&quot;").Replace("'", "&apos;")) & "'"
-            xmlfact &= " folio='" & f1.Folio & "'"
-            xmlfact &= " rfcReceptor='" & (If(f1.rfcReceptor, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("\", "&quot;").Replace("'", "&apos;")) & "'"
-            xmlfact &= " nombreReceptor='" & (If(f1.NombreReceptor, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("\", "&quot;").Replace("'", "&apos;")) & "'"
-            xmlfact &= " fechaTimbrado='" & (If(f1.fechaTimbrado, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("\", "&quot;").Replace("'", "&apos;")) & "'"
-            xmlfact &= " PAC='" & f1.PAC & "'"
-            xmlfact &= " tipo='" & f1.tipo & "'"
+            xmlfact &= " Correo='" & (If(f1.Correo, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;")) & "'"
+            xmlfact &= " serie='" & (If(f1.Serie, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;")) & "'"
+            xmlfact &= " folio='" & System.Security.SecurityElement.Escape(f1.Folio) & "'"
+            xmlfact &= " rfcReceptor='" & (If(f1.rfcReceptor, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;")) & "'"
+            xmlfact &= " nombreReceptor='" & (If(f1.NombreReceptor, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;")) & "'"
+            xmlfact &= " fechaTimbrado='" & (If(f1.fechaTimbrado, "").Replace("&", "&amp;").Replace("<", "&lt;").Replace(">", "&gt;").Replace("""", "&quot;").Replace("'", "&apos;")) & "'"
+            xmlfact &= " PAC='" & System.Security.SecurityElement.Escape(f1.PAC) & "'"
+            xmlfact &= " tipo='" & System.Security.SecurityElement.Escape(f1.tipo) & "'"
             xmlfact &= " />" & vbCrLf
         Next
         xmlfact &= "<ContinuationString tocken='" & vbCrLf
@@ -230,7 +230,7 @@ Public Class Facturasporfecha
         Dim results As TableQuerySegment(Of Facturasporfecha)
 
         If String.IsNullOrEmpty(filtro) Then
-            results = Table.ExecuteQuerySegmented(Of Facturasporfecha)(Nothing, continuationToken)
+            results = Table.ExecuteQuerySegmented(Of Facturasporfecha)(New TableQuery(Of Facturasporfecha)(), continuationToken)
 
         Else
             results = Table.ExecuteQuerySegmented(Of Facturasporfecha)(query, continuationToken)
@@ -241,8 +241,8 @@ Public Class Facturasporfecha
 
         For Each f1 As Facturasporfecha In results.Results
             xmlfact &= "<factura"
-            xmlfact &= " PartitionKey='" & f1.PartitionKey & "'"
-            xmlfact &= " RowKey='" & f1.RowKey & "'"
+            xmlfact &= " PartitionKey='" & System.Security.SecurityElement.Escape(f1.PartitionKey) & "'"
+            xmlfact &= " RowKey='" & System.Security.SecurityElement.Escape(f1.RowKey) & "'"
             xmlfact &= " Timestamp='" & f1.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "'"
             xmlfact &= " />" & vbCrLf
         Next
@@ -269,7 +269,7 @@ Public Class Facturasporfecha
     Function obtenerCancelaciones(ByVal filtro As String, ContinuationString As String) As String
 
         Dim tableClient = storageAccount.CreateCloudTableClient
-        Table = tableClient.GetTableReference("CancelacionesNew")
+        Dim Table As CloudTable = tableClient.GetTableReference("CancelacionesNew")
         Dim query = New TableQuery(Of Facturasporfecha)().Where(filtro)
         Dim x As Integer = 0
 
@@ -288,8 +288,8 @@ Public Class Facturasporfecha
 
         For Each f1 As Facturasporfecha In results.Results
             xmlfact &= "<cancelacion"
-            xmlfact &= " PartitionKey='" & f1.PartitionKey & "'"
-            xmlfact &= " RowKey='" & f1.RowKey & "'"
+            xmlfact &= " PartitionKey='" & System.Security.SecurityElement.Escape(f1.PartitionKey) & "'"
+            xmlfact &= " RowKey='" & System.Security.SecurityElement.Escape(f1.RowKey) & "'"
             xmlfact &= " Timestamp='" & f1.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "'"
             xmlfact &= " />" & vbCrLf
         Next
