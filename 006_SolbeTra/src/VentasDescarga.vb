@@ -16,7 +16,7 @@ Public Class VentasDescarga : Inherits TableEntity
 
     Public Sub New(ByVal RFC As String, ByVal GUID As String)
         Me.PartitionKey = RFC.ToLower
-        Me.RowKey = Now().ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.ToLower.Trim
+        Me.RowKey = DateTime.UtcNow.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.ToLower.Trim
         Dim mystorageconnectionstring As String = gf.keyString(RFC, "3284388892433223434", "ventas0")
         storageAccount = CloudStorageAccount.Parse(mystorageconnectionstring)
         tableClient = storageAccount.CreateCloudTableClient()
@@ -91,8 +91,8 @@ Public Class VentasDescarga : Inherits TableEntity
 
         For Each item In ConsultaSegmentada.Results
             xml &= "<venta"
-            xml &= " PartitionKey='" & item.PartitionKey & "'"
-            xml &= " RowKey='" & item.RowKey & "'"
+            xml &= " PartitionKey='" & System.Security.SecurityElement.Escape(item.PartitionKey) & "'"
+            xml &= " RowKey='" & System.Security.SecurityElement.Escape(item.RowKey) & "'"
             xml &= " Timestamp='" & item.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "'"
             xml &= " />" & vbCrLf
         Next
