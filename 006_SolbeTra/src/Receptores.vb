@@ -106,8 +106,8 @@ Public Class Receptores
         continuationToken = response.ContinuationToken
         For Each itm As Receptores In response.Results
             strResultado += "<compra"
-            strResultado += " PartitionKey='" & itm.PartitionKey & "'"
-            strResultado += " RowKey='" & itm.RowKey & "'"
+            strResultado += " PartitionKey='" & System.Security.SecurityElement.Escape(itm.PartitionKey) & "'"
+            strResultado += " RowKey='" & System.Security.SecurityElement.Escape(itm.RowKey) & "'"
             strResultado += " Timestamp='" & itm.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "'"
             ' A raw & would break the XML attribute, so it is written as 0-0 and readers must
             ' map it back.
