@@ -16,8 +16,9 @@ Public Class VentasGlobales
         Dim connectionString As String = gf.keyString(rfc, "3284388892433223434", "ventas0")
         storageAccount = CloudStorageAccount.Parse(connectionString)
         tableClient = storageAccount.CreateCloudTableClient
-        PartitionKey = Now.ToString("yyyy-MM-dd")
-        RowKey = Now.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.ToLower.Trim
+        Dim ahora As DateTime = DateTime.UtcNow
+        PartitionKey = ahora.ToString("yyyy-MM-dd")
+        RowKey = ahora.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.ToLower.Trim
         Me.rfc = rfc
         Table = tableClient.GetTableReference("VentasGlobales")
         Table.CreateIfNotExists()
