@@ -12,7 +12,7 @@ Public Class downloadPedidos
     'Constructor
     Public Sub New(ByVal RFC As String, ByVal GUID As String)
         PartitionKey = RFC.ToLower.Trim
-        RowKey = Now.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.ToLower.Trim
+        RowKey = DateTime.UtcNow.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.ToLower.Trim
         Dim Key As String = keyString(RFC.Trim.ToUpper, "3284388892433223434", "ventas0")
         storageAccount = CloudStorageAccount.Parse(Key)
         tableClient = storageAccount.CreateCloudTableClient() 'Get credential for cloud.
