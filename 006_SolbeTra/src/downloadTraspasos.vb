@@ -17,7 +17,7 @@ Public Class downloadTraspasos
         End If
 
         Me.PartitionKey = galviren.getAccount()
-        Me.RowKey = Now.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") + GUID.ToLower.Trim
+        Me.RowKey = DateTime.UtcNow.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") + GUID.ToLower.Trim
         Me.traspasoRowKey = traspasoRowKey
         Me.sucursal = sucursal
         Table = tableClient.GetTableReference("downloadtraspasos")
