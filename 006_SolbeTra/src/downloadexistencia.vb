@@ -14,7 +14,7 @@ Public Class downloadexistencia
     Public Sub New(ByVal sq As SolbeTra, ByVal GUID As String)
         tableClient = storageAccount.CreateCloudTableClient()
         PartitionKey = sq.getAccount
-        RowKey = Now.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.Trim.ToUpper
+        RowKey = DateTime.UtcNow.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.Trim.ToUpper
         Table = tableClient.GetTableReference("downloadexistencia")
         Table.CreateIfNotExists()
     End Sub
