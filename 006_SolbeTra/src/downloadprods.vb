@@ -14,7 +14,7 @@ Public Class downloadprods
     'Constructor
     Public Sub New(ByVal cuenta As String, ByVal GUID As String)
         PartitionKey = cuenta.Trim.ToUpper
-        RowKey = Now.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.Trim.ToUpper
+        RowKey = DateTime.UtcNow.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & GUID.Trim.ToUpper
         Dim Key As String = keyString(cuenta, "3284388892433223434", "ventas1")
         storageAccount = CloudStorageAccount.Parse(Key)
         tableClient = storageAccount.CreateCloudTableClient() 'Get credential for cloud.
