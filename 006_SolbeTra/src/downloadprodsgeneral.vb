@@ -18,7 +18,7 @@ Public Class downloadprodsgeneral
 
     Public Sub New(cuenta As String, GUID As String)
         PartitionKey = "downloadgeneral"
-        RowKey = Now.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "-" & cuenta & "-" & GUID.Trim.ToUpper
+        RowKey = DateTime.UtcNow.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "-" & cuenta & "-" & GUID.Trim.ToUpper
 
         Dim conStr As String = gf.keyString(cuenta, "3284388892433223434", "ventas1")
 
