@@ -13,7 +13,7 @@ Public Class downloadrfcs
     Private tableClient As CloudTableClient
     Public Sub New(cuenta As String, GUID As String)
         Me.PartitionKey = "downloadgeneral"
-        Me.RowKey = Now.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "-" & cuenta & "-" & GUID.Trim.ToUpper
+        Me.RowKey = DateTime.UtcNow.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "-" & cuenta & "-" & GUID.Trim.ToUpper
         rfcsRowKey = GUID
 
         Dim CadenaConexion As String = gf.keyString(cuenta, "3284388892433223434", "ventas6")
