@@ -214,14 +214,14 @@ Public Class GlobalFunctions
 	''' application domain.
 	''' </summary>
 	''' 
-	''' <param name="browserEmulationVersion__1">The Browser Emulation Version to set.</param>
+	''' <param name="emulationVersion">The Browser Emulation Version to set.</param>
 	''' 
 	''' <returns>
 	'''   <c>True</c> if setting Browser Emulation Version was successful; otherwise, <c>False</c>.
 	''' </returns>
 	''' ----------------------------------------------------------------------------------------------------
 
-	Public Function SetBrowserEmulationVersion(browserEmulationVersion__1 As BrowserEmulationVersion) As Boolean
+	Public Function SetBrowserEmulationVersion(emulationVersion As BrowserEmulationVersion) As Boolean
         Dim result As Boolean
 
         result = False
@@ -240,9 +240,9 @@ Public Class GlobalFunctions
 
                     ' Default is stored as no value at all. DeleteValue with False does not throw when
                     ' the value is already gone.
-                    If browserEmulationVersion__1 <> BrowserEmulationVersion.[Default] Then
+                    If emulationVersion <> BrowserEmulationVersion.[Default] Then
                         'If it"s a valid value, update or create the value
-                        key.SetValue(programName, CInt(browserEmulationVersion__1), RegistryValueKind.DWord)
+                        key.SetValue(programName, CInt(emulationVersion), RegistryValueKind.DWord)
                     Else
                         'Otherwise, delete the value
                         key.DeleteValue(programName, False)
