@@ -175,8 +175,8 @@ Partial Public Class CFDI33
 
         If TipoPercepcion.Trim.ToLower = "022" Or TipoPercepcion.Trim.ToLower = "023" Or TipoPercepcion.Trim.ToLower = "025" Or TipoPercepcion.Trim.ToLower = "039" Or TipoPercepcion.Trim.ToLower = "044" Then
             nomina.Percepciones.TotalSueldosSpecified = True
-            ' TotalSueldos is recomputed from the running totals on every call, and only the
-            ' branch taken by the latest percepción applies. Example: exento 1000 plus gravado
+            ' TotalSueldos is recomputed from the running totals on every call, leaving out
+            ' severance and retirement. Example: exento 1000 plus gravado
             ' 4000, with 2000 of severance, gives 5000 - 0 - 2000 = 3000.
             nomina.Percepciones.TotalSueldos = (nomina.Percepciones.TotalExento + nomina.Percepciones.TotalGravado) - nomina.Percepciones.TotalJubilacionPensionRetiro - nomina.Percepciones.TotalSeparacionIndemnizacion
         Else

@@ -269,7 +269,6 @@ Public Class Facturas33 : Inherits TableEntity
     End Function
     Public Function obtenerCancelaciones(filtro As String, ContinuationString As String) As String
         Dim tableClient = storageAccount.CreateCloudTableClient()
-        ' This leaves Table pointing at CancelacionesNew for any later operation on this instance.
         Dim Table As CloudTable = tableClient.GetTableReference("CancelacionesNew")
         Dim query As TableQuery(Of Facturas33) = New TableQuery(Of Facturas33)().Where(filtro)
         Dim nClientes As Integer = 0

@@ -202,8 +202,8 @@ Public Class Traspasos
         End If
         Console.WriteLine(galviren.getAccount)
         Console.WriteLine(sucursalOrigen + "=" + guid + "-" + puid)
-        ' The RowKey is destination branch, "=", transfer guid, "-", line puid. For example, "S1", "g7"
-        ' and "p3" give "S1=g7-p3".
+        ' The RowKey is destination branch, "=", transfer guid, "-", line puid. For example,
+        ' "S1", "g7" and "p3" give "S1=g7-p3".
         Dim traspaso As Traspasos = New Traspasos(galviren, sucursalDestino + "=" + guid + "-" + puid)
         Dim result = traspaso.obtenerTraspaso
         If result <> "Ok." Then

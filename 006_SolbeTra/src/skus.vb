@@ -404,7 +404,7 @@ Public Class skusGlobal
     Private tableClient As CloudTableClient
 
     Sub New(ByVal GUID As String, ByVal rfc As String)
-        ' Rows are partitioned by the local day and the taxpayer is only a property. A filter on
+        ' Rows are partitioned by the UTC day and the taxpayer is only a property. A filter on
         ' rfc alone therefore has to read every partition.
         Dim ahora As DateTime = DateTime.UtcNow
         PartitionKey = ahora.ToString("yyyy-MM-dd")
