@@ -22,27 +22,24 @@ Public Class ReportesCLOUDV20
     Private m_report As New StiReport
     Private m_data As DataSet
     Private m_reportname As String
-    Private Shared s_resolveLock As New Object
-    Private Shared s_resolveHooked As Boolean
+
+    Shared Sub New()
+        ' Under a COM host, probing starts in the host executable's folder, so Stimulsoft
+        ' assemblies are loaded from this assembly's folder instead. The shared constructor
+        ' hooks the handler once per process.
+        AddHandler AppDomain.CurrentDomain.AssemblyResolve, AddressOf CurrentDomain_AssemblyResolve
+    End Sub
 
     Public Sub New()
         MyBase.New()
         Debug.Print("New()")
-        ' Under a COM host, probing starts in the host executable's folder, so Stimulsoft
-        ' assemblies are loaded from this assembly's folder instead.
-        SyncLock s_resolveLock
-            If Not s_resolveHooked Then
-                AddHandler AppDomain.CurrentDomain.AssemblyResolve, AddressOf CurrentDomain_AssemblyResolve
-                s_resolveHooked = True
-            End If
-        End SyncLock
         ' These engine options are shared by all instances: collect garbage every 5 processed
         ' pages and keep 10 pages in quick access.
         StiOptions.Engine.ReportCache.AmountOfProcessedPagesForStartGCCollect = 5
         StiOptions.Engine.ReportCache.AmountOfQuickAccessPages = 10
     End Sub
 
-    Private Function CurrentDomain_AssemblyResolve(sender As Object, args As System.ResolveEventArgs) As System.Reflection.Assembly
+    Private Shared Function CurrentDomain_AssemblyResolve(sender As Object, args As System.ResolveEventArgs) As System.Reflection.Assembly
 
         Dim domain As AppDomain = DirectCast(sender, AppDomain)
         If args.Name.ToLower().IndexOf("stimulsoft") >= 0 Then
