@@ -591,8 +591,6 @@ Partial Public Class CFDI33
                 stream.Write(data, 0, data.Length)
                 stream.ReadTimeout = 1
             End If
-            stream.Close()
-            client.Close()
             tcpIpSendData = "Ok."
         Catch e As ArgumentNullException
             Console.WriteLine("ArgumentNullException: {0}", e)

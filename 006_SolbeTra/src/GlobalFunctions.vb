@@ -43,9 +43,6 @@ Public Class GlobalFunctions
                 Using sqlCommand As SqlClient.SqlCommand = sqlConnection.CreateCommand()
                     sqlCommand.CommandText = SQL
                     sqlCommand.ExecuteNonQuery()
-                    sqlCommand.Dispose()
-                    sqlConnection.Close()
-                    sqlConnection.Dispose()
                     Return "Ok."
                 End Using
             End Using

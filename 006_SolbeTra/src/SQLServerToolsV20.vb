@@ -31,10 +31,7 @@ Public Class SQLServerToolsV20
                 Using oCmd As SqlCommand = oCnn.CreateCommand
                     oCmd.CommandText = sSQL
                     oCmd.ExecuteNonQuery()
-                    oCmd.Dispose()
                 End Using
-                oCnn.Close()
-                oCnn.Dispose()
             End Using
             Return "Ok."
         Catch ex As Exception
@@ -220,10 +217,7 @@ Public Class SQLServerToolsV20
                 Using oCmd As SqlCommand = oCnn.CreateCommand
                     oCmd.CommandText = sSQL
                     oCmd.ExecuteNonQuery()
-                    oCmd.Dispose()
                 End Using
-                oCnn.Close()
-                oCnn.Dispose()
             End Using
             Return "Ok."
         Catch ex As Exception

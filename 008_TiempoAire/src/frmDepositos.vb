@@ -166,7 +166,6 @@ Public Class frmDepositos
                         Correo = Desencripta(query, 777)
                 End Select
             Loop Until query Is Nothing
-            str.Close()
         Catch ex As Exception
 
         Finally
