@@ -16,7 +16,7 @@ Public Class CFDI33Tests
         Return AppDomain.CurrentDomain.BaseDirectory
     End Function
 
-    Private Function Factura(Optional descripcion As String = "ASPIRINA 100MG") As CFDI33.CFDI33
+    Private Function Factura(Optional descripcion As String = "ASPIRINA 100MG", Optional mas As Action(Of CFDI33.CFDI33) = Nothing) As CFDI33.CFDI33
         Dim fe As New CFDI33.CFDI33(cer, key, Clave, trabajo, Programa())
         fe.datosComprobante("MXN", 0, "Contado", New Date(2024, 3, 5, 10, 20, 30), "15", "01", "PUE", "", "1", "A", "ingreso", "")
         fe.datosEmisor("AAA010101AAA", "EMPRESA DE PRUEBA")
@@ -25,6 +25,7 @@ Public Class CFDI33Tests
         fe.datosExpedidoEn("45079")
         Dim c = fe.ConceptoNuevo("51142002", 2, descripcion, 0, "7501", "H87", "PIEZA", 50, "IVA", "Tasa", 0.160000D, 0)
         fe.TrasladoImpuesto(c, 100, 16, "IVA", "Tasa", 0.160000D)
+        If mas IsNot Nothing Then mas(fe)
         fe.calculaImportes()
         Return fe
     End Function
@@ -57,6 +58,18 @@ Public Class CFDI33Tests
     End Sub
 
     <Fact>
+    Public Sub UnConceptoSoloConRetencionesNoDejaFueraLosTraslados()
+        Dim fe = Factura(mas:=Sub(f) f.RetencionImpuesto(f.ConceptoNuevo("84111506", 1, "HONORARIOS", 0, "", "E48", "SERVICIO", 100, "ISR", "Tasa", 0.1D, 0), 100, 10, "ISR", "Tasa", 0.1D))
+        Assert.Equal(16D, fe.Comprobante.Impuestos.TotalImpuestosTrasladados)
+        Assert.Equal(10D, fe.Comprobante.Impuestos.TotalImpuestosRetenidos)
+    End Sub
+
+    <Fact>
+    Public Sub ElReceptorDeNominaSinNominaFalla()
+        Assert.Throws(Of NullReferenceException)(Sub() Factura().agregaReceptor("PELJ800101HJCRPN09", "12345678901", New Date(2020, 1, 1), "P4Y", "01", False, False, False, "", "02", "7", "", "", False, 0, "04", False, "", "", False, 0, False, 0, "JAL"))
+    End Sub
+
+    <Fact>
     Public Sub ElTotalConLetraNombraLosMiles()
         Assert.Equal("UN MILLON UN MIL PESOS 00/100 M.N.", Factura().PonLetra(1001000, "M.N.", True, "PESOS"))
     End Sub
@@ -70,6 +83,14 @@ Public Class CFDI33Tests
         Assert.EndsWith("||", fe.StringCadenaOriginal)
         Assert.True(Verifica(par, "SHA256WithRSA", fe.StringCadenaOriginal, sello))
         Assert.True(fe.verificaFirma())
+
+        ' Two decimals go to amounts only: codes, folio and certificate number keep their text.
+        Dim dosDecimales = Factura()
+        dosDecimales.formatoADosDecimales = True
+        Dim cadena = dosDecimales.cadenaOriginal()
+        Assert.StartsWith("||3.3|A|15|2024-03-05T10:20:30|01|" & Llaves.NoCertificado & "|", cadena)
+        Assert.Contains("|45079|", cadena)
+        Assert.Contains("|51142002|7501|2|H87|PIEZA|ASPIRINA 100MG|50.00|100.00|", cadena)
     End Sub
 
     <Fact>

@@ -122,14 +122,14 @@ Partial Public Class CFDI33
         m_sql.AddField("hora", Comprobante.Fecha.ToString("HH:mm:ss"))
         m_sql.AddField("receptor", Comprobante.Receptor.Rfc.Trim())
         m_sql.AddField("nombreReceptor", Comprobante.Receptor.Nombre)
-        m_sql.AddField("impuesto", Comprobante.Impuestos.TotalImpuestosTrasladados)
-        m_sql.AddField("retenciones", Comprobante.Impuestos.TotalImpuestosRetenidos)
+        m_sql.AddField("impuesto", If(Comprobante.Impuestos Is Nothing, 0, Comprobante.Impuestos.TotalImpuestosTrasladados))
+        m_sql.AddField("retenciones", If(Comprobante.Impuestos Is Nothing, 0, Comprobante.Impuestos.TotalImpuestosRetenidos))
         m_sql.AddField("importe", Comprobante.SubTotal)
         m_sql.AddField("tipoDocumento", Comprobante.TipoDeComprobante.ToString())
         m_sql.AddField("estado", "Activo")
         m_sql.AddField("origen", "SolbeRix")
         m_sql.AddField("tipoDeCambio", Comprobante.TipoCambio)
-        m_sql.AddField("importeEnMonedaOriginal", Comprobante.TipoDeComprobante * Comprobante.Total)
+        m_sql.AddField("importeEnMonedaOriginal", Comprobante.TipoCambio * Comprobante.Total)
         m_sql.AddField("moneda", Comprobante.Moneda.ToString())
         m_sql.AddField("tipo", "CFDI")
         m_sql.AddField("vencimiento", vencimiento)
@@ -464,8 +464,10 @@ Partial Public Class CFDI33
                     For Each atributo As XmlAttribute In node.Attributes
                         Try
                             If atributo.Name <> "Cantidad" And atributo.Name <> "TipoCambio" And
-                                atributo.Name <> "noCertificado" And atributo.Name <> "version" And
-                                atributo.Name <> "folio" Then
+                                atributo.Name <> "NoCertificado" And atributo.Name <> "Version" And
+                                atributo.Name <> "Folio" And atributo.Name <> "Serie" And atributo.Name <> "FormaPago" And
+                                atributo.Name <> "LugarExpedicion" And atributo.Name <> "ClaveProdServ" And
+                                atributo.Name <> "NoIdentificacion" Then
                                 atributo.InnerText = Convert.ToDecimal(atributo.Value).ToString("##0.00")
                             End If
                         Catch ex As Exception
@@ -481,8 +483,10 @@ Partial Public Class CFDI33
                         For Each atributo As XmlAttribute In ConceptoNode.Attributes
                             Try
                                 If atributo.Name <> "Cantidad" And atributo.Name <> "TipoCambio" And
-                                    atributo.Name <> "noCertificado" And atributo.Name <> "version" And
-                                    atributo.Name <> "folio" Then
+                                    atributo.Name <> "NoCertificado" And atributo.Name <> "Version" And
+                                    atributo.Name <> "Folio" And atributo.Name <> "Serie" And atributo.Name <> "FormaPago" And
+                                    atributo.Name <> "LugarExpedicion" And atributo.Name <> "ClaveProdServ" And
+                                    atributo.Name <> "NoIdentificacion" Then
                                     atributo.InnerText = Convert.ToDecimal(atributo.Value).ToString("##0.00")
                                 End If
                             Catch ex As Exception
@@ -500,8 +504,10 @@ Partial Public Class CFDI33
                         For Each atributo As XmlAttribute In impuestoNode.Attributes
                             Try
                                 If atributo.Name <> "Cantidad" And atributo.Name <> "TipoCambio" And
-                                    atributo.Name <> "noCertificado" And atributo.Name <> "version" And
-                                    atributo.Name <> "folio" Then
+                                    atributo.Name <> "NoCertificado" And atributo.Name <> "Version" And
+                                    atributo.Name <> "Folio" And atributo.Name <> "Serie" And atributo.Name <> "FormaPago" And
+                                    atributo.Name <> "LugarExpedicion" And atributo.Name <> "ClaveProdServ" And
+                                    atributo.Name <> "NoIdentificacion" Then
                                     atributo.InnerText = Convert.ToDecimal(atributo.Value).ToString("##0.00")
                                 End If
                             Catch ex As Exception

@@ -14,7 +14,7 @@ Partial Public Class CFDI33
     Public Sub agregaReceptor(curp As String, NumSeguridadSocial As String, FechaInicioRelLaboral As Date, antiguedad As String, tipocontrato As String, sindicalizadoSpecified As Boolean, sindicalizado As Boolean, TipoJornadaSpecified As Boolean, tipoJornada As String, tipoRegimen As String, numeroEmpleado As String, departamento As String, puesto As String, RiesgoPuestoSpecified As Boolean, riesgoPuesto As Integer, periodicidadPago As String, BancoSpecified As Boolean, banco As String, cuentaBancaria As String, SalarioBaseCotAporSpecified As Boolean, SalarioBaseCotApor As Double, SalarioDiarioIntegradoSpecified As Boolean, SalarioDiarioIntegrado As Double, claveEntFed As String)
 
 
-        ' Any exception ends the method without reporting it. Fields assigned before the failing
+        ' Any exception ends the method and reaches the caller. Fields assigned before the failing
         ' step keep their new values and the rest keep their old ones. A Nothing string argument
         ' such as tipocontrato, tipoJornada, periodicidadPago, banco or claveEntFed fails at its
         ' Trim or ToLower call, so every assignment after that point is skipped. If nomina itself
@@ -401,7 +401,7 @@ Partial Public Class CFDI33
             If claveEntFed.Trim.ToLower = "un" Then nomina.Receptor.ClaveEntFed = Nomina12.c_Estado.UN
 
         Catch ex As Exception
-
+            Throw
         End Try
 
     End Sub

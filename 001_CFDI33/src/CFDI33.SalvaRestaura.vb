@@ -29,7 +29,7 @@ Partial Public Class CFDI33
 
         Try
             For Each oComprobanteConcepto In Comprobante.Conceptos
-                If Not oComprobanteConcepto.Impuestos Is Nothing Then
+                If Not oComprobanteConcepto.Impuestos Is Nothing AndAlso Not oComprobanteConcepto.Impuestos.Traslados Is Nothing Then
                     For Each oTraslado In oComprobanteConcepto.Impuestos.Traslados
                         ' Exempt lines carry no amount and are skipped. A tax and rate pair not
                         ' listed below is not summed into any total.
