@@ -144,7 +144,7 @@ Public Class EditorTests
     End Sub
 
     <Fact>
-    Public Sub ElBotonClaseAgregaLaClaseDeLaTablaOMuestraSuError()
+    Public Sub ElBotonClaseAgregaLaClaseDeLaTabla()
         Call New SolbeTra.GlobalFunctions().ExecSQL("CREATE TABLE clientes (id INT IDENTITY(1,1) PRIMARY KEY, nombre NVARCHAR(50))", cn)
         Dim f As New meeditor.frmEditor("ventas", "u1", "caja1", app, cn, New SolbeTra.SolbeTra, Nothing)
         f.Show()
@@ -153,11 +153,11 @@ Public Class EditorTests
         Clic(f, "btnClase")
         Assert.Contains("Public Class clientes", f.Controls.Find("Editor", True)(0).Text)
         Assert.Equal(2, CType(f.Controls.Find("dgvCampos", True)(0), DataGridView).Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
-        ' A table that does not exist: the error goes to the status line and the editor stays open.
+        ' A table without columns, such as one that does not exist, gets a class without fields.
         tabla.Text = "noexiste"
         Clic(f, "btnClase")
-        Assert.NotEqual("", estado.Text)
-        Assert.True(f.Visible)
+        Assert.Contains("Public Class noexiste", f.Controls.Find("Editor", True)(0).Text)
+        Assert.Equal("", estado.Text)
         f.Close()
     End Sub
 
