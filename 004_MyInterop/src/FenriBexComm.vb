@@ -586,9 +586,11 @@ Partial Public Class FenriBexComm
             ' Drive rows are keyed by the drive name, which ends in a backslash, giving keys such
             ' as "Disco C:\ Label" and "Disco C:\ Tipo".
             info.Rows.Add("Disco " + drive.Name, drive.Name)
-            info.Rows.Add("Disco " + drive.Name + " Label", drive.VolumeLabel)
-            info.Rows.Add("Disco " + drive.Name + " Total de espacio", drive.TotalSize)
-            info.Rows.Add("Disco " + drive.Name + " Total de espacio disponible", drive.TotalFreeSpace)
+            If drive.IsReady Then
+                info.Rows.Add("Disco " + drive.Name + " Label", drive.VolumeLabel)
+                info.Rows.Add("Disco " + drive.Name + " Total de espacio", drive.TotalSize)
+                info.Rows.Add("Disco " + drive.Name + " Total de espacio disponible", drive.TotalFreeSpace)
+            End If
 
             ' Only six DriveType values are mapped, so a drive of type NoRootDirectory gets no
             ' "Tipo" row.
