@@ -15,6 +15,12 @@ Public Class MyCODIInteropTests
         Using imagen As New Bitmap(archivo)
             Assert.Equal(texto, New ZXing.BarcodeReader().Decode(imagen).Text)
         End Using
+        ' A message of a cobro's length fits in a picture too.
+        Dim mensaje = String.Join(" | ", Enumerable.Repeat(texto, 10))
+        Assert.Equal("Ok.", New MyCODIInterop.MyCODIInterop().createQR(archivo, mensaje))
+        Using imagen As New Bitmap(archivo)
+            Assert.Equal(mensaje, New ZXing.BarcodeReader().Decode(imagen).Text)
+        End Using
     End Sub
 
     <Fact>

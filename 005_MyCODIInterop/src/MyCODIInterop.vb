@@ -132,7 +132,7 @@ Public Class MyCODIInterop
             Dim qRCodeEncoder As New ThoughtWorks.QRCode.Codec.QRCodeEncoder()
 
             qRCodeEncoder.QRCodeEncodeMode = ThoughtWorks.QRCode.Codec.QRCodeEncoder.ENCODE_MODE.BYTE
-            qRCodeEncoder.QRCodeScale = sData.Length
+            qRCodeEncoder.QRCodeScale = 4
 
 
             Using image As Bitmap = qRCodeEncoder.Encode(sData, Encoding.UTF8)
