@@ -83,6 +83,12 @@ Public Class StorageTests
         Dim fg As New SolbeTra.facturasglobales(rfc, "uuid-1")
         fg.obtenerFactura()
         Assert.Equal("7", fg.folio)
+
+        Dim porFecha As New SolbeTra.Facturasporfecha(rfc, "uuid-3") With {.Estado = "Activo", .tipo = "I", .correoenviado = "noenviado"}
+        porFecha.insertar()
+        Dim leida As New SolbeTra.Facturasporfecha(rfc, "uuid-3")
+        leida.obtenerFactura()
+        Assert.Equal({"Activo", "I", "noenviado"}, {leida.Estado, leida.tipo, leida.correoenviado})
     End Sub
 
     <Fact>

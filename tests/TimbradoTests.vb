@@ -18,17 +18,18 @@ Public Class TimbradoTests
     ' A sealed and stamped invoice, at the stamping service's setting (no address given); the stamped XML stays in memory
     ' (sinPDF: no post-stamp script is run), unless it is mailed, which the post-stamp script does after the PDF.
     Private Function Timbrada(receptor As String, precio As Double, Optional folio As String = "15", Optional emisor As String = "AAA010101AAA",
-                              Optional correo As String = "", Optional ventas As String = "", Optional enviar As Boolean = False) As SolbeTra.CFDISAT33V20
+                              Optional correo As String = "", Optional ventas As String = "", Optional enviar As Boolean = False,
+                              Optional moneda As String = "MXN", Optional impuesto As Boolean = True) As SolbeTra.CFDISAT33V20
         Dim fe As New SolbeTra.CFDISAT33V20()
         fe.nuevaFacturaElectronica(cer, key, Clave, trabajo, programa).sinPDF = Not enviar
         fe.enviarPorCorreo(enviar)
-        fe.datosComprobante("MXN", 0, "Contado", Date.Now.AddMinutes(-5), folio, "01", "PUE", "", "1", "A", "ingreso", "")
+        fe.datosComprobante(moneda, 0, "Contado", Date.Now.AddMinutes(-5), folio, "01", "PUE", "", "1", "A", "ingreso", "")
         fe.datosEmisor("EMPRESA DE PRUEBA", emisor)
         fe.AgregarRegimenFiscal("601")
         fe.datosReceptor("CLIENTE", receptor, "G03", "", "")
         fe.datosExpedidoEn("45079")
         Dim c = fe.ConceptoNuevo("51142002", 2, "ASPIRINA 100MG", 0, "7501", "H87", "PIEZA", precio, "IVA", "Tasa", 0.16, 0)
-        fe.TrasladoImpuesto(c, 2 * precio, 0.32 * precio, "IVA", "Tasa", "0.160000")
+        If impuesto Then fe.TrasladoImpuesto(c, 2 * precio, 0.32 * precio, "IVA", "Tasa", "0.160000")
         fe.calculaImportes()
         Assert.Equal("Ok.", fe.generaFacturaElectronica("", "", "", correo, ventas))
         Return fe
@@ -129,13 +130,13 @@ Public Class TimbradoTests
             alta.Parameters.AddWithValue("@correos", "a@empresa.mx, b@empresa.mx")
             alta.ExecuteNonQuery()
         End Using
-        Dim fe = Timbrada(receptor, 50, "9", emisor, "cliente@correo.mx", enviar:=True)
+        Dim fe = Timbrada(receptor, 50, "9", emisor, "cliente@correo.mx", enviar:=True, moneda:="USD")
         Assert.True(File.Exists(trabajo & "CFDI-" & emisor & "-A-9.PDF"))
         Dim sql As New CFDI33.SQLiteWeb.SQLiteWeb
         sql.Url = New CFDI33.net.solberix.poscloud1.serverService().servidor(emisor)
         For Each cuenta In {emisor, receptor}
-            Dim f = sql.SelectSQL(cuenta, "", "", "SELECT UUID, receptor, importe FROM facturas").Table.Rows(0)
-            Assert.Equal({fe.UUID(), receptor, "100"}, f.ItemArray.Select(Function(v) v.ToString()).ToArray())
+            Dim f = sql.SelectSQL(cuenta, "", "", "SELECT UUID, receptor, importe, importeEnMonedaOriginal FROM facturas").Table.Rows(0)
+            Assert.Equal({fe.UUID(), receptor, "100", "116"}, f.ItemArray.Select(Function(v) v.ToString()).ToArray())
         Next
         ' The stand-in delivers each message as an .eml file (headers, blank line, base64 body) under its data folder.
         Dim correos = Directory.GetFiles(Path.Combine(Environment.GetEnvironmentVariable("WEBSERVICES_DATA"), "correo")).
@@ -149,13 +150,24 @@ Public Class TimbradoTests
     Public Sub LasFacturasTimbradasSeGuardanEnLaNubeYSeLeen()
         Dim emisor = "N" & id.Substring(0, 11)
         Dim g = TrasLaLicencia(emisor)
-        Dim facturas = {Timbrada("XAXX010101000", 50, "31", emisor), Timbrada("XAXX010101000", 70, "32", emisor)}
+        ' The third has no taxes.
+        Dim facturas = {Timbrada("XAXX010101000", 50, "31", emisor), Timbrada("XAXX010101000", 70, "32", emisor), Timbrada("XAXX010101000", 40, "34", emisor, impuesto:=False)}
         For Each fe In facturas
             Assert.Equal("Ok." & vbCrLf, g.insertCfdiOnCloud(Archivo(fe)))
             Assert.Equal(fe.fe.Comprobante.Total, g.obtieneCFDI("YOUR_ACCESS_KEY", emisor, fe.UUID()).Comprobante.Total)
         Next
         Assert.Equal(facturas.Select(Function(fe) fe.UUID()).OrderBy(Function(u) u),
                      g.obtieneFacturas("2000-01-01T00:00:00Z").Select(Function(f) f.RowKey.Substring(11)).OrderBy(Function(u) u))
+        ' More rows than one storage segment holds (1000) are all listed.
+        Dim tabla = Microsoft.WindowsAzure.Storage.CloudStorageAccount.Parse(SolbeTra.gf.keyString("", "3284388892433223434", "zaldatra")).CreateCloudTableClient().GetTableReference("facturasporfecha33")
+        For lote = 1 To 10
+            Dim alta As New Microsoft.WindowsAzure.Storage.Table.TableBatchOperation
+            For i = 1 To 100
+                alta.Insert(New Microsoft.WindowsAzure.Storage.Table.DynamicTableEntity(emisor, "2024-01-01-" & Guid.NewGuid().ToString()))
+            Next
+            tabla.ExecuteBatch(alta)
+        Next
+        Assert.Equal(1003, g.obtieneFacturas("2000-01-01T00:00:00Z").Count)
         Dim alterada = Archivo(facturas(0))
         File.WriteAllText(alterada, File.ReadAllText(alterada).Replace("Folio=""31""", "Folio=""33"""))
         Assert.Equal("La firma digital del comprobante (sello) no es valido", g.insertCfdiOnCloud(alterada))

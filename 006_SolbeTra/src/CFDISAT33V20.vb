@@ -105,7 +105,7 @@ Public Class CFDISAT33V20
     ''' InvalidCastException.
     ''' </summary>
     Public Sub TrasladoImpuesto(nConcepto As Integer, nBase As Double, nImpuesto As Double, tipoImpuesto As String, TipoFactor As String, TasaCuota As String, Optional nImpuestoOtro As Double = 0)
-        fe.TrasladoImpuesto(fe.Comprobante.Conceptos(nConcepto), nBase, nImpuesto, tipoImpuesto, TipoFactor, CDec(TasaCuota), nImpuesto)
+        fe.TrasladoImpuesto(fe.Comprobante.Conceptos(nConcepto), nBase, nImpuesto, tipoImpuesto, TipoFactor, CDec(TasaCuota), nImpuestoOtro)
     End Sub
 
     ''' <summary>
@@ -297,7 +297,7 @@ Public Class CFDISAT33V20
     End Function
 
     Public Function facturarEnLineaFolio() As String
-        Return fe.facturarEnLineaSerie
+        Return fe.facturarEnLineaFolio
     End Function
 
     ''' <summary>

@@ -92,8 +92,8 @@ Public Class Facturasporfecha
             Me.NombreReceptor = DirectCast(retrivedResult.Result, Facturasporfecha).NombreReceptor
             Me.fechaTimbrado = DirectCast(retrivedResult.Result, Facturasporfecha).fechaTimbrado
             Me.Estado = DirectCast(retrivedResult.Result, Facturasporfecha).Estado
-            Me.tipo = DirectCast(retrivedResult.Result, Facturasporfecha).Estado
-            Me.correoenviado = DirectCast(retrivedResult.Result, Facturasporfecha).Estado
+            Me.tipo = DirectCast(retrivedResult.Result, Facturasporfecha).tipo
+            Me.correoenviado = DirectCast(retrivedResult.Result, Facturasporfecha).correoenviado
 
             Me.fechaFactura = DirectCast(retrivedResult.Result, Facturasporfecha).fechaFactura
             Me.PAC = DirectCast(retrivedResult.Result, Facturasporfecha).PAC

@@ -41,8 +41,8 @@ Public Class Facturasporfecha33
     Public Mensaje As String
     Public ContinuationTockenString As String = ""
     ''' <summary>
-    ''' Holds the position between calls to obtenerFacturasPorFecha. Nothing means start from the
-    ''' beginning, or that the last segment was reached.
+    ''' The position while obtenerFacturasPorFecha reads its segments. Nothing means start from
+    ''' the beginning, or that the last segment was reached.
     ''' </summary>
     Public ContinuationTocken As TableContinuationToken = Nothing
     Private Table As CloudTable
@@ -180,11 +180,14 @@ Public Class Facturasporfecha33
             Dim Query As TableQuery(Of Facturasporfecha33) = New TableQuery(Of Facturasporfecha33)().Where(filtro)
             Dim num As Integer = 0
             Dim path As String = ""
-            ' Returns a single segment only. Calling again with the stored token returns the next
-            ' segment.
-            Dim queryResult As TableQuerySegment(Of Facturasporfecha33) = Table.ExecuteQuerySegmented(Query, ContinuationTocken, Nothing, Nothing)
-            ContinuationTocken = queryResult.ContinuationToken
-            Return queryResult.Results
+            Dim resultados As New List(Of Facturasporfecha33)
+            ContinuationTocken = Nothing
+            Do
+                Dim queryResult As TableQuerySegment(Of Facturasporfecha33) = Table.ExecuteQuerySegmented(Query, ContinuationTocken, Nothing, Nothing)
+                ContinuationTocken = queryResult.ContinuationToken
+                resultados.AddRange(queryResult.Results)
+            Loop While ContinuationTocken IsNot Nothing
+            Return resultados
         End If
     End Function
     Public Function ObtieneDataTableParaFacturas(galviren As SolbeTra, strFechaInicial As String, strFechaFinal As String) As DataTable

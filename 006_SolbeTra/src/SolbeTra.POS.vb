@@ -212,7 +212,7 @@ Partial Public Class SolbeTra
             Dim sLlego As String = ""
             Try
                 sLlego = "Almacenando en blob en blob"
-                Dim Almacen As storageTool = New storageTool("cfdis-" + rfc.Trim.ToLower)
+                Dim Almacen As storageTool = New storageTool("cfdis-" + rfc.Trim.ToLower.Replace("&", "-"))
                 ' The blob name is the lowered RFC with "&" as "-", then the uuid; for example
                 ' "ABC&12" and "U1" give "abc-12-U1.xml".
                 Almacen.upload(rfc.Trim.ToLower.Replace("&", "-") + "-" + uuid + ".xml", xml)

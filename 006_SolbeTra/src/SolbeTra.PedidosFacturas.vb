@@ -60,7 +60,7 @@ Partial Public Class SolbeTra
             objfacturasporfecha.Estado = values(1)
             objfacturasporfecha.tipo = objcfd.Comprobante.TipoDeComprobante
             objfacturasporfecha.importe = objcfd.Comprobante.SubTotal
-            objfacturasporfecha.impuesto = objcfd.Comprobante.Impuestos.TotalImpuestosTrasladados
+            objfacturasporfecha.impuesto = If(objcfd.Comprobante.Impuestos Is Nothing, 0, objcfd.Comprobante.Impuestos.TotalImpuestosTrasladados)
             objfacturasporfecha.total = objcfd.Comprobante.Total
             objfacturasporfecha.moneda = objcfd.Comprobante.Moneda
             Dim tipoDeCambio As Decimal = objcfd.Comprobante.TipoCambio
@@ -88,7 +88,7 @@ Partial Public Class SolbeTra
             objfacturasporfechareceptores.Estado = values(1)
             objfacturasporfechareceptores.tipo = objcfd.Comprobante.TipoDeComprobante
             objfacturasporfechareceptores.importe = objcfd.Comprobante.SubTotal
-            objfacturasporfechareceptores.impuesto = objcfd.Comprobante.Impuestos.TotalImpuestosTrasladados
+            objfacturasporfechareceptores.impuesto = If(objcfd.Comprobante.Impuestos Is Nothing, 0, objcfd.Comprobante.Impuestos.TotalImpuestosTrasladados)
             objfacturasporfechareceptores.total = objcfd.Comprobante.Total
             objfacturasporfechareceptores.moneda = objcfd.Comprobante.Moneda
             objfacturasporfechareceptores.tipoDeCambio = tipoDeCambio
@@ -323,8 +323,8 @@ Partial Public Class SolbeTra
         Try
 
             Dim objCloud As New GalviRenToolsV20
-            Dim xml As String = objCloud.obtieneString("cfdis-" & rfcFacturacion.Trim.ToLower, rfcFacturacion.Trim.ToLower & "-" & UUID & ".xml")
-            Dim Addenda As String = objCloud.obtieneString("cfdis-" & rfcFacturacion.Trim.ToLower, rfcFacturacion.Trim.ToLower & "-" & UUID & "-Addenda.xml")
+            Dim xml As String = objCloud.obtieneString("cfdis-" & rfcFacturacion.Trim.ToLower.Replace("&", "-"), rfcFacturacion.Trim.ToLower.Replace("&", "-") & "-" & UUID & ".xml")
+            Dim Addenda As String = objCloud.obtieneString("cfdis-" & rfcFacturacion.Trim.ToLower.Replace("&", "-"), rfcFacturacion.Trim.ToLower.Replace("&", "-") & "-" & UUID & "-Addenda.xml")
             Dim objCfdi As New CFDI33.CFDI33
             Dim x As String = objCfdi.restauraString(xml)
             If x <> "Ok." Then
@@ -350,8 +350,8 @@ Partial Public Class SolbeTra
         Try
 
             Dim objCloud As New GalviRenToolsV20
-            Dim xml As String = objCloud.obtieneString("cfdis-" & rfc.Trim.ToLower, rfc.Trim.ToLower & "-" & UUID & ".xml")
-            Dim Addenda As String = objCloud.obtieneString("cfdis-" & rfc.Trim.ToLower, rfc.Trim.ToLower & "-" & UUID & "-Addenda.xml")
+            Dim xml As String = objCloud.obtieneString("cfdis-" & rfc.Trim.ToLower.Replace("&", "-"), rfc.Trim.ToLower.Replace("&", "-") & "-" & UUID & ".xml")
+            Dim Addenda As String = objCloud.obtieneString("cfdis-" & rfc.Trim.ToLower.Replace("&", "-"), rfc.Trim.ToLower.Replace("&", "-") & "-" & UUID & "-Addenda.xml")
             Dim objCfdi As New CFDI33.CFDI33
             Dim x As String = objCfdi.restauraString(xml)
             If x <> "Ok." Then
@@ -376,8 +376,8 @@ Partial Public Class SolbeTra
         Try
 
             Dim objCloud As New GalviRenToolsV20
-            Dim xml As String = objCloud.obtieneString("cfdis-" & emisor.Trim.ToLower, emisor.Trim.ToLower & "-" & UUID & ".xml")
-            Dim Addenda As String = objCloud.obtieneString("cfdis-" & emisor.Trim.ToLower, emisor.Trim.ToLower & "-" & UUID & "-Addenda.xml")
+            Dim xml As String = objCloud.obtieneString("cfdis-" & emisor.Trim.ToLower.Replace("&", "-"), emisor.Trim.ToLower.Replace("&", "-") & "-" & UUID & ".xml")
+            Dim Addenda As String = objCloud.obtieneString("cfdis-" & emisor.Trim.ToLower.Replace("&", "-"), emisor.Trim.ToLower.Replace("&", "-") & "-" & UUID & "-Addenda.xml")
             Dim objCfdi As New CFDI33.CFDI33
             Dim x As String = objCfdi.restauraString(xml)
             If x <> "Ok." Then
