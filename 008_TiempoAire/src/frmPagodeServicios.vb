@@ -99,7 +99,7 @@ Public Class frmPagodeServicios
             ' CDbl throw into the Catch. The time uses a 12-hour clock with no AM/PM marker, so
             ' 15:05:09 is sent as "03:05:09".
             ' Respuesta is what the caller reads; every exit of this form sets it.
-            ParentObject.Respuesta = PagosServicios.PagoServicios(IDPOS, PIN, txtSKU.Text, cbProveed.Text, CDbl(txtMonto.Text.Trim), txtReferencia.Text.Trim, UsuarioMBP, Date.Now(), Date.Now.ToString("hh:mm:ss"), nVenta, "")
+            ParentObject.Respuesta = PagosServicios.PagoServicios(IDPOS, PIN, txtSKU.Text, cbProveed.Text, CDbl(txtMonto.Text.Trim), txtReferencia.Text.Trim, UsuarioMBP, Date.Now(), Date.Now.ToString("HH:mm:ss"), nVenta, "")
             Me.Cursor = Cursors.Default
             Me.Close()
         Catch ex As Exception

@@ -105,8 +105,7 @@ Public Class frmRecargaTAE
 
             ' 85000 ms is 85 seconds, which allows for the carrier's reply time.
             Servicio.Timeout = 85000
-            ' "hh" is a 12-hour clock with no AM/PM marker, so 14:05:09 is sent as "02:05:09".
-            oS = Servicio.RecargaTiempoAire(IDPOS, PIN, cbCarrier.Text, CDbl(cbMontos.Text), txtNumero.Text, UsuarioMBP, Date.Now, Date.Now.ToString("hh:mm:ss"), nVenta, "")
+            oS = Servicio.RecargaTiempoAire(IDPOS, PIN, cbCarrier.Text, CDbl(cbMontos.Text), txtNumero.Text, UsuarioMBP, Date.Now, Date.Now.ToString("HH:mm:ss"), nVenta, "")
             Me.Cursor = Cursors.Default
             ParentObject.Respuesta = oS
             Me.Close()
