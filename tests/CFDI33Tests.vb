@@ -70,6 +70,13 @@ Public Class CFDI33Tests
     End Sub
 
     <Fact>
+    Public Sub ElComiteDirectivoEstatalEntraEnElINE()
+        Dim fe = Factura()
+        fe.complementoINE(0, 2, "Ordinario", False, True)
+        Assert.Contains("TipoComite=""Directivo Estatal""", fe.ineXML())
+    End Sub
+
+    <Fact>
     Public Sub ElTotalConLetraNombraLosMiles()
         Assert.Equal("UN MILLON UN MIL PESOS 00/100 M.N.", Factura().PonLetra(1001000, "M.N.", True, "PESOS"))
     End Sub

@@ -64,8 +64,9 @@ Partial Public Class CFDI33
         Dim conceptos As String = ""
 
         For Each concepto In Comprobante.Conceptos
-            ' Only product keys not already present are inserted. Their INSERTs are joined
-            ' with ";" and sent in one ExecSQL call.
+            ' Only product keys not already present are inserted, and a line without a key is
+            ' left out. Their INSERTs are joined with ";" and sent in one ExecSQL call.
+            If String.IsNullOrEmpty(concepto.NoIdentificacion) Then Continue For
             result = SQLiteWeb.SelectSQL(rfc, crypt, decryptionKey, "SELECT clave FROM productos WHERE clave = '" & concepto.NoIdentificacion.Replace("'", "''") & "'")
             If result.IsOk Then
                 If (result.Table.Rows.Count = 0) Then

@@ -145,7 +145,7 @@ Partial Public Class CFDI33
             ine.TipoComiteSpecified = True
         End If
 
-        ' TipoComite is assigned whenever it is 0 or 1, regardless of TipoComiteSpecified. The
+        ' TipoComite is assigned whenever it is 0, 1 or 2, regardless of TipoComiteSpecified. The
         ' flag only controls whether XmlSerializer writes it.
         If TipoComite = 0 Then
             ine.TipoComite = INETipoComite.EjecutivoNacional
@@ -153,6 +153,10 @@ Partial Public Class CFDI33
 
         If TipoComite = 1 Then
             ine.TipoComite = INETipoComite.EjecutivoEstatal
+        End If
+
+        If TipoComite = 2 Then
+            ine.TipoComite = INETipoComite.DirectivoEstatal
         End If
 
         ' Process names must match exactly, including the ñ. Any other text leaves TipoProceso as
