@@ -428,7 +428,7 @@ Public Class SQLIA
         If hasAutoIncrementField Then
             ' update then receives the stored auto-increment value from the found row in place of
             ' the caller's argument.
-            listOfParameters = listOfParameters.Replace(autoIncrementField, "t.Rows(0)(""" & autoIncrementField & """)")
+            listOfParameters = RegularExpressions.Regex.Replace(listOfParameters, "\b" & autoIncrementField & "\b", "t.Rows(0)(""" & autoIncrementField & """)")
         End If
 
         s.AppendLine("             Return Me.update( " & listOfParameters & " )")
