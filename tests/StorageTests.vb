@@ -66,6 +66,11 @@ Public Class StorageTests
         File.Delete(archivo)
         Assert.Equal("Ok.", g.regresaFormato(archivo))
         Assert.Equal("<plantilla/>", File.ReadAllText(archivo))
+        ' A format that was never saved leaves the local file as it is.
+        Dim otro = Carpeta() & "otro" & id & ".mrt"
+        File.WriteAllText(otro, "<local/>")
+        Assert.StartsWith("Error:", g.regresaFormato(otro))
+        Assert.Equal("<local/>", File.ReadAllText(otro))
     End Sub
 
     <Fact>
@@ -167,6 +172,13 @@ Public Class StorageTests
         Assert.EndsWith("g1", New SolbeTra.downloadPedidos(cuenta, "").obtenerPedidos("PartitionKey eq '" & cuenta.ToLower & "' and RowKey gt ''").Single().RowKey)
         Call New SolbeTra.downloadPagos(cuenta, "P1").insertOrUpdate()
         Assert.EndsWith("p1", New SolbeTra.downloadPagos(cuenta, "").obtenerPagos("RowKey gt ''").Single().RowKey)
+        ' Past the licence: a payment's text comes back as it was given, and an order that is not
+        ' there has no status to change.
+        Dim sesion = TrasLaLicencia(cuenta)
+        sesion.cuentaCydaRo = cuenta.ToUpper()
+        Assert.Equal("Ok.", sesion.insertaPago(cuenta, "P2", "G1", "Efectivo", "Efectivo & tarjeta", "ana", "2024-03-05", "10:00", "150"))
+        Assert.Equal("Efectivo & tarjeta", XElement.Parse(sesion.obtenerPago("P2")).Element("descripcion").Value)
+        Assert.Equal("No se encontro venta", sesion.cambiaStatusPedido("", cuenta, "G9", "2"))
     End Sub
 
     <Fact>

@@ -19,7 +19,7 @@ Public Class TimbradoTests
     ' (sinPDF: no post-stamp script is run), unless it is mailed, which the post-stamp script does after the PDF.
     Private Function Timbrada(receptor As String, precio As Double, Optional folio As String = "15", Optional emisor As String = "AAA010101AAA",
                               Optional correo As String = "", Optional ventas As String = "", Optional enviar As Boolean = False,
-                              Optional moneda As String = "MXN", Optional impuesto As Boolean = True) As SolbeTra.CFDISAT33V20
+                              Optional moneda As String = "MXN", Optional impuesto As Boolean = True, Optional noIdentificacion As String = "7501") As SolbeTra.CFDISAT33V20
         Dim fe As New SolbeTra.CFDISAT33V20()
         fe.nuevaFacturaElectronica(cer, key, Clave, trabajo, programa).sinPDF = Not enviar
         fe.enviarPorCorreo(enviar)
@@ -28,12 +28,22 @@ Public Class TimbradoTests
         fe.AgregarRegimenFiscal("601")
         fe.datosReceptor("CLIENTE", receptor, "G03", "", "")
         fe.datosExpedidoEn("45079")
-        Dim c = fe.ConceptoNuevo("51142002", 2, "ASPIRINA 100MG", 0, "7501", "H87", "PIEZA", precio, "IVA", "Tasa", 0.16, 0)
+        Dim c = fe.ConceptoNuevo("51142002", 2, "ASPIRINA 100MG", 0, noIdentificacion, "H87", "PIEZA", precio, "IVA", "Tasa", 0.16, 0)
         If impuesto Then fe.TrasladoImpuesto(c, 2 * precio, 0.32 * precio, "IVA", "Tasa", "0.160000")
         fe.calculaImportes()
         Assert.Equal("Ok.", fe.generaFacturaElectronica("", "", "", correo, ventas))
         Return fe
     End Function
+
+    <Fact>
+    Public Sub ElConceptoSinFactorLlevaSuDescuento()
+        Dim fe As New SolbeTra.CFDISAT33V20()
+        fe.nuevaFacturaElectronica(cer, key, Clave, trabajo, programa)
+        fe.datosComprobante("MXN", 0, "Contado", Date.Now, "15", "01", "PUE", "", "1", "A", "ingreso", "")
+        fe.ConceptoNuevo2("51142002", 2, "ASPIRINA 100MG", 0, "7501", "H87", "PIEZA", 50, "IVA", 0.16, 10)
+        Assert.Equal(10D, fe.fe.Comprobante.Conceptos(0).Descuento)
+        Assert.Equal(100D, fe.fe.Comprobante.Conceptos(0).Importe)
+    End Sub
 
     ' The XML goes to a folder whose name has capitals: the validations keep the path's case.
     Private Function Archivo(fe As SolbeTra.CFDISAT33V20) As String
@@ -130,7 +140,7 @@ Public Class TimbradoTests
             alta.Parameters.AddWithValue("@correos", "a@empresa.mx, b@empresa.mx")
             alta.ExecuteNonQuery()
         End Using
-        Dim fe = Timbrada(receptor, 50, "9", emisor, "cliente@correo.mx", enviar:=True, moneda:="USD")
+        Dim fe = Timbrada(receptor, 50, "9", emisor, "cliente@correo.mx", enviar:=True, moneda:="USD", noIdentificacion:="")
         Assert.True(File.Exists(trabajo & "CFDI-" & emisor & "-A-9.PDF"))
         Dim sql As New CFDI33.SQLiteWeb.SQLiteWeb
         sql.Url = New CFDI33.net.solberix.poscloud1.serverService().servidor(emisor)
@@ -149,7 +159,8 @@ Public Class TimbradoTests
     <Fact>
     Public Sub LasFacturasTimbradasSeGuardanEnLaNubeYSeLeen()
         Dim emisor = "N" & id.Substring(0, 11)
-        Dim g = TrasLaLicencia(emisor)
+        ' The login keeps the RFC in lower case.
+        Dim g = TrasLaLicencia(emisor.ToLower())
         ' The third has no taxes.
         Dim facturas = {Timbrada("XAXX010101000", 50, "31", emisor), Timbrada("XAXX010101000", 70, "32", emisor), Timbrada("XAXX010101000", 40, "34", emisor, impuesto:=False)}
         For Each fe In facturas

@@ -95,7 +95,7 @@ Public Class CFDISAT33V20
     ''' added before this call: after two earlier concepts, this one is 2.
     ''' </summary>
     Public Sub ConceptoNuevo2(ClabeProdServ As String, cantidad As Double, descripcion As String, importe As Double, noIdentificacion As String, claveunidad As String, unidad As String, valorUnitario As Double, impuesto As String, tasa As Double, descuento As Double, Optional nIepsLitro As Double = 0, Optional nPrecioPublico As Double = 0)
-        Dim oConcepto As CFDI33.ComprobanteConcepto = fe.ConceptoNuevo(ClabeProdServ, cantidad, descripcion, importe, noIdentificacion, claveunidad, unidad, valorUnitario, impuesto, tasa, descuento, nIepsLitro, nPrecioPublico)
+        Dim oConcepto As CFDI33.ComprobanteConcepto = fe.ConceptoNuevo(ClabeProdServ, cantidad, descripcion, importe, noIdentificacion, claveunidad, unidad, valorUnitario, impuesto, "Tasa", tasa, descuento, nIepsLitro, nPrecioPublico)
     End Sub
 
     ''' <summary>

@@ -49,7 +49,7 @@ Partial Public Class SolbeTra
             Catch ex As Exception
                 Cadena.AppendLine("Error 1: " & ex.ToString)
             End Try
-            Dim objfacturasporfecha As New Facturasporfecha33(Me, rfc, objcfd.Comprobante.Fecha.ToString("yyyy-MM-dd") & "-" & objcfd.UUID)
+            Dim objfacturasporfecha As New Facturasporfecha33(Me, rfc.Trim.ToUpper, objcfd.Comprobante.Fecha.ToString("yyyy-MM-dd") & "-" & objcfd.UUID)
             objfacturasporfecha.Correo = ""
             objfacturasporfecha.fechaTimbrado = fechaTimbrado
             objfacturasporfecha.Folio = objcfd.Comprobante.Folio
@@ -102,7 +102,7 @@ Partial Public Class SolbeTra
             Catch ex As Exception
                 Cadena.AppendLine("Error 3: " & ex.ToString)
             End Try
-            Dim objuuids33 As New UUIDS33(objcfd.UUID, objcfd.Comprobante.Emisor.Rfc, "", objcfd.Comprobante.Folio, objcfd.Comprobante.Serie, objcfd.Comprobante.Receptor.Rfc, objcfd.Comprobante.Receptor.Nombre, fechaTimbrado, rfcProvCertif, values(1), objcfd.Comprobante.Total, objcfd.Comprobante.Total, tipoDeCambio, objcfd.Comprobante.TipoDeComprobante)
+            Dim objuuids33 As New UUIDS33(objcfd.UUID, objcfd.Comprobante.Emisor.Rfc, "", objcfd.Comprobante.Folio, objcfd.Comprobante.Serie, objcfd.Comprobante.Receptor.Rfc, objcfd.Comprobante.Receptor.Nombre, fechaTimbrado, rfcProvCertif, values(1), objcfd.Comprobante.Total, objcfd.Comprobante.Moneda, tipoDeCambio, objcfd.Comprobante.TipoDeComprobante)
             Try
                 objuuids33.insertar()
             Catch ex As Exception
@@ -295,6 +295,7 @@ Partial Public Class SolbeTra
         Try
             Dim objpedidoazure As New pedidoazure(rfc.Trim.ToUpper, guidPedidos.Trim.ToUpper)
             objpedidoazure.getPedido()
+            If objpedidoazure.Mensaje <> "Ok." Then Return objpedidoazure.Mensaje
             objpedidoazure.status = status
             objpedidoazure.insertOrUpdate()
             Return "Ok."
@@ -423,13 +424,13 @@ Partial Public Class SolbeTra
             data &= "<pago>" & vbCrLf
             data &= "   <cuenta>" & objpago.PartitionKey & "</cuenta>" & vbCrLf
             data &= "   <guid>" & objpago.RowKey & "</guid>" & vbCrLf
-            data &= "   <descripcion>" & objpago.descripcion & "</descripcion>" & vbCrLf
+            data &= "   <descripcion>" & System.Security.SecurityElement.Escape(objpago.descripcion) & "</descripcion>" & vbCrLf
             data &= "   <fecha>" & objpago.fecha & "</fecha>" & vbCrLf
             data &= "   <hora>" & objpago.hora & "</hora>" & vbCrLf
             data &= "   <importe>" & objpago.importe & "</importe>" & vbCrLf
-            data &= "   <usuario>" & objpago.usuario & "</usuario>" & vbCrLf
+            data &= "   <usuario>" & System.Security.SecurityElement.Escape(objpago.usuario) & "</usuario>" & vbCrLf
             data &= "   <guidPedido>" & objpago.guidPedido & "</guidPedido>" & vbCrLf
-            data &= "   <formaDePago>" & objpago.formaDePago & "</formaDePago>" & vbCrLf
+            data &= "   <formaDePago>" & System.Security.SecurityElement.Escape(objpago.formaDePago) & "</formaDePago>" & vbCrLf
             data &= "</pago>" & vbCrLf
             Return data
         Else

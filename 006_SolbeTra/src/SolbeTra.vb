@@ -384,6 +384,7 @@ Imports System.Runtime.InteropServices
         If m_result Is Nothing Then
             Return "No se ha ejecutado ningun comando"
         End If
+        If Not m_result.IsOk Then Return m_result.LastError
         Return "Ok."
     End Function
     Public Function authorizedAccess() As Boolean
@@ -584,6 +585,7 @@ Imports System.Runtime.InteropServices
             p = New pos
             Dim b As Byte()
             b = p.obtenerBytes("formatos", Path.GetFileName(fileName))
+            If b.Length = 0 Then Return "Error: No se encontro el formato " & Path.GetFileName(fileName)
             System.IO.File.WriteAllBytes(fileName, b)
             Return "Ok."
         Catch ex As Exception
