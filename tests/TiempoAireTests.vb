@@ -31,6 +31,7 @@ Public Class TiempoAireTests
     Public Sub RecargaRestaDelSaldoYSaleEnElReporte()
         Dim saldo As Decimal = SaldoDe("CONSULTASALDO")
         Dim r As String = Llama("RECARGA", En(Of frmRecargaTAE)(Sub(f)
+                                                                     Pon(f, "cbCarrier", "Tel") ' typed, not yet a carrier
                                                                      Pon(f, "cbCarrier", "Telcel")
                                                                      Pon(f, "cbMontos", "20")
                                                                      Pon(f, "txtNumero", "5512345678")

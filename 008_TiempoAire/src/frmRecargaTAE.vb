@@ -214,6 +214,8 @@ Public Class frmRecargaTAE
         reader = New System.IO.StringReader(DescTmp)
         cbMontos.Items.Clear()
         Montos = CType(x.Deserialize(reader), montorecargas)
+        ' A carrier the service does not know, such as a name still being typed, has no amounts.
+        If Montos.montos Is Nothing Then Exit Sub
 
         For Each M In Montos.montos
             cbMontos.Items.Add(M.monto)
