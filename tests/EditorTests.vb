@@ -141,10 +141,17 @@ Public Class EditorTests
         Assert.Equal("Nombre del cliente", r2("description"))
         Assert.Equal(1L, r2("optional"))
         editor.Close()
+
+        ' The stored auto-increment value stands in for that argument alone, not inside longer names.
+        Call New SolbeTra.GlobalFunctions().ExecSQL("CREATE TABLE pedidos (id INT IDENTITY(1,1) PRIMARY KEY, idcliente INT)", cn)
+        Dim ventas As New meeditor.SQLIA(cn, ia, app)
+        ventas.genCode({"pedidos"})
+        t.SQLExec("UPDATE iadb SET is_autoincrement = 1 WHERE table_name = 'pedidos' AND field_name = 'id'")
+        Assert.Contains("Return Me.update( t.Rows(0)(""id""), idcliente )", ventas.genCode({"pedidos"}))
     End Sub
 
     <Fact>
-    Public Sub ElBotonClaseAgregaLaClaseDeLaTabla()
+    Public Sub ElBotonClaseAgregaLaClaseDeLaTablaOMuestraSuError()
         Call New SolbeTra.GlobalFunctions().ExecSQL("CREATE TABLE clientes (id INT IDENTITY(1,1) PRIMARY KEY, nombre NVARCHAR(50))", cn)
         Dim f As New meeditor.frmEditor("ventas", "u1", "caja1", app, cn, New SolbeTra.SolbeTra, Nothing)
         f.Show()
@@ -153,11 +160,11 @@ Public Class EditorTests
         Clic(f, "btnClase")
         Assert.Contains("Public Class clientes", f.Controls.Find("Editor", True)(0).Text)
         Assert.Equal(2, CType(f.Controls.Find("dgvCampos", True)(0), DataGridView).Rows.Cast(Of DataGridViewRow).Count(Function(r) Not r.IsNewRow))
-        ' A table without columns, such as one that does not exist, gets a class without fields.
+        ' A table that does not exist: the error goes to the status line and the editor stays open.
         tabla.Text = "noexiste"
         Clic(f, "btnClase")
-        Assert.Contains("Public Class noexiste", f.Controls.Find("Editor", True)(0).Text)
-        Assert.Equal("", estado.Text)
+        Assert.NotEqual("", estado.Text)
+        Assert.True(f.Visible)
         f.Close()
     End Sub
 

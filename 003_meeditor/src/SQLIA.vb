@@ -269,11 +269,9 @@ Public Class SQLIA
         s.AppendLine(readParameters)
         s.AppendLine("")
 
-        If parameters.Length > 0 Then
-            parameters = parameters.Substring(0, parameters.Length - 1)
-            listOfParameters = listOfParameters.Substring(0, listOfParameters.Length - 2)
-            readParameters = readParameters.Substring(0, listOfParameters.Length - 2)
-        End If
+        parameters = parameters.Substring(0, parameters.Length - 1)
+        listOfParameters = listOfParameters.Substring(0, listOfParameters.Length - 2)
+        readParameters = readParameters.Substring(0, listOfParameters.Length - 2)
 
         Dim commentsForParameters As String = ""
         Dim addFildsForParameters As String = ""
