@@ -96,8 +96,7 @@ Public Class frmPagodeServicios
             ' 120000 ms is a two-minute wait for the payment call.
             PagosServicios.Timeout = 120000
             ' ValidaDatos only checks that the amount is non-empty, so a non-numeric amount makes
-            ' CDbl throw into the Catch. The time uses a 12-hour clock with no AM/PM marker, so
-            ' 15:05:09 is sent as "03:05:09".
+            ' CDbl throw into the Catch.
             ' Respuesta is what the caller reads; every exit of this form sets it.
             ParentObject.Respuesta = PagosServicios.PagoServicios(IDPOS, PIN, txtSKU.Text, cbProveed.Text, CDbl(txtMonto.Text.Trim), txtReferencia.Text.Trim, UsuarioMBP, Date.Now(), Date.Now.ToString("HH:mm:ss"), nVenta, "")
             Me.Cursor = Cursors.Default
