@@ -125,6 +125,26 @@ Public Class CFDI33Tests
         Assert.Equal("Password incorrecto", fe.pruebaPassword(key, "otra"))
     End Sub
 
+    <Fact>
+    Public Sub LaDescargaLlevaElUsuarioYLaClave()
+        Using servidor As New Net.HttpListener
+            servidor.Prefixes.Add("http://localhost:8094/")
+            servidor.AuthenticationSchemes = Net.AuthenticationSchemes.Basic
+            servidor.Start()
+            ' The listener asks for the credentials itself; the file is given only for these.
+            Threading.Tasks.Task.Run(Sub()
+                                         Dim ctx = servidor.GetContext()
+                                         Dim quien = CType(ctx.User.Identity, Net.HttpListenerBasicIdentity)
+                                         Dim datos = Text.Encoding.UTF8.GetBytes(If(quien.Name = "ana" AndAlso quien.Password = "clave", "hola", ""))
+                                         ctx.Response.OutputStream.Write(datos, 0, datos.Length)
+                                         ctx.Response.Close()
+                                     End Sub)
+            Dim destino = trabajo & "descarga.txt"
+            Assert.Equal("Ok.", New CFDI33.CFDI33().DescargarArchivoFTP("http://localhost:8094/", destino, "archivo.txt", "ana", "clave"))
+            Assert.Equal("hola", File.ReadAllText(destino))
+        End Using
+    End Sub
+
     <Theory>
     <InlineData("AAA010101AAA", "Ok.")>
     <InlineData("PELJ800101AB1", "Ok.")>

@@ -406,11 +406,11 @@ Partial Public Class CFDI33
                     End If
                     If Not Me.sinPDF Then
                         Try
-                            ' A failed write is ignored. The next line then reads whatever
-                            ' file already exists at xmlMain.
+                            ' A failed write stops here; the stamped XML stays in
+                            ' ComprobanteXML.
                             Me.SaveAsUTF8(xmlMain, r)
                         Catch ex As Exception
-
+                            Return "Error: " & ex.Message
                         End Try
                         Me.restauraComprobante(xmlMain)
                         ' Set before running the script, so any later call on this instance

@@ -146,7 +146,7 @@ Partial Public Class CFDI33
             Dim sc As XmlSchemaSet = New XmlSchemaSet
             sc.Add("http://www.sat.gob.mx/cfd/3", "http://www.sat.gob.mx/cfd/3/cfdv33.xsd")
             sc.Add("http://www.sat.gob.mx/TimbreFiscalDigital", "http://www.sat.gob.mx/TimbreFiscalDigital/TimbreFiscalDigital.xsd")
-            sc.Add("http://www.sat.gob.mx/implocal", "http://www.sat.mx/cfd/implocal/implocal.xsd")
+            sc.Add("http://www.sat.gob.mx/implocal", "http://www.sat.gob.mx/cfd/implocal/implocal.xsd")
             sc.Add("http://www.sat.gob.mx/nomina", "http://www.sat.gob.mx/sitio_internet/cfd/nomina/nomina11.xsd")
             sc.Add("http://www.sat.gob.mx/iedu", "http://www.sat.gob.mx/cfd/iedu/iedu.xsd")
             sc.Add("http://www.sat.gob.mx/ventavehiculos", "http://www.sat.gob.mx/cfd/ventavehiculos/ventavehiculos.xsd")
@@ -275,7 +275,7 @@ Partial Public Class CFDI33
         Dim DirRemoto As String = DirectorioRemoto
         Dim RemotePath As String = DirRemoto + fileName
         Try
-            My.Computer.Network.DownloadFile(RemotePath, RutaArchivo)
+            My.Computer.Network.DownloadFile(RemotePath, RutaArchivo, userName, password)
             DescargarArchivoFTP = "Ok."
         Catch ex As Exception
             DescargarArchivoFTP = ex.ToString
@@ -520,8 +520,10 @@ Partial Public Class CFDI33
 
         SQLAdm.Url = poscloud.servidor(Comprobante.Emisor.Rfc)
         Dim fact As SQLiteResult = insertaFactura(Comprobante.Emisor.Rfc, SQLAdm, saldo, observaciones, vencimiento)
+        If Not fact.IsOk Then Return "Error: " & fact.LastError
         SQLAdm.Url = poscloud.servidor(Comprobante.Receptor.Rfc.Trim())
         Dim fact1 As SQLiteResult = insertaFactura(Comprobante.Receptor.Rfc.Trim(), SQLAdm, saldo, observaciones, vencimiento)
+        If Not fact1.IsOk Then Return "Error: " & fact1.LastError
         Return "Ok."
     End Function
 

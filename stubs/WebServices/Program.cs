@@ -92,7 +92,7 @@ namespace WebServices
             ctx.Response.Close();
         }
 
-        // The SAT's schemas, asked for at www.sat.gob.mx (or www.sat.mx) through this host as the HTTP proxy: files under sat/.
+        // The SAT's schemas, asked for at www.sat.gob.mx through this host as the HTTP proxy: files under sat/.
         // An address without sitio_internet/ (www.sat.gob.mx/cfd/3/cfdv33.xsd) names the same file as the one with it.
         static void Esquema(HttpListenerContext ctx)
         {
