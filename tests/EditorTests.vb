@@ -148,6 +148,9 @@ Public Class EditorTests
         ventas.genCode({"pedidos"})
         t.SQLExec("UPDATE iadb SET is_autoincrement = 1 WHERE table_name = 'pedidos' AND field_name = 'id'")
         Assert.Contains("Return Me.update( t.Rows(0)(""id""), idcliente )", ventas.genCode({"pedidos"}))
+        ' A table without an identity column has no key to update by: no class is written for it.
+        Call New SolbeTra.GlobalFunctions().ExecSQL("CREATE TABLE notas (texto NVARCHAR(50))", cn)
+        Assert.DoesNotContain("Public Class notas", New meeditor.SQLIA(cn, ia, app).genCode({"notas"}))
     End Sub
 
     <Fact>

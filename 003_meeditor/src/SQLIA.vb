@@ -272,6 +272,7 @@ Public Class SQLIA
         parameters = parameters.Substring(0, parameters.Length - 1)
         listOfParameters = listOfParameters.Substring(0, listOfParameters.Length - 2)
         readParameters = readParameters.Substring(0, listOfParameters.Length - 2)
+        If Not hasKeyField Then Return "Error: La tabla " & tableName & " no tiene campo identidad"
 
         Dim commentsForParameters As String = ""
         Dim addFildsForParameters As String = ""
