@@ -14,10 +14,11 @@ Public Class WebpayTests
     Public Sub ElEnlaceDePagoSePideCifradoYQuedaPendiente()
         Dim w As New SolbeTra.webpayplus.webpay
         w.Business("SNBX", "01SNBXBRNCH", "SNBXUSR01", "SECRETO")
-        w.url("F-15", 116.5D, "MXN", "W", "0", "C", "1", New Date(2024, 3, 31), "cliente@correo.mx", "")
+        w.url("F-15", 116.5D, "MXN", "W", "0", "C", "1", New Date(2024, 3, 31), "cliente@correo.mx", "A")
         w.datosAdicionales("<data id=""1"" display=""true""><label>Caja</label><value>1</value></data>")
         Dim xml = w.createWebPay()
         Assert.Contains("<amount>116.5</amount>", xml)
+        Assert.Contains("<st_cr>A</st_cr>", xml)
         Assert.Equal("Ok.", w.validaXML(xml))
         Assert.Contains("amount", w.validaXML(xml.Replace("116.5", "ciento")))
         Dim cifrado = w.encrypt(xml, Llave)

@@ -91,6 +91,7 @@ Namespace webpayplus
             ' culture's date separator.
             sQuery.AppendLine("<fh_vigencia>" + Me.fh_vigencia.ToString("dd/MM/yyyy") + "</fh_vigencia>")
             sQuery.AppendLine("<mail_cliente>" + Me.mail_cliente + "</mail_cliente>")
+            sQuery.AppendLine("<st_cr>" + Me.st_cr + "</st_cr>")
 
 
             sQuery.AppendLine("<datos_adicionales>")
