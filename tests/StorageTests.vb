@@ -142,6 +142,49 @@ Public Class StorageTests
         Assert.Equal("g1", g.getGUIDVentaFromUUID(cuenta, "uuid-f"))
         Assert.Equal("g1", g.getGUIDVentaFromUUIDEgreso(cuenta, "uuid-nc"))
         Assert.Equal("uuid-f,uuid-nc", g.getUUIDFromGuidVenta(cuenta, "g1"))
+
+        Dim pendiente As New SolbeTra.ventaspendientes(cuenta, "g1")
+        pendiente.insertar()
+        pendiente.marcarComoFacturado("uuid-f")
+        Assert.Contains("RowKey='g1'", New SolbeTra.ventaspendientes(cuenta, "").obtenerVentasPendientes("PartitionKey eq '" & cuenta.ToLower & "' and IsFacturado eq true", ""))
+    End Sub
+
+    <Fact>
+    Public Sub LosReceptoresSeGuardanSeLeenYSeListan()
+        Dim rfc = "R" & id
+        Dim r As New SolbeTra.Receptores(rfc, "u1") With {.rfcEmisor = "AAA010101AAA", .PAC = "PAC1"}
+        r.insertOrUpdate()
+        ' The same keys again replace the row.
+        Dim otra As New SolbeTra.Receptores(rfc, "u1") With {.RowKey = r.RowKey, .rfcEmisor = "AAA010101AAA", .PAC = "PAC2"}
+        otra.insertOrUpdate()
+        Dim leido As New SolbeTra.Receptores(rfc, "u1") With {.RowKey = r.RowKey}
+        leido.obtenerReceptor()
+        Assert.Equal("PAC2", leido.PAC)
+        ' A row without an issuer is listed too.
+        Call New SolbeTra.Receptores(rfc, "u2").insertar()
+        Assert.Equal(2, XElement.Parse(New SolbeTra.Receptores(rfc, "").obtenerReceptores("PartitionKey eq '" & rfc & "'", "")).Elements("compra").Count())
+    End Sub
+
+    <Fact>
+    Public Sub LasClavesAdicionalesSeGuardanConLaLlave()
+        Dim cuenta = "K" & id
+        Dim c As New SolbeTra.clavesadd("YOUR_ACCESS_KEY", cuenta, "sku1===alt1") With {.articulo = "sku1"}
+        c.insertOrUpdate()
+        Assert.Equal("sku1", New SolbeTra.clavesadd("YOUR_ACCESS_KEY", cuenta, "").getClavessAdd("YOUR_ACCESS_KEY", cuenta, "SKU1").Single().articulo)
+        Dim otra As New SolbeTra.clavesadd("otra", cuenta, "sku2===alt2")
+        otra.insertOrUpdate()
+        Assert.Equal("Sin acceso a CydaRo", otra.Mensaje)
+    End Sub
+
+    <Fact>
+    Public Sub LosTraspasosSeListanDesdeUnaHora()
+        Dim cuenta = "t" & id
+        Dim g = TrasLaLicencia(cuenta)
+        g.cuentaCydaRo = cuenta
+        Dim t As New SolbeTra.Traspasos(g, "S1=g1-p1") With {.sku = "A1"}
+        t.insertar(g)
+        Assert.Equal("A1", t.obtenerTaspasos(g, "").Single().sku)
+        Assert.Empty(t.obtenerTaspasos(g, DateTime.UtcNow.AddMinutes(5).ToString("o")))
     End Sub
 
     <Fact>

@@ -58,6 +58,7 @@ Public Class Receptores
         Dim retrieveOperation As TableOperation = TableOperation.Retrieve(Of Receptores)(PartitionKey, RowKey)
         Dim retrievedResult As TableResult = Table.Execute(retrieveOperation)
         If retrievedResult.Result IsNot Nothing Then
+            ETag = retrievedResult.Etag
             update()
         Else
             insertar()
@@ -78,6 +79,7 @@ Public Class Receptores
             rfcEmisor = DirectCast(retrievedResult.Result, Receptores).rfcEmisor
             NombreEmisor = DirectCast(retrievedResult.Result, Receptores).NombreEmisor
             fechaTimbrado = DirectCast(retrievedResult.Result, Receptores).fechaTimbrado
+            PAC = DirectCast(retrievedResult.Result, Receptores).PAC
             Estado = DirectCast(retrievedResult.Result, Receptores).Estado
             Mensaje = "Ok."
         Else
@@ -111,7 +113,7 @@ Public Class Receptores
             strResultado += " Timestamp='" & itm.Timestamp.ToString("yyyy-MM-ddTHH:mm:ss.fffffffZ") & "'"
             ' A raw & would break the XML attribute, so it is written as 0-0 and readers must
             ' map it back.
-            strResultado += " rfcEmisor='" & itm.rfcEmisor.Replace("&", "0-0") & "'"
+            strResultado += " rfcEmisor='" & If(itm.rfcEmisor, "").Replace("&", "0-0") & "'"
             strResultado += " />" & vbCrLf
         Next
         ' The token attribute always starts with a line break. It stays otherwise empty when

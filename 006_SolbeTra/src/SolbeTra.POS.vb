@@ -60,10 +60,10 @@ Partial Public Class SolbeTra
         Public Sub uploadSpecifyType(fileName As String, Data As String, ContentType As String)
             Dim blockBlob As CloudBlockBlob = Blob.GetBlockBlobReference(fileName)
             blockBlob.Properties.ContentType = ContentType
-            blockBlob.SetProperties()
             ' Nothing is uploaded as an empty blob.
             Dim memoryStream As New MemoryStream(System.Text.Encoding.UTF8.GetBytes(If(Data, "")))
             blockBlob.UploadFromStream(memoryStream)
+            blockBlob.SetProperties()
 
         End Sub
 

@@ -182,9 +182,9 @@ Public Class Traspasos
         If String.IsNullOrEmpty(sTimeStamp) Then
             sTimeStamp = "2018-01-01"
         End If
-        ' The RowKey bound is an ordinal string comparison, not a date comparison, so sTimeStamp
-        ' only works if it sorts like the stored RowKeys.
-        Dim filter = TableQuery.CombineFilters(TableQuery.GenerateFilterCondition("PartitionKey", QueryComparisons.Equal, galviren.getAccount.Trim.ToLower), TableOperators.And, TableQuery.GenerateFilterCondition("RowKey", QueryComparisons.GreaterThan, sTimeStamp))
+        ' The RowKey holds branch and ids, not a time, so the bound is compared with each row's
+        ' Timestamp, the time it was last written.
+        Dim filter = TableQuery.CombineFilters(TableQuery.GenerateFilterCondition("PartitionKey", QueryComparisons.Equal, galviren.getAccount.Trim.ToLower), TableOperators.And, TableQuery.GenerateFilterConditionForDate("Timestamp", QueryComparisons.GreaterThan, DateTimeOffset.Parse(sTimeStamp)))
         Dim tableClient As CloudTableClient = Me.storageAccount.CreateCloudTableClient()
         Dim query As TableQuery(Of Traspasos) = New TableQuery(Of Traspasos)().Where(filter)
         Me.Table = tableClient.GetTableReference("traspasos")

@@ -53,8 +53,12 @@ Public Class clavesadd
     Public Sub New()
     End Sub
 
+    Private Function accesoAutorizado() As Boolean
+        If galviren Is Nothing Then Return Table IsNot Nothing
+        Return galviren.authorizedAccess
+    End Function
     Public Sub insertar()
-        If galviren.authorizedAccess() = False Then
+        If accesoAutorizado() = False Then
             Mensaje = "Sin acceso a CydaRo"
             Exit Sub
         End If
@@ -63,7 +67,7 @@ Public Class clavesadd
     End Sub
 
     Public Sub update()
-        If galviren.authorizedAccess() = False Then
+        If accesoAutorizado() = False Then
             Mensaje = "Sin acceso a CydaRo"
             Exit Sub
         End If
@@ -78,7 +82,7 @@ Public Class clavesadd
     End Sub
 
     Public Sub insertOrUpdate()
-        If galviren.authorizedAccess() = False Then
+        If accesoAutorizado() = False Then
             Mensaje = "Sin acceso a CydaRo"
             Exit Sub
         End If

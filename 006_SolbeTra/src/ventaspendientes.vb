@@ -6,6 +6,8 @@ Imports System.IO
 Public Class ventaspendientes
     Inherits Microsoft.WindowsAzure.Storage.Table.TableEntity
     Dim storageAccount As CloudStorageAccount
+    Public Property IsFacturado As Boolean = False
+    Public Property uuid As String = ""
     Public Mensaje As String
     Dim Table As CloudTable
     Dim tableClient As CloudTableClient
@@ -41,6 +43,8 @@ Public Class ventaspendientes
         ' An ETag of "*" makes Replace unconditional: it overwrites the stored row whatever
         ' its version, but still fails if the row does not exist.
         ETag = "*"
+        IsFacturado = True
+        Me.uuid = uuid
         Dim replaceOperation = TableOperation.Replace(Me)
         Table.Execute(replaceOperation)
     End Sub
