@@ -45,9 +45,13 @@ Public Class frmConsultaMovimientos
     Private Sub cmdAceptar_Click(sender As Object, e As EventArgs) Handles cmdAceptar.Click
         ' Dates are sent as dates (day/month/year text was read back by the culture's date order),
         ' and the time of day is dropped. The result must contain a table named "Recargas" for DataMember.
-        dgvRecargas.DataSource = t.ConsultaRecargas(IDPOS, dtpFInicial.Value.Date, dtpFFinal.Value.Date)
-        dgvRecargas.DataMember = "Recargas"
-        dgvRecargas.AutoResizeColumns()
+        Try
+            dgvRecargas.DataSource = t.ConsultaRecargas(IDPOS, dtpFInicial.Value.Date, dtpFFinal.Value.Date)
+            dgvRecargas.DataMember = "Recargas"
+            dgvRecargas.AutoResizeColumns()
+        Catch ex As Exception
+            MyMessage("No es posible acceder al servicio, intente mas tarde o vefique su conexion a internet.", TipoMensaje.Error, "Error en conexión")
+        End Try
     End Sub
 #End Region
 

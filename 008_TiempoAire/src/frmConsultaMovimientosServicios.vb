@@ -53,9 +53,13 @@ Public Class frmConsultaMovimientosServicios
     End Sub 'OnPaint
 
     Private Sub cmdAceptar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAceptar.Click
-        dgvRecargas.DataSource = PagosWS.ConsultaOperaciones(IDPOS, dtpFInicial.Value.Date, dtpFFinal.Value.Date)
-        dgvRecargas.DataMember = "Recargas"
-        dgvRecargas.AutoResizeColumns()
+        Try
+            dgvRecargas.DataSource = PagosWS.ConsultaOperaciones(IDPOS, dtpFInicial.Value.Date, dtpFFinal.Value.Date)
+            dgvRecargas.DataMember = "Recargas"
+            dgvRecargas.AutoResizeColumns()
+        Catch ex As Exception
+            Funciones.MyMessage("No es posible acceder al servicio, intente mas tarde o vefique su conexion a internet.", Funciones.TipoMensaje.Error, "Error en conexión")
+        End Try
     End Sub
 
     Private Sub cmdAceptar_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cmdAceptar.MouseDown
