@@ -44,6 +44,7 @@ Public Class TiempoAireTests
         Dim filas As List(Of DataRowView) = Nothing
         Assert.Equal("Operación cancelada por el usuario", Llama("CONSULTARECARGAS", En(Of frmConsultaMovimientos)(Sub(f) filas = Busca(f))))
         Assert.Contains(filas, Function(c) c("folio").ToString() = folio AndAlso c("numero") = "5512345678")
+        Assert.Equal("Operación cancelada por el usuario", Llama("CONSULTARECARGAS", SinServicio(Of frmConsultaMovimientos)("t"), En(Of frmMensaje)(Sub(m) m.Close()), En(Of frmConsultaMovimientos)(Sub(f) Pulsa(f, "cmdCancelar"))))
     End Sub
 
     <Fact>
@@ -83,6 +84,7 @@ Public Class TiempoAireTests
         Dim filas As List(Of DataRowView) = Nothing
         Llama("CONSULTAMOVSSRV", En(Of frmConsultaMovimientosServicios)(Sub(f) filas = Busca(f)))
         Assert.Contains(filas, Function(c) c("referencia") = referencia AndAlso c("proveedor") = "CFE")
+        Assert.Equal("Operación cancelada por el usuario", Llama("CONSULTAMOVSSRV", SinServicio(Of frmConsultaMovimientosServicios)("PagosWS"), En(Of frmMensaje)(Sub(m) m.Close()), En(Of frmConsultaMovimientosServicios)(Sub(f) Pulsa(f, "cmdCancelar"))))
     End Sub
 
     <Theory>
@@ -276,6 +278,17 @@ Public Class TiempoAireTests
     Private Shared Sub Pulsa(f As Form, boton As String)
         CType(f.Controls.Find(boton, True)(0), Button).PerformClick()
     End Sub
+
+    ''' <summary>
+    ''' A report window whose service (the web-service client in its field cliente) is out of reach
+    ''' when its search is pressed: the connection message is to come.
+    ''' </summary>
+    Private Function SinServicio(Of T As Form)(cliente As String) As Func(Of Boolean)
+        Return En(Of T)(Sub(f)
+                            GetType(T).GetField(cliente, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f).Url = "http://localhost:1/"
+                            Pulsa(f, "cmdAceptar")
+                        End Sub)
+    End Function
 
     Private Function SaldoDe(operacion As String) As Decimal
         Return Decimal.Parse(Llama(operacion), Globalization.NumberStyles.Currency)
