@@ -457,6 +457,8 @@ Partial Public Class CFDI33
         If Me.formatoADosDecimales Then
             Dim xmlDoc As New XmlDocument()
             xmlDoc.Load(xmlMain)
+            ' Codes, keys and quantities keep the form they were written in.
+            Dim sinDosDecimales As String() = {"Cantidad", "TipoCambio", "NoCertificado", "Version", "Folio", "Serie", "FormaPago", "LugarExpedicion", "ClaveProdServ", "NoIdentificacion"}
             ' ChildNodes of the document covers only top-level nodes, so this loop changes
             ' attributes of the root element only. Concepts and taxes are handled by the loops
             ' below.
@@ -464,11 +466,7 @@ Partial Public Class CFDI33
                 If Not node.Attributes Is Nothing Then
                     For Each atributo As XmlAttribute In node.Attributes
                         Try
-                            If atributo.Name <> "Cantidad" And atributo.Name <> "TipoCambio" And
-                                atributo.Name <> "NoCertificado" And atributo.Name <> "Version" And
-                                atributo.Name <> "Folio" And atributo.Name <> "Serie" And atributo.Name <> "FormaPago" And
-                                atributo.Name <> "LugarExpedicion" And atributo.Name <> "ClaveProdServ" And
-                                atributo.Name <> "NoIdentificacion" Then
+                            If Array.IndexOf(sinDosDecimales, atributo.Name) < 0 Then
                                 atributo.InnerText = Convert.ToDecimal(atributo.Value).ToString("##0.00")
                             End If
                         Catch ex As Exception
@@ -483,11 +481,7 @@ Partial Public Class CFDI33
                     If Not conceptosNode.Attributes Is Nothing Then
                         For Each atributo As XmlAttribute In ConceptoNode.Attributes
                             Try
-                                If atributo.Name <> "Cantidad" And atributo.Name <> "TipoCambio" And
-                                    atributo.Name <> "NoCertificado" And atributo.Name <> "Version" And
-                                    atributo.Name <> "Folio" And atributo.Name <> "Serie" And atributo.Name <> "FormaPago" And
-                                    atributo.Name <> "LugarExpedicion" And atributo.Name <> "ClaveProdServ" And
-                                    atributo.Name <> "NoIdentificacion" Then
+                                If Array.IndexOf(sinDosDecimales, atributo.Name) < 0 Then
                                     atributo.InnerText = Convert.ToDecimal(atributo.Value).ToString("##0.00")
                                 End If
                             Catch ex As Exception
@@ -504,11 +498,7 @@ Partial Public Class CFDI33
                     If Not impuestosNode.Attributes Is Nothing Then
                         For Each atributo As XmlAttribute In impuestoNode.Attributes
                             Try
-                                If atributo.Name <> "Cantidad" And atributo.Name <> "TipoCambio" And
-                                    atributo.Name <> "NoCertificado" And atributo.Name <> "Version" And
-                                    atributo.Name <> "Folio" And atributo.Name <> "Serie" And atributo.Name <> "FormaPago" And
-                                    atributo.Name <> "LugarExpedicion" And atributo.Name <> "ClaveProdServ" And
-                                    atributo.Name <> "NoIdentificacion" Then
+                                If Array.IndexOf(sinDosDecimales, atributo.Name) < 0 Then
                                     atributo.InnerText = Convert.ToDecimal(atributo.Value).ToString("##0.00")
                                 End If
                             Catch ex As Exception
